@@ -1,0 +1,10 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' Passes a form's control collection along with a navigation event.
+''' </summary>
+Public Class NavigatorEventArgs
+    Inherits EventArgs
+    Public Property Controls() As Form.ControlCollection
+
+End Class
