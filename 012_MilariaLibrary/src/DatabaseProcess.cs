@@ -1771,12 +1771,12 @@ namespace Milaria.Library
                         // <Direction>
                         reader.Read();
                         strDirection = reader.ReadString();
-                        // <Scale>
-                        reader.Read();
-                        strScale = reader.ReadString();
                         // <Precision>
                         reader.Read();
                         strPrecision = reader.ReadString();
+                        // <Scale>
+                        reader.Read();
+                        strScale = reader.ReadString();
                         //	<Size>
                         reader.Read();
                         strSize = reader.ReadString();

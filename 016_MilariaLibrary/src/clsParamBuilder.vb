@@ -13,6 +13,8 @@ Public Class clsParamBuilder
         DeleteParameters
         UpdateParameters
         ExecuteParameters
+        Params
+        PType_Save
     End Enum
 
     ' ----------------------------------------------------------------------------------------------
@@ -32,6 +34,9 @@ Public Class clsParamBuilder
     Public Sub New(ByVal pParamType As BuilderParamType)
         AlParamSet = New ArrayList
         TargetType = pParamType
+        ' Params and PType_Save are the older names of the select and insert sections.
+        If TargetType = BuilderParamType.Params Then TargetType = BuilderParamType.SelectParameters
+        If TargetType = BuilderParamType.PType_Save Then TargetType = BuilderParamType.InsertParameters
     End Sub
 
     ' ----------------------------------------------------------------------------------------------
@@ -48,11 +53,11 @@ Public Class clsParamBuilder
     ' ----------------------------------------------------------------------------------------------
     Public Sub Add(ByVal pParamName As String, _
                     ByVal pDirection As Data.ParameterDirection, _
-                    ByVal pPrecision As Integer, _
-                    ByVal pScale As Integer, _
-                    ByVal pSize As Integer, _
-                    ByVal pSqlDbType As SqlDbType, _
-                    ByVal pValue As Object)
+                    Optional ByVal pPrecision As Integer = 0, _
+                    Optional ByVal pScale As Integer = 0, _
+                    Optional ByVal pSize As Integer = 0, _
+                    Optional ByVal pSqlDbType As SqlDbType = SqlDbType.VarChar, _
+                    Optional ByVal pValue As Object = Nothing)
         ' Slot order 0-6 (name, direction, precision, scale, size, type, value) is what Render
         ' reads by index, so keep the two in step.
         Dim AlParams(6) As Object

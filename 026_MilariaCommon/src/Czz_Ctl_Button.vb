@@ -43,6 +43,8 @@ Public Class Czz_Ctl_Button
         ''' CUSTOM is the only type whose caption comes from the Text property.
         ''' </summary>
         CUSTOM = 11     ' 사용자 지정버튼
+        Confirm = OK    ' 확인 버튼
+        OPEN = CUSTOM   ' 열기 버튼 (캡션은 Text)
 
     End Enum
 
@@ -53,6 +55,8 @@ Public Class Czz_Ctl_Button
         MinSize = 0     ' 작은 버튼
         MidSize = 1     ' 중간 버튼
         MaxSize = 2     ' 큰 버튼
+        SIZE111x34 = MaxSize    ' 111x34 큰 버튼
+        CalendarPart = MaxSize  ' 111x34 큰 버튼
     End Enum
 
 #End Region
@@ -61,6 +65,10 @@ Public Class Czz_Ctl_Button
     Public Enum ButtonTypeColor
         BLUE = 0        ' 블루
         DARKGRAY = 1    ' 진한 그레이
+        ColorType0 = BLUE
+        Black = BLUE
+        ColorType1 = DARKGRAY
+        Gray = DARKGRAY
     End Enum
 
 #End Region

@@ -22,6 +22,15 @@ Public Class Czz_PopupBase
         MyBase.OnMouseMove(e)
     End Sub
 
+    Private Sub pnlTop_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' 드래그 시작 위치 저장
+        mCurrentPosition = New Point(-e.X, -e.Y)
+    End Sub
+
+    Private Sub labTitle_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        mCurrentPosition = New Point(-e.X, -e.Y)
+    End Sub
+
     Private Sub labTitle_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles labTitle.MouseMove
         If e.Button = Windows.Forms.MouseButtons.Left Then
             ' 왼쪽 버튼 드래그 시 폼 이동
