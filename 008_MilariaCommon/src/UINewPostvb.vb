@@ -16,6 +16,7 @@ Public Class UINewPostvb
 
     Private CurrentPage As Integer
     Private TotalPage As Integer
+    Private ReadOnly PostApiBaseUrl As String = If(System.Configuration.ConfigurationManager.AppSettings("PostApiBaseUrl"), "http://openapi.epost.go.kr") '도로명주소 API 주소 (설정 PostApiBaseUrl)
 
     Public Sub New()
         MyBase.New()
@@ -64,7 +65,7 @@ Public Class UINewPostvb
             ' the response names.
             xmlDoc.XmlResolver = Nothing
 
-            strBufferString = webClient.DownloadString("http://openapi.epost.go.kr/postal/retrieveNewAdressAreaCdSearchAllService/retrieveNewAdressAreaCdSearchAllService/getNewAddressListAreaCdSearchAll?ServiceKey=YOUR_SERVICE_KEY&countPerPage=50&CurrentPage=" & CurrentPage & "&srchwrd=" & txtSearch.Text)
+            strBufferString = webClient.DownloadString(PostApiBaseUrl & "/postal/retrieveNewAdressAreaCdSearchAllService/retrieveNewAdressAreaCdSearchAllService/getNewAddressListAreaCdSearchAll?ServiceKey=YOUR_SERVICE_KEY&countPerPage=50&CurrentPage=" & CurrentPage & "&srchwrd=" & txtSearch.Text)
             ' The same response is parsed twice. The XmlDocument supplies the page header, and the
             ' DataSet supplies the result rows.
             xmlDoc.LoadXml(strBufferString)
@@ -242,7 +243,7 @@ Public Class UINewPostvb
         xmlDoc = New XmlDocument()
         xmlDoc.XmlResolver = Nothing
 
-        strBufferString = webClient.DownloadString("http://openapi.epost.go.kr/postal/retrieveNewAdressAreaCdSearchAllService/retrieveNewAdressAreaCdSearchAllService/getNewAddressListAreaCdSearchAll?ServiceKey=YOUR_SERVICE_KEY&countPerPage=50&CurrentPage=" & CurrentPage & "&srchwrd=" & txtSearch.Text)
+        strBufferString = webClient.DownloadString(PostApiBaseUrl & "/postal/retrieveNewAdressAreaCdSearchAllService/retrieveNewAdressAreaCdSearchAllService/getNewAddressListAreaCdSearchAll?ServiceKey=YOUR_SERVICE_KEY&countPerPage=50&CurrentPage=" & CurrentPage & "&srchwrd=" & txtSearch.Text)
         xmlDoc.LoadXml(strBufferString)
         Dim ioReader As StringReader = New StringReader(strBufferString)
         dsSeach.ReadXml(ioReader, XmlReadMode.Auto)
@@ -286,7 +287,7 @@ Public Class UINewPostvb
         xmlDoc = New XmlDocument()
         xmlDoc.XmlResolver = Nothing
 
-        strBufferString = webClient.DownloadString("http://openapi.epost.go.kr/postal/retrieveNewAdressAreaCdSearchAllService/retrieveNewAdressAreaCdSearchAllService/getNewAddressListAreaCdSearchAll?ServiceKey=YOUR_SERVICE_KEY&countPerPage=50&CurrentPage=" & CurrentPage & "&srchwrd=" & txtSearch.Text)
+        strBufferString = webClient.DownloadString(PostApiBaseUrl & "/postal/retrieveNewAdressAreaCdSearchAllService/retrieveNewAdressAreaCdSearchAllService/getNewAddressListAreaCdSearchAll?ServiceKey=YOUR_SERVICE_KEY&countPerPage=50&CurrentPage=" & CurrentPage & "&srchwrd=" & txtSearch.Text)
         xmlDoc.LoadXml(strBufferString)
         Dim ioReader As StringReader = New StringReader(strBufferString)
         dsSeach.ReadXml(ioReader, XmlReadMode.Auto)
