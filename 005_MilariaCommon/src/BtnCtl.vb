@@ -410,6 +410,7 @@ Imports System.ComponentModel
         Btn3 = 2
         Btn4 = 3
         CustomPos = 4
+        Btn_Left = Btn1     ' 왼쪽 (X = 100, Y = 100)
     End Enum
 
 #End Region
