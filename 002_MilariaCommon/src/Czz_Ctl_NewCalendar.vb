@@ -16,6 +16,7 @@ Public Class Czz_Ctl_NewCalendar
         YYYY_MM_DD
         YYYY_MM
         YYYY
+        Normal = YYYY_MM_DD         '년월일
     End Enum
     Public Enum DateFormat_Deliminate_enum
         None
@@ -28,6 +29,7 @@ Public Class Czz_Ctl_NewCalendar
         MousePoint
         FixedPoint
         ManualPoint
+        LeftDown = FixedPoint       '버튼의 왼쪽 아래
     End Enum
 #End Region
 
@@ -773,6 +775,67 @@ Public Class Czz_Ctl_NewCalendar
             End If
         End If
     End Function
+
+    ''' <summary>
+    ''' 입력된 날짜를 검사하여 년,월,일과 DateText, DateValue, DateType을 설정하고 구분자 포맷으로 표시한다.
+    ''' </summary>
+    Private Sub ValidationCheck()
+        Dim strNumber As String
+        Dim dtCheck As Date
+        Dim strDeliminate As String = ""
+
+        mYear = "" : mMonth = "" : mDay = "" : mDates = "" : mDateValue = "" : mDateType = Nothing
+
+        '빈값은 검사하지 않는다.
+        If txtCalendar.Text.Trim() = "" Then Exit Sub
+
+        '길이/구분자 체크
+        If DeliminateCheck() = True Then Exit Sub
+
+        strNumber = RetrunOnlyNumeric(txtCalendar.Text)
+        Try
+            If mDateFormat = DateFormat_enum.YYYY_MM_DD Then
+                dtCheck = New Date(CInt(strNumber.Substring(0, 4)), CInt(strNumber.Substring(4, 2)), CInt(strNumber.Substring(6, 2)))
+            ElseIf mDateFormat = DateFormat_enum.YYYY_MM Then
+                dtCheck = New Date(CInt(strNumber.Substring(0, 4)), CInt(strNumber.Substring(4, 2)), 1)
+            Else
+                dtCheck = New Date(CInt(strNumber.Substring(0, 4)), 1, 1)
+            End If
+        Catch ex As Exception
+            Czz_Ctl_Message.DisplayMsg("날짜가 올바르지 않습니다.", MsgBoxType_enum.OKOnly, MessageType_enum.Warning)
+            txtCalendar.SelectAll()
+            txtCalendar.Focus()
+            Exit Sub
+        End Try
+
+        mYear = dtCheck.Year.ToString("0000")
+        mMonth = dtCheck.Month.ToString("00")
+        mDay = dtCheck.Day.ToString("00")
+        mDateType = dtCheck
+
+        Select Case mDataFormat_Deliminate
+            Case DateFormat_Deliminate_enum.Hyphen
+                strDeliminate = "-"
+            Case DateFormat_Deliminate_enum.Slash
+                strDeliminate = "/"
+            Case DateFormat_Deliminate_enum.Point
+                strDeliminate = "."
+        End Select
+
+        If mDateFormat = DateFormat_enum.YYYY_MM_DD Then
+            mDates = mYear & mMonth & mDay
+            mDateValue = mYear & strDeliminate & mMonth & strDeliminate & mDay
+        ElseIf mDateFormat = DateFormat_enum.YYYY_MM Then
+            mDates = mYear & mMonth
+            mDateValue = mYear & strDeliminate & mMonth
+        Else
+            mDates = mYear
+            mDateValue = mYear
+        End If
+
+        '구분자 포맷으로 표시
+        If txtCalendar.Text <> mDateValue Then txtCalendar.Text = mDateValue
+    End Sub
 
     ''' <summary>
     ''' Expects dash-separated input. For YYYY_MM, input without '-' yields a single part, and

@@ -190,7 +190,7 @@ namespace Milaria.Common.DataGrid
                 string pathstr = Application.StartupPath;
 
                 int duty;
-                duty = pathstr.LastIndexOf("\\");
+                duty = pathstr.LastIndexOf(Path.DirectorySeparatorChar);
                 pathstr = pathstr.Substring(0, duty);
 
                 return Path.Combine(pathstr, "Personal");
@@ -418,8 +418,8 @@ namespace Milaria.Common.DataGrid
         {
             string fileName = control.GetType().Assembly.Location;
 
-            // Keeps only the file name after the last backslash: C:\App\Bin\Foo.dll gives Foo.dll.
-            int filePos = fileName.LastIndexOf("\\") + 1;
+            // Keeps only the file name after the last path separator: C:\App\Bin\Foo.dll gives Foo.dll.
+            int filePos = fileName.LastIndexOf(Path.DirectorySeparatorChar) + 1;
             return fileName.Substring(filePos);
         }
         #endregion [ Function Define ]

@@ -141,8 +141,8 @@ namespace Milaria.Common.DataGrid
             // btnCancel
             // 
             this.btnCancel.BackColor = Color.FromArgb(22, 134, 186);
-            this.btnCancel.ButtoType = Czz_Ctl_Button.ButtonTypeList.Cancel;
-            this.btnCancel.ButtoTypeColor = Czz_Ctl_Button.ButtonTypeColor.Blue;
+            this.btnCancel.ButtoType = Czz_Ctl_Button.ButtonTypeList.CANCEL;
+            this.btnCancel.ButtoTypeColor = Czz_Ctl_Button.ButtonTypeColor.BLUE;
             this.btnCancel.Cursor = Cursors.Hand;
             this.btnCancel.FlatAppearance.BorderSize = 0;
             this.btnCancel.FlatStyle = FlatStyle.Flat;
@@ -156,8 +156,8 @@ namespace Milaria.Common.DataGrid
             // btnSave
             // 
             this.btnSave.BackColor = Color.FromArgb(22, 134, 186);
-            this.btnSave.ButtoType = Czz_Ctl_Button.ButtonTypeList.Save;
-            this.btnSave.ButtoTypeColor = Czz_Ctl_Button.ButtonTypeColor.Blue;
+            this.btnSave.ButtoType = Czz_Ctl_Button.ButtonTypeList.SAVE;
+            this.btnSave.ButtoTypeColor = Czz_Ctl_Button.ButtonTypeColor.BLUE;
             this.btnSave.Cursor = Cursors.Hand;
             this.btnSave.FlatAppearance.BorderSize = 0;
             this.btnSave.FlatStyle = FlatStyle.Flat;

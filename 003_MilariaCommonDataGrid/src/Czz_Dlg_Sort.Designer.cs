@@ -75,8 +75,8 @@ namespace Milaria.Common.DataGrid
             // btnCancel
             // 
             this.btnCancel.BackColor = System.Drawing.Color.FromArgb(22, 134, 186);
-            this.btnCancel.ButtoType = Czz_Ctl_Button.ButtonTypeList.Cancel;
-            this.btnCancel.ButtoTypeColor = Czz_Ctl_Button.ButtonTypeColor.Blue;
+            this.btnCancel.ButtoType = Czz_Ctl_Button.ButtonTypeList.CANCEL;
+            this.btnCancel.ButtoTypeColor = Czz_Ctl_Button.ButtonTypeColor.BLUE;
             this.btnCancel.Cursor = System.Windows.Forms.Cursors.Hand;
             this.btnCancel.FlatAppearance.BorderSize = 0;
             this.btnCancel.FlatStyle = System.Windows.Forms.FlatStyle.Flat;
@@ -92,7 +92,7 @@ namespace Milaria.Common.DataGrid
             // 
             this.btnConfirm.BackColor = System.Drawing.Color.FromArgb(22, 134, 186);
             this.btnConfirm.ButtoType = Czz_Ctl_Button.ButtonTypeList.Confirm;
-            this.btnConfirm.ButtoTypeColor = Czz_Ctl_Button.ButtonTypeColor.Blue;
+            this.btnConfirm.ButtoTypeColor = Czz_Ctl_Button.ButtonTypeColor.BLUE;
             this.btnConfirm.Cursor = System.Windows.Forms.Cursors.Hand;
             this.btnConfirm.FlatAppearance.BorderSize = 0;
             this.btnConfirm.FlatStyle = System.Windows.Forms.FlatStyle.Flat;
@@ -134,8 +134,8 @@ namespace Milaria.Common.DataGrid
             // btnDelete
             // 
             this.btnDelete.BackColor = System.Drawing.Color.FromArgb(22, 134, 186);
-            this.btnDelete.ButtoType = Czz_Ctl_Button.ButtonTypeList.Delete;
-            this.btnDelete.ButtoTypeColor = Czz_Ctl_Button.ButtonTypeColor.Blue;
+            this.btnDelete.ButtoType = Czz_Ctl_Button.ButtonTypeList.DELETE;
+            this.btnDelete.ButtoTypeColor = Czz_Ctl_Button.ButtonTypeColor.BLUE;
             this.btnDelete.Cursor = System.Windows.Forms.Cursors.Hand;
             this.btnDelete.FlatAppearance.BorderSize = 0;
             this.btnDelete.FlatStyle = System.Windows.Forms.FlatStyle.Flat;
@@ -150,8 +150,8 @@ namespace Milaria.Common.DataGrid
             // btnAdd
             // 
             this.btnAdd.BackColor = System.Drawing.Color.FromArgb(22, 134, 186);
-            this.btnAdd.ButtoType = Czz_Ctl_Button.ButtonTypeList.Add;
-            this.btnAdd.ButtoTypeColor = Czz_Ctl_Button.ButtonTypeColor.Blue;
+            this.btnAdd.ButtoType = Czz_Ctl_Button.ButtonTypeList.ADD;
+            this.btnAdd.ButtoTypeColor = Czz_Ctl_Button.ButtonTypeColor.BLUE;
             this.btnAdd.Cursor = System.Windows.Forms.Cursors.Hand;
             this.btnAdd.FlatAppearance.BorderSize = 0;
             this.btnAdd.FlatStyle = System.Windows.Forms.FlatStyle.Flat;

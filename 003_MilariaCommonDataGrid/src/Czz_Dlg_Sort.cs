@@ -7,6 +7,7 @@ using System.Windows.Forms;
 using System.Reflection;
 using C1.Win.C1FlexGrid;
 using Milaria.Library.GlobalLibrary;
+using ComboboxItem = Milaria.Library.ComboboxItem;
 
 #endregion
 

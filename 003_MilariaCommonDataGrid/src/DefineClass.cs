@@ -74,5 +74,94 @@ namespace Milaria.Common.DataGrid
         public List<DataGridColumnSortInfo> ColumnList = new List<DataGridColumnSortInfo>();
     }
 
+    /// <summary>
+    /// 컬럼 한 개의 개인화 정보: Index 는 그리드의 절대 컬럼 위치
+    /// </summary>
+    public class DataGridColumnInfo
+    {
+        public string Caption
+        {
+            get;
+            set;
+        }
+
+        public bool Visible
+        {
+            get;
+            set;
+        }
+
+        public int Width
+        {
+            get;
+            set;
+        }
+
+        public int Index
+        {
+            get;
+            set;
+        }
+
+        public int NumIndex
+        {
+            get;
+            set;
+        }
+
+        public bool Underline
+        {
+            get;
+            set;
+        }
+
+        public SortFlagsSub SortFlagsType
+        {
+            get;
+            set;
+        }
+    }
+
+    /// <summary>
+    /// 정렬 항목 한 개: Index 는 그리드 컬럼 위치, NumIndex 는 정렬 순번
+    /// </summary>
+    public class DataGridColumnSortInfo
+    {
+        public string Caption
+        {
+            get;
+            set;
+        }
+
+        public int Index
+        {
+            get;
+            set;
+        }
+
+        public int NumIndex
+        {
+            get;
+            set;
+        }
+
+        public SortFlagsSub SortFlagsType
+        {
+            get;
+            set;
+        }
+    }
+
+    /// <summary>
+    /// 정렬 방향: 헤더 정렬은 Ascending/Descending, 정렬창은 Asc/Desc 를 쓰며 같은 값이다
+    /// </summary>
+    public enum SortFlagsSub
+    {
+        Ascending = 0,
+        Descending = 1,
+        Asc = Ascending,
+        Desc = Descending
+    }
+
     #endregion Colummn 주요 내용
 }

@@ -52,7 +52,7 @@ Public Class Czz_Ctl_DBCodeFind
 
 	Public UserData() As String
 
-	Private _Czz_Biz_Select As Object
+	Private _Czz_Biz_Select As Milaria.Business.Czz_Biz_Select
 	Friend WithEvents Czz_Parameters As Czz_Ctl_Parameters
 	Friend WithEvents Czz_Parameters1 As Czz_Ctl_Parameters
 
@@ -67,6 +67,32 @@ Public Class Czz_Ctl_DBCodeFind
 	''' </summary>
 	Public CryptCols As System.Collections.Generic.Dictionary(Of Integer, Czz_Enum_CryptographyType)
 	Public EncrytTypeFindText As Czz_Enum_CryptographyType '검색어 암호화 타입
+
+	''' <summary>
+	''' 조회 SP, 다이얼로그 제목, 조회 DB로 코드파인드를 만들고 SP의 파라미터 정보를 읽어 둔다.
+	''' </summary>
+	Public Sub New(ByVal spName As String, ByVal title As String, ByVal db As String)
+		strSpName = spName
+		strTitle = title
+		SelectDB = db
+
+		Parameters = New CodeFindParameters
+		arrList = New ArrayList
+		CFResultDataTB = New DataTable
+		paramDs = New DataSet
+		DialogShowAlways = True
+
+		_Czz_Biz_Select = New Milaria.Business.Czz_Biz_CodeFind_Select
+		Czz_Parameters = New Czz_Ctl_Parameters
+		Czz_Parameters1 = New Czz_Ctl_Parameters
+
+		'-SP 파라미터 정보 조회
+		sbFormInitSetting()
+		SelectParamData()
+		sbFormInitSetting1()
+
+		dx = New Czz_Ctl_DBCodeFind_Dlg(Me, strSpName, strTitle)
+	End Sub
 
 	Public Property GridTextAlignEnum() As C1.Win.C1FlexGrid.TextAlignEnum()
 		Get
@@ -321,9 +347,9 @@ Public Class Czz_Ctl_DBCodeFind
 			paramDs = New DataSet
 
 			If SelectDB = "CUBECON" Then
-				_Czz_Biz_Select.SelectData("CUBECON", paramDs, "", Czz_Parameters1.CreateParameters, strSpName, "")
+				_Czz_Biz_Select.SelectData("CUBECON", paramDs, "", Czz_Parameters1.CreateParameters(True, False, False, False, False, False), strSpName, "")
 			Else
-				_Czz_Biz_Select.SelectData(SelectDB, paramDs, "", Czz_Parameters1.CreateParameters, strSpName, SelectDB)
+				_Czz_Biz_Select.SelectData(SelectDB, paramDs, "", Czz_Parameters1.CreateParameters(True, False, False, False, False, False), strSpName, SelectDB)
 			End If
 
 			ReDim strReturnVal(-1)
@@ -423,9 +449,9 @@ Public Class Czz_Ctl_DBCodeFind
 			paramDs = New DataSet
 
 			If SelectDB = "CUBECON" Then
-				_Czz_Biz_Select.SelectData("CUBECON", paramDs, "", Czz_Parameters1.CreateParameters, strSpName, "")
+				_Czz_Biz_Select.SelectData("CUBECON", paramDs, "", Czz_Parameters1.CreateParameters(True, False, False, False, False, False), strSpName, "")
 			Else
-				_Czz_Biz_Select.SelectData(SelectDB, paramDs, "", Czz_Parameters1.CreateParameters, strSpName, SelectDB)
+				_Czz_Biz_Select.SelectData(SelectDB, paramDs, "", Czz_Parameters1.CreateParameters(True, False, False, False, False, False), strSpName, SelectDB)
 			End If
 
 			Dim returnDT As New DataTable
@@ -490,7 +516,7 @@ Public Class Czz_Ctl_DBCodeFind
 			Dim paramList() As String
 
 			ReDim paramList(0)
-			paramList(0) = Czz_Parameters.CreateParameters
+			paramList(0) = Czz_Parameters.CreateParameters(True, False, False, False, False, False)
 
 			' With no SelectDB the metadata is not queried, and paramDs keeps whatever it held.
 			If SelectDB IsNot Nothing Then

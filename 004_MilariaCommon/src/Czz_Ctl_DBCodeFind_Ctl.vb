@@ -692,9 +692,9 @@ Partial Public Class Czz_Ctl_DBCodeFind_Ctl
 #Region " 암호화 관련 "
 
     ''' <summary>
-    ''' Keyed by column index. It is passed to the dialog on every click and may be Nothing.
+    ''' Keyed by column index. It is passed to the dialog on every click.
     ''' </summary>
-    Public CryptCols As Dictionary(Of Integer, Czz_Enum_CryptographyType) '암호화 컬럼
+    Public CryptCols As New Dictionary(Of Integer, Czz_Enum_CryptographyType) '암호화 컬럼
     Private _EncrytTypeFindText As Czz_Enum_CryptographyType   'txtFindText에 입력된 데이터를 암호화 하여 Where절로 조건을 만든다. 
 
     <Browsable(False)> _
@@ -731,7 +731,6 @@ Partial Public Class Czz_Ctl_DBCodeFind_Ctl
     ''' </summary>
     Private Sub Czz_Ctl_DBCodeFind_Ctl_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            MessageBox.Show("Czz_Ctl_DBCodeFind_Ctl_Load")
             'ReadOnly
             Me.txtDS_Code.BackColor = MilariaColor.ControlReadonlyColor
             Me.txtDS_Code.ReadOnly = True
@@ -756,7 +755,6 @@ Partial Public Class Czz_Ctl_DBCodeFind_Ctl
         Dim Buffer() As String    '조회 String buffer
         Dim dtResult As DataTable
         Try
-            MessageBox.Show("btnCD_Code_Click")
 
             ' BeforeClick runs before the gate below, so a handler can set ValidateBefoeClick to
             ' decide whether the search goes ahead. The field starts False, so the search runs
@@ -909,7 +907,6 @@ Partial Public Class Czz_Ctl_DBCodeFind_Ctl
     ''' <param name="e"></param>
     Private Sub txtCD_Code_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCD_Code.LostFocus
         Try
-            MessageBox.Show("txtCD_Code_LostFocus")
             '코드가 바뀌었는지 체크후 바뀌었으면 이벤트
             If Me.txtCD_Code.Modified = True Then
                 ' The old description no longer matches the edited code, so it is cleared before
@@ -936,7 +933,6 @@ Partial Public Class Czz_Ctl_DBCodeFind_Ctl
     ''' <param name="e"></param>
     Private Sub txtCD_Code_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCD_Code.KeyUp
         Try
-            MessageBox.Show("txtCD_Code_KeyUp")
             ' F1 opens the search and returns at once, skipping the empty-text check and the
             ' txtFindText_KeyUp event.
             If e.KeyCode = Keys.F1 Then
@@ -983,7 +979,6 @@ Partial Public Class Czz_Ctl_DBCodeFind_Ctl
 #Region " Public 메서드 "
     Private _Params As CodeFindParameters
     Public Sub FindCode()
-        MessageBox.Show("FindCode")
         Me.IsFromFindCode = True
         ' The sender is the button and e is Nothing, so BeforeClick and AfterClick handlers get
         ' Nothing for e on this path.

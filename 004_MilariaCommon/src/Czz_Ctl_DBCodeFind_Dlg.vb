@@ -26,7 +26,7 @@ Public Class Czz_Ctl_DBCodeFind_Dlg
     Private dxOpener As Czz_Ctl_DBCodeFind
 
     '-비지니스 로직 선언 
-    Private _Czz_Biz_Select
+    Private _Czz_Biz_Select As Milaria.Business.Czz_Biz_Select
 
     '-사용자 Parameter정보 
     Friend paramDs As New DataSet

@@ -224,6 +224,33 @@ Public Class Czz_Ctl_DBPGCodeFind
     End Property
 
     ''' <summary>
+    ''' 조회 SP, 다이얼로그 제목, 조회 DB, LoginWin으로 코드파인드를 만들고 SP의 파라미터 정보를 읽어 둔다.
+    ''' </summary>
+    Public Sub New(ByVal spName As String, ByVal title As String, ByVal db As String, ByVal loginWin As String)
+        strSpName = spName
+        strTitle = title
+        DialogTitle = title
+        SelectDB = db
+        _LoginWin = loginWin
+        sTYPE = "C"
+
+        Parameters = New NewCodeFindParameters
+        arrList = New ArrayList
+        CFResultDataTB = New DataTable
+        paramDs = New DataSet
+
+        Czz_Parameters = New Czz_Ctl_Parameters
+        Czz_Parameters1 = New Czz_Ctl_Parameters
+
+        '-SP 파라미터 정보 조회
+        sbFormInitSetting()
+        SelectParamData()
+        sbFormInitSetting1()
+
+        dx = New Czz_Ctl_DBPGCodeFind_Dlg(Me, strSpName, strTitle)
+    End Sub
+
+    ''' <summary>
     ''' Reads and writes go straight to dx, so they need dx to exist.
     ''' </summary>
     Public Property GridTextAlignEnum As C1.Win.C1FlexGrid.TextAlignEnum()
@@ -360,7 +387,7 @@ Public Class Czz_Ctl_DBPGCodeFind
     End Sub
 
     Private Function openDlg(ByVal strFindText As String, ByVal ds As DataSet) As String()
-        Dim f As Czz_Ctl_BottomLayer = Nothing
+        Dim f As Czz_Ctl_BottomLayerOut = Nothing
         Dim rtnArr() As String
         Try
             ' Stays empty unless OK is pressed; FindCode turns an empty array into Nothing.
@@ -475,7 +502,7 @@ Public Class Czz_Ctl_DBPGCodeFind
             ' A layer form covering the owner is shown behind the modal dialog. It is closed on
             ' both outcomes and in the Catch. Without an owner it keeps its own default position
             ' and size.
-            f = New Czz_Ctl_BottomLayer
+            f = New Czz_Ctl_BottomLayerOut
             If Not _Owner Is Nothing Then
                 f.Owner = _Owner
 
@@ -590,7 +617,7 @@ Public Class Czz_Ctl_DBPGCodeFind
             dx.DialogWidthSetting = DialogWidthSetting
             dx.DialogHeightSetting = DialogHeightSetting
 
-            Dim f As New Czz_Ctl_BottomLayer
+            Dim f As New Czz_Ctl_BottomLayerOut
             If Not _Owner Is Nothing Then
                 f.Owner = _Owner
 

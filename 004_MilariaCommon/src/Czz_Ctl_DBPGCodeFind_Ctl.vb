@@ -525,7 +525,7 @@ Public Class Czz_Ctl_DBPGCodeFind_Ctl
     End Property
 
     '@@@@@@@@@@ Cryptography
-    Public CryptCols As Dictionary(Of Integer, Library.GlobalLibrary.Czz_Enum_CryptographyType)
+    Public CryptCols As New Dictionary(Of Integer, Library.GlobalLibrary.Czz_Enum_CryptographyType)
     Private _EncrytTypeFindText As Library.GlobalLibrary.Czz_Enum_CryptographyType
 
 

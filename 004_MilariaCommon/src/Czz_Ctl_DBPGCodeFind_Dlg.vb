@@ -97,6 +97,73 @@ Partial Public Class Czz_Ctl_DBPGCodeFind_Dlg
     '----------------------------------------------------------
 
 #Region " 메서드 정의 "
+    '<기능> : 폼 로드시 실행 - 넘겨받은 조회결과, 페이지, 옵션을 화면에 설정
+    Private Sub Czz_Ctl_DBNewCodeFind_Dlg_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            '-[검색어]가 넘겨진경우
+            If strFindText IsNot Nothing AndAlso strFindText.Trim() <> "" Then
+                txtFind.Text = strFindText
+            End If
+
+            '칼럼에 대한 사이즈가 지정되지않은 경우 칼럼의 수에 따라 Auto Setting
+            bAutoGridSize = (GridColSize Is Nothing OrElse GridColSize.Length < 1)
+
+            '-비지니스 로직 INITIALIZE
+            _Czz_Biz_Select = New Milaria.Business.Czz_Biz_CodeFind_Select
+
+            '-콤보, 파라메타 셋팅
+            sbCboFindSetting()
+            sbFormInitSetting()
+            sbFormInitSetting1()
+
+            '-옵션 셋팅 (체크박스, 데이터건수 콤보, 사용자 콤보)
+            Chk_UsedYN.Visible = IsUseChkBox
+            cboLineCount.Visible = CboLineSelect
+            cboLineCount.SelectedIndex = 0
+            cboUserData.Visible = CboUserDataVisible
+            If CboUserDataVisible Then
+                If CboUserDataWidth > 0 Then cboUserData.Width = CboUserDataWidth
+                cboUserData.Items.Clear()
+                cboUserData.Items.AddRange(CboUserDataText.Split("|"c))
+                cboUserData.SelectedIndex = 0
+            End If
+
+            '-Grid INIT, 첫 페이지 표시
+            sbGridInitSetting(dataDs)
+            DataBindtoGrid(dataDs.Tables(0), grdData)
+            If bAutoGridSize Then grdData.AutoSizeCols()
+
+            '-페이지 셋팅
+            iSelPageNo = 1
+            cboPgNum.Items.Clear()
+            tspPgNum.Items.Clear()
+            For i As Integer = 1 To iSelPageCount
+                cboPgNum.Items.Add(i.ToString)
+                tspPgNum.Items.Add(i.ToString)
+                tspPgNum.Items(i - 1).AutoToolTip = False
+                If i = 1 Then
+                    tspPgNum.Items(i - 1).Font = New Font("돋움", 9, FontStyle.Bold)
+                Else
+                    tspPgNum.Items(i - 1).Font = New Font("돋움", 9, FontStyle.Regular)
+                End If
+                If i > 10 Then tspPgNum.Items(i - 1).Visible = False
+            Next
+            If cboPgNum.Items.Count > 0 Then cboPgNum.SelectedIndex = 0
+
+            OldSize = Me.Size
+            strPreValue = txtFind.Text
+            txtFind.Focus()
+
+        Catch ex As Exception
+            Czz_Ctl_Message.DisplayMsg(ex, "[Czz_Ctl_DBNewCodeFind_Dlg_Load" & ucME, Me)
+        End Try
+    End Sub
+
+    '<기능> : 드래그 시작 위치 저장
+    Private Sub pnlTop_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        mCurrentPosition = New Point(-e.X, -e.Y)
+    End Sub
+
     '<기능> : 폼 로드시 실행..
     Private Sub Czz_Ctl_DBPGCodeFind_Dlg_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         ' A single row means only the header is present, so with no data the focus goes to the

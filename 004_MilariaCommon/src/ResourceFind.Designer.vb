@@ -1,6 +1,7 @@
 Option Strict On
 Option Explicit On
 
+Namespace My.Resources
 '''<summary>
 '''  A strongly-typed resource class, for looking up localized strings, etc.
 '''</summary>
@@ -24,7 +25,7 @@ Friend Class ResourceFind
     Friend Shared ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
         Get
             If Object.ReferenceEquals(resourceMan, Nothing) Then
-                Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("Milaria.Common.ResourceFind", GetType(ResourceFind).Assembly)
+                Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("Milaria.Common.Resources", GetType(ResourceFind).Assembly)
                 resourceMan = temp
             End If
             Return resourceMan
@@ -192,3 +193,4 @@ Friend Class ResourceFind
         End Get
     End Property
 End Class
+End Namespace

@@ -309,9 +309,9 @@ namespace Milaria.Common
 
 			try
 			{
-				// _OKClick is set only by the OK button's Click, which runs before Closing. Cancel
-				// or any other way of closing leaves it false, and nothing is written.
-				if (this._OKClick)
+				// _OKClick is set by the OK button's Click; under Mono that Click runs after Closing,
+				// so the OK result counts too. Cancel or any other way of closing writes nothing.
+				if (this._OKClick || this.DialogResult == DialogResult.OK)
 				{
 					if (this.lsvParams.Items.Count > 0)
 					{

@@ -495,5 +495,14 @@ namespace Milaria.Common
         Execute = 33 +1,
         Code = 69 +1,
         Custom = 141 +1,
+        /// <summary>
+        /// Older names the callers still use: the designer's Data list is the Custom section, and the row state of
+        /// a select call is Select under every name its SetParameter handlers test.
+        /// </summary>
+        Data = Custom,
+        ParameterSelect = Select,
+        SelectTYPE = Select,
+        Selecting = Select,
+        InEqualize = Select,
     }
 }

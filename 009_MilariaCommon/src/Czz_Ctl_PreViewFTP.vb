@@ -67,6 +67,7 @@ Public Class Czz_Ctl_PreViewFTP
                 ' The name is taken from the box, not from the server path, so after a rename in
                 ' FinalWork the new name is fetched.
                 Dim strTempFile As String = _txtNM_FileName.Text
+                System.IO.Directory.CreateDirectory(strTempPath) '받을 폴더가 없으면 만든다
 
                 PreView.DownloadPath(strTempPath, Strings.Left(_strServerFilePathOrg, InStrRev(_strServerFilePathOrg, "\")) & "\" & strTempFile, _strModuleFilePath)
                 Diagnostics.Process.Start(strTempPath & "\" & strTempFile)
@@ -200,7 +201,7 @@ Public Class Czz_Ctl_PreViewFTP
                     strClientPath = Strings.Left(_strClientFilePath, InStrRev(_strClientFilePath, "\"))
                     strClientFile = strClientPath & "\" & strClientName
                     If _strAsNewFileName <> "" Then
-                        _TempFileSave("S", strClientName, _strAsNewFileName)
+                        _TempFileSave("S", strClientFile, _strAsNewFileName)
                         ' The upload keeps the picked file's extension, e.g. "C:\a\photo.jpg" with
                         ' new name "EMP01" gives "\TempFile\EMP01.jpg". With no dot, the whole
                         ' name becomes the extension.

@@ -330,6 +330,7 @@ Partial Friend Class Czz_Ctl_PreViewFTP_Dlg
                     ' elsewhere.
                     Dim _FN1 As String = ._txtNM_FileName.Text
                     Dim _FP2 As String = Strings.Left(._strServerFilePathOrg, InStrRev(._strServerFilePathOrg, "\"))
+                    Directory.CreateDirectory(_FP1) '받을 폴더가 없으면 만든다
 
                     ' _FP2 already ends in "\", so the added separator doubles it, as in
                     ' "\CH\TEST\\abc.jpg". The path opened below is built the same way.

@@ -177,7 +177,7 @@ Partial Public Class Czz_Ctl_PreViewFTP_Grid
                         ' name, then rejoined with one more backslash. For example,
                         ' "\CH\TEST\a.jpg" gives "\CH\TEST\\a.jpg".
                         strServerSVRFilePath = Mid(SettingFileDlg.strServerFilePath, InStrRev(SettingFileDlg.strServerFilePath, "\") + 1)
-                        strServerFilePath = Left(SettingFileDlg.strServerFilePath, InStrRev(SettingFileDlg.strServerFilePath, "\"))
+                        strServerFilePath = Strings.Left(SettingFileDlg.strServerFilePath, InStrRev(SettingFileDlg.strServerFilePath, "\"))
                         strServerSVRFilePathNew = strServerFilePath & "\" & strServerSVRFilePath
 
                         ' The old server file is deleted before any new file is uploaded.
@@ -193,11 +193,11 @@ Partial Public Class Czz_Ctl_PreViewFTP_Grid
                         ' "C:\Test\test.txt" gives "C:\Test\\test.txt".
                         strClientFile = Mid(SettingFileDlg.strClientFilePath, InStrRev(SettingFileDlg.strClientFilePath, "\") + 1)
 
-                        strClientFilePath = Left(SettingFileDlg.strClientFilePath, InStrRev(SettingFileDlg.strClientFilePath, "\"))
+                        strClientFilePath = Strings.Left(SettingFileDlg.strClientFilePath, InStrRev(SettingFileDlg.strClientFilePath, "\"))
                         strClientFilePath = strClientFilePath & "\" & strClientFile
 
                         If SettingFileDlg.strAsNewFileName <> "" Then
-                            _TempFileSave("S", strClientFile, SettingFileDlg.strAsNewFileName)
+                            _TempFileSave("S", strClientFilePath, SettingFileDlg.strAsNewFileName)
                             '****************************************
                             strClientFilePath = System.Windows.Forms.Application.StartupPath & "\TempFile\" & SettingFileDlg.strAsNewFileName & "." & Mid(strClientFile, InStrRev(strClientFile, ".") + 1)
                             '****************************************

@@ -616,6 +616,11 @@ Partial Public Class CalendarForm
         now = objLabel.Tag
     End Sub
 
+    ' 드래그 시작 위치 저장
+    Private Sub pnlMove_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        mCurrentPosition = New Point(-e.X, -e.Y)
+    End Sub
+
     ' 마우스 캡쳐 및 설정
     Private Sub pnlMove_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pnlMove.MouseMove
         Try

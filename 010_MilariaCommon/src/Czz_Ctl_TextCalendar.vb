@@ -975,6 +975,73 @@ Category("_Milaria.Dialog")> _
     End Function
 #End Region
 
+#Region "_ValidationCheck_ 입력된 날짜 유효성 체크"
+    ''' <summary>
+    ''' 입력된 날짜를 검사하여 년,월,일과 DateText, DateValue, DateType을 설정하고 구분자 포맷으로 표시한다.
+    ''' </summary>
+    Private Sub ValidationCheck()
+        Dim strNumber As String
+        Dim dtCheck As Date
+        Dim strDeliminate As String = ""
+
+        '빈값이면 초기화
+        If txtCalendar.Text.Trim() = "" Then
+            Clear()
+            Exit Sub
+        End If
+
+        '길이/구분자 체크
+        If DeliminateCheck() = True Then
+            Clear()
+            Exit Sub
+        End If
+
+        strNumber = RetrunOnlyNumeric(txtCalendar.Text)
+        Try
+            If mDateFormat = DateFormat_enum.YYYY_MM_DD Then
+                dtCheck = New Date(CInt(strNumber.Substring(0, 4)), CInt(strNumber.Substring(4, 2)), CInt(strNumber.Substring(6, 2)))
+            ElseIf mDateFormat = DateFormat_enum.YYYY_MM Then
+                dtCheck = New Date(CInt(strNumber.Substring(0, 4)), CInt(strNumber.Substring(4, 2)), 1)
+            Else
+                dtCheck = New Date(CInt(strNumber.Substring(0, 4)), 1, 1)
+            End If
+        Catch ex As Exception
+            Czz_Ctl_Message.DisplayMsg("날짜가 올바르지 않습니다.", MsgBoxType_enum.Msg_Warning, MessageType_enum.Msg_DateError, Me.TopLevelControl)
+            Clear()
+            txtCalendar.Focus()
+            Exit Sub
+        End Try
+
+        mYear = dtCheck.Year.ToString("0000")
+        mMonth = dtCheck.Month.ToString("00")
+        mDay = dtCheck.Day.ToString("00")
+        mDateType = dtCheck
+
+        Select Case mDataFormat_Deliminate
+            Case DateFormat_Deliminate_enum.Hyphen
+                strDeliminate = "-"
+            Case DateFormat_Deliminate_enum.Slash
+                strDeliminate = "/"
+            Case DateFormat_Deliminate_enum.Point
+                strDeliminate = "."
+        End Select
+
+        If mDateFormat = DateFormat_enum.YYYY_MM_DD Then
+            mDates = mYear & mMonth & mDay
+            mDateValue = mYear & strDeliminate & mMonth & strDeliminate & mDay
+        ElseIf mDateFormat = DateFormat_enum.YYYY_MM Then
+            mDates = mYear & mMonth
+            mDateValue = mYear & strDeliminate & mMonth
+        Else
+            mDates = mYear
+            mDateValue = mYear
+        End If
+
+        '구분자 포맷으로 표시
+        If txtCalendar.Text <> mDateValue Then txtCalendar.Text = mDateValue
+    End Sub
+#End Region
+
 #Region "_NoCheck_ Date Error Check"
     ''' <summary>
     ''' Returns True when every character is numeric, including for an empty string.

@@ -42,7 +42,7 @@ Partial Public Class Czz_uif_Base
             Return _mLoding
         End Get
         Set(ByVal value As Boolean)
-            _mLoding = False
+            _mLoding = value
         End Set
     End Property
 
@@ -114,7 +114,7 @@ Partial Public Class Czz_uif_Base
     End Sub
 
 
-    Private Sub Czz_uif_Base_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Czz_uif_Base_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
 
             TimeTest.clear()

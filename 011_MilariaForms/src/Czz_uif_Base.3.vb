@@ -15,7 +15,7 @@ Partial Public Class Czz_uif_Base
     Private _ConfirmExit As Boolean    '화면 종료시 종료 메세지 보임 유무 (폼의 태그로 설정 함)
     Public loding As Czz_uif_Loding 'Loding장비룰 사용할지 말지 설정값을 가지고 있는다.
 #Region "Base_FinallizeForm() 폼종료시 저장로직 체크"
-    Private Sub BaseForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub BaseForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         FinallizeForm(sender, e)
     End Sub
 
@@ -305,7 +305,7 @@ Partial Public Class Czz_uif_Base
     ''' ClosingAction is raised on disposal with whatever _ReturnValue holds at that moment, so
     ''' handlers see the last value assigned before the form was disposed.
     ''' </summary>
-    Private Sub Czz_uif_Dialog_Disposed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Czz_uif_Dialog_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         Dim e1 As New ClosingActionEventArgs
         e1.ReturnValue = _ReturnValue
         RaiseEvent ClosingAction(Me, e1)

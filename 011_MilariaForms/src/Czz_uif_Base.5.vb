@@ -20,8 +20,6 @@ Partial Public Class Czz_uif_Base
 
     Private ESCkeyDown As Boolean
 
-    Protected WithEvents _KeyGrid As Milaria.Common.DataGrid.Czz_Ctl_DataGrid
-
 #Region " Property "
 
     ' 화면에서 Current Row Status 관리용
@@ -181,20 +179,20 @@ Partial Public Class Czz_uif_Base
 
     Dim BeforeEdit As String
     Dim IsRowColChanged As Boolean
-    Private Sub _KeyGrid_StartEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles _KeyGrid.StartEdit
+    Private Sub _KeyGrid_StartEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles __KeyGrid.StartEdit
         sbGridStartEdit(e)
     End Sub
 
-    Private Sub _KeyGrid_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles _KeyGrid.AfterEdit
+    Private Sub _KeyGrid_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles __KeyGrid.AfterEdit
         sbGridAfterEdit(e)
     End Sub
 
-    Private Sub _KeyGrid_ChangeEdit(ByVal sender As Object, ByVal e As System.EventArgs) Handles _KeyGrid.ChangeEdit
+    Private Sub _KeyGrid_ChangeEdit(ByVal sender As Object, ByVal e As System.EventArgs) Handles __KeyGrid.ChangeEdit
         sbGridChangeEdit(e)
     End Sub
 
 
-    Private Sub grdData_BeforeSort(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.SortColEventArgs) Handles _KeyGrid.BeforeSort
+    Private Sub grdData_BeforeSort(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.SortColEventArgs) Handles __KeyGrid.BeforeSort
 
     End Sub
 

@@ -136,7 +136,7 @@ Partial Public Class Czz_uif_Base
 #End Region
 
 #Region "Common"
-    Private Sub Czz_uif_Base_Activated(ByVal Sender As Object, ByVal e As System.EventArgs)
+    Private Sub Czz_uif_Base_Activated(ByVal Sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         Try
 
             FormActivate = True
@@ -155,7 +155,7 @@ Partial Public Class Czz_uif_Base
         Close()
     End Sub
 
-    Private Sub Czz_uif_Base_KeyDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Czz_uif_Base_KeyDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Dim lngLoop As Integer
         Select Case e.KeyCode
             Case Keys.Escape
@@ -303,7 +303,7 @@ Partial Public Class Czz_uif_Base
             ' The upper-cased form name is the key for the rights lookup. If no rights are
             ' granted, the cursor is reset and False is returned. If an exception is thrown,
             ' _AuthNotFound is set and the function returns the default value, False.
-            If Not AuthClient.SetUserAuth(Me.Name.ToUpper, False, "") Then
+            If Not AuthClient.SetUserAuth(Me.Name.ToUpper, False) Then
                 Milaria.Library.UILibrary.SetCursor(Me, Cursors.Arrow)
                 If MsgShow Then
                     Czz_Ctl_Message.DisplayMsg("해당 화면에 대한 사용 권한이 없습니다.", MsgBoxType_enum.ExceptionMsgBox)
@@ -343,7 +343,7 @@ Partial Public Class Czz_uif_Base
     ''' </summary>
     Public Function fnCanBeOpened() As Boolean
         Try
-            If Not AuthClient.SetUserAuth(Me.Name.ToUpper, False, "") Then
+            If Not AuthClient.SetUserAuth(Me.Name.ToUpper, False) Then
                 Milaria.Library.UILibrary.SetCursor(Me, Cursors.Arrow)
                 Czz_Ctl_Message.DisplayMsg("해당 화면에 대한 사용 권한이 없습니다.", MsgBoxType_enum.ExceptionMsgBox)
                 Return False
@@ -372,13 +372,13 @@ Partial Public Class Czz_uif_Base
             ' rights call as fnCanBeOpened.
             If strCD_MODULE_FRM <> "" Then
                 CD_Module = strCD_MODULE_FRM
-                If Not AuthClient.SetUserAuth(Me.Name.ToUpper, False, strCD_MODULE_FRM) Then
+                If Not AuthClient.SetUserAuth(Me.Name.ToUpper, False) Then
                     Milaria.Library.UILibrary.SetCursor(Me, Cursors.Arrow)
                     Czz_Ctl_Message.DisplayMsg("해당 화면에 대한 사용 권한이 없습니다.", MsgBoxType_enum.ExceptionMsgBox)
                     Return False
                 End If
             Else
-                If Not AuthClient.SetUserAuth(Me.Name.ToUpper, False, "") Then
+                If Not AuthClient.SetUserAuth(Me.Name.ToUpper, False) Then
                     Milaria.Library.UILibrary.SetCursor(Me, Cursors.Arrow)
                     Czz_Ctl_Message.DisplayMsg("해당 화면에 대한 사용 권한이 없습니다.", MsgBoxType_enum.ExceptionMsgBox)
                     Return False

@@ -350,7 +350,7 @@ Partial Public Class Czz_uif_Base
         MyBase.OnMouseMove(e)
     End Sub
 
-    Private Sub Czz_uif_Base_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Czz_uif_Base_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         If Me.WindowState = FormWindowState.Maximized Then
             Me.pcbMaximize.BackgroundImage = My.Resources.버튼_창조절_창축소
         Else
@@ -459,7 +459,7 @@ Partial Public Class Czz_uif_Base
             If Trim(AuthClient.CONFIG_VALUE("CZ", "DS_ERP_HELP_ADDR", False)) = "" Then
                 ls_URL = String.Format("http://{0}/DocHelp/{1}", Czz_Ctl_RemotingConfig.ServerIPAddress, ls_HelpFile)
             Else
-                ls_URL = "http://203.0.113.10/DocHelp/" & ls_HelpFile
+                ls_URL = "http://" & Trim(AuthClient.CONFIG_VALUE("CZ", "DS_ERP_HELP_ADDR", False)) & "/DocHelp/" & ls_HelpFile
             End If
 
             ' IExplore.exe must be resolvable on this machine. A failure to start it is swallowed.

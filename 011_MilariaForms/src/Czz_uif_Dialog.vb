@@ -323,7 +323,7 @@ Public Class Czz_uif_Dialog
             ' is then denied. An empty code falls back to the name-only check.
             If strCD_MODULE_FRM <> "" Then
                 CD_Module = strCD_MODULE_FRM
-                If Milaria.Common.AuthClient.SetUserAuth(Me.Name.ToUpper, False, strCD_MODULE_FRM) = False Then
+                If Milaria.Common.AuthClient.SetUserAuth(Me.Name.ToUpper, False) = False Then
                     Call UILibrary.SetCursor(Me, Cursors.Arrow)
 
                     Milaria.Common.Czz_Ctl_Message.DisplayMsg("해당 화면에 대한 사용 권한이 없습니다.", MsgBoxType_enum.OkOnly)
@@ -1069,7 +1069,7 @@ Public Class Czz_uif_Dialog
 
         ' Element 6 of this form's copied list is passed to the save dialog. An empty list
         ' throws, and the KeyDown Catch reports it.
-        sFileName = WindowsLib.FileSaveDialog(AuthClient.UserAuth(6), "캡쳐 화면 저장", , "bmp")
+        sFileName = WindowsLib.FileSaveDialog(AuthClient.UserAuth(6), "캡쳐 화면 저장", Nothing, "bmp")
 
         ' An empty file name skips the capture.
         If sFileName <> "" Then

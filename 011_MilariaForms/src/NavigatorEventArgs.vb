@@ -5,6 +5,6 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class NavigatorEventArgs
     Inherits EventArgs
-    Public Property Controls() As Form.ControlCollection
+    Public Property Controls() As Control.ControlCollection
 
 End Class

@@ -74,6 +74,10 @@ Public Class ThemeLibrary
         BLUE = 0
         GREEN = 1
         ORANGE = 2
+        ' Picked by the theme buttons of Czz_uif_Base. They have no resource set of their own, so
+        ' BaseResourceManagerInitiallize keeps the previous manager for them.
+        CI = 3
+        UC = 4
     End Enum
 	''' <summary>
 	''' Read by every colour function and by BaseResourceManagerInitiallize, so set it before either

@@ -32,8 +32,9 @@ namespace Milaria.Business
         /// </summary>
         /// <returns> 성공 : 0 , 실패 : 1 이상 </returns>
         /// <remarks></remarks>
-        public override int SelectData(string CD_DBINFO, ref DataSet dataSet, string tableName, string parameter)
+        public override int SelectData(string CD_DBINFO, out DataSet dataSet, string tableName, string parameter)
         {
+            dataSet = new DataSet();
             // Stays 0, because failures leave by exception rather than by a nonzero code.
             int returnValue = default;
 

@@ -19,8 +19,9 @@ namespace Milaria.Business
 
         private const string ucME = "@Milaria.Business.Czz_Biz_FormTrace_Select]";
 
-        public override int SelectData(string CD_DBINFO, ref DataSet dataSet, string tableName, string parameter)
+        public override int SelectData(string CD_DBINFO, out DataSet dataSet, string tableName, string parameter)
         {
+            dataSet = new DataSet();
             DatabaseProcess objDBProc = new DatabaseProcess();
             objDBProc.SystemCode = CD_DBINFO;
             {

@@ -32,6 +32,9 @@ Public Class AuthClient
     Public Shared RefGrid As Control
     Public Shared IsMainMenuActive As Boolean = True
     Public Shared PnlMainMenu As Panel
+    Public Shared RefGridWork As Control
+    Public Shared TY_FromQuick As String = "N"     '빠른메뉴 작업여부 N/YX/YO
+    Public Shared YN_EXL As String                  '엑셀사용YN
     Public Shared _Hash_Config As New Hashtable
     Public Shared ReadOnly Property CONFIG_VALUE(ByVal sCD_SYSTEM As String, ByVal sCD_CODE As String, Optional ByVal bnlRefresh As Boolean = False) As String
         Get
@@ -421,9 +424,9 @@ Public Class AuthClient
 
 
             If strID_FORM.ToUpper.StartsWith("MILARIA.FORMS.") Then
-                ' Mid is 1-based, so starting at 12 skips the 11-character prefix. For example,
+                ' Mid is 1-based, so starting at 15 skips the 14-character prefix. For example,
                 ' "Milaria.Forms.Frm01" becomes "Frm01". A length past the end is allowed.
-                strID_FORM = Mid(strID_FORM, 12, strID_FORM.Length)
+                strID_FORM = Mid(strID_FORM, 15, strID_FORM.Length)
             End If
 
             _UserAuth.Clear()
@@ -520,7 +523,7 @@ Public Class AuthClient
             COM.SystemCode = _CD_DBINFO
             ' Any failure here is swallowed, and the caller gets no sign that the trace was not
             ' saved.
-            COM.SaveData(objParam.Render)
+            COM.SaveData(_CD_DBINFO, objParam.Render)
         Catch ex As Exception
         End Try
     End Sub

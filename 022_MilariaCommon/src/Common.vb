@@ -1,7 +1,8 @@
 ''' <summary>
-''' Members carry no explicit values, so they are numbered 0 to 6 in declaration order.
-''' Inserting or reordering a member shifts the value of every member after it, which breaks any
-''' integer that was stored or compared.
+''' The first seven members carry no explicit values, so they are numbered 0 to 6 in declaration
+''' order. Inserting or reordering one of them shifts the value of every member after it, which
+''' breaks any integer that was stored or compared. The names after OkHold are other names of a
+''' button set (MsgBox style names: an icon style shows OK only); the dialog has no icon.
 ''' </summary>
 Public Enum MsgBoxType_enum
     OKCancel    '확인/취소 메시지 박스
@@ -11,10 +12,21 @@ Public Enum MsgBoxType_enum
     YesNoCancel '예/아니오/취소 메시지 박스
     OpenSaveCancel '열기/발송/취소 메시지 박스 
     OkHold      '확인/보류 메시지 박스
+    vbOKOnly = OKOnly           '확인 메시지 박스
+    Information = OKOnly        '정보 - 확인 메시지 박스
+    Info_msg = OKOnly           '정보 - 확인 메시지 박스
+    Tick_Mark = OKOnly          '정보 - 확인 메시지 박스
+    Critical = OKOnly           '오류 - 확인 메시지 박스
+    ExceptionMsgBox = OKOnly    '오류 - 확인 메시지 박스
+    Exclamation = OKOnly        '경고 - 확인 메시지 박스
+    ExclamationPoint = OKOnly   '경고 - 확인 메시지 박스
+    Msg_Warning = OKOnly        '경고 - 확인 메시지 박스
+    W = OKOnly                  '경고 - 확인 메시지 박스
+    Question_msg = YesNo        '질문 - 예/아니오 메시지 박스
 End Enum
 
 ''' <summary>
-''' Each member has an explicit value from 0 to 12, so reordering the lines leaves the values
+''' Each member has an explicit value from 0 to 26, so reordering the lines leaves the values
 ''' unchanged. A new member needs an unused value, because a duplicate would make two names
 ''' compare equal.
 ''' </summary>
@@ -32,6 +44,20 @@ Public Enum MessageType_enum
     CONFIRM = 10 '묻기
     TYPE_CONFLICT_ERROR = 11 '형식 오류
     CONDITION_ERROR = 12 '지정조건 오류
+    Information = 13    '알림
+    Info = 14           '알림
+    Info_msg = 15       '알림
+    Warning = 16        '경고
+    Alert = 17          '경고
+    Msg_DateError = 18  '날짜 오류
+    Error_ = 19         '오류
+    Exception = 20      '예외
+    Stop_ = 21          '중지
+    Question = 22       '묻기
+    YNmessage = 23      '예/아니오 묻기
+    OnlyYes = 24        '확인
+    ProgramsConstruct = 25  '프로그램 구성(성능 측정)
+    PurchasePrice_Price_Confirm = 26 '입력값 확인
 End Enum
 
 ''' <summary>

@@ -214,9 +214,9 @@ Public Class Czz_Ctl_Message
     ''' <param name="strMessage">Message</param>
     ''' <param name="enumMessageType">Message image type</param>
     ''' <param name="strTitle">Title for Message</param>
-    Public Shared Sub DisplayMsg(ByVal exc As System.Exception, ByVal strMessage As String, _
-                            ByVal enumMessageType As MessageType_enum, ByVal strTitle As String, _
-                            ByVal OwnerForm As System.Windows.Forms.Form)
+    Public Shared Sub DisplayMsg(ByVal exc As System.Exception, Optional ByVal strMessage As String = "", _
+                            Optional ByVal enumMessageType As MessageType_enum = MessageType_enum.USER_DEFINE_ERROR, Optional ByVal strTitle As String = "", _
+                            Optional ByVal OwnerForm As System.Windows.Forms.Form = Nothing)
 
         ' Dims the screen or the owner window while the error dialog is open.
         Dim oTemp As Czz_Ctl_BottomLayerOut
@@ -380,8 +380,8 @@ Public Class Czz_Ctl_Message
     ''' Unlike the error overload, this shows no backdrop; setting Owner ties the dialog to that
     ''' form.
     ''' </summary>
-    Public Shared Function DisplayMsg(ByVal strMessage As String, ByVal enumBoxType As MsgBoxType_enum, _
-         ByVal enumMessageType As MessageType_enum, ByVal strTitle As String, ByVal OwnerForm As System.Windows.Forms.Form) As MsgBoxResult
+    Public Shared Function DisplayMsg(ByVal strMessage As String, Optional ByVal enumBoxType As MsgBoxType_enum = MsgBoxType_enum.OKOnly, _
+         Optional ByVal enumMessageType As MessageType_enum = MessageType_enum.USER_DEFINE_ERROR, Optional ByVal strTitle As String = "", Optional ByVal OwnerForm As System.Windows.Forms.Form = Nothing) As MsgBoxResult
 
         ' Titlebar Text
         If strTitle = "" Then

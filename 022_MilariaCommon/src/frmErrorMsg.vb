@@ -70,9 +70,9 @@ Public Class frmErrorMsg
             End With
 
             Dim SmtpMail As New SmtpClient()
-            SmtpMail.Host = "203.0.113.10"
+            SmtpMail.Host = System.Configuration.ConfigurationManager.AppSettings("SmtpHost")     '메일서버: 설정 SmtpHost
             ' Sends with the logged-on Windows user's credentials.
-            SmtpMail.UseDefaultCredentials = True
+            SmtpMail.Credentials = System.Net.CredentialCache.DefaultNetworkCredentials
             SmtpMail.Send(mail)
 
             ' A plain MsgBox only offers OK, so the popup always closes after sending.

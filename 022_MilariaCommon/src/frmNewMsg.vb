@@ -355,6 +355,10 @@ Public Class frmNewMsg
         labTitle.Focus()
     End Sub
 
+    Private Sub pnlTop_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+        mCurrentPosition = New Point(-e.X, -e.Y)
+    End Sub
+
     Private Sub pnlTop_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles labTitleName.MouseMove
         If e.Button = MouseButtons.Left Then
             ' The form moves by mCurrentPosition plus the cursor position inside the label, so

@@ -17,13 +17,14 @@ Public Class Czz_Biz_Get_Token
         SystemCode = "CUBECON"
     End Sub
     Public Function Get_Token(ByVal _UserID As String, ByVal _Employee As String) As String
-        Dim vRequest As System.Net.HttpWebRequest = System.Net.WebRequest.Create("http://portal.example/ngw/approval/sso/token?id=" + Uri.EscapeDataString(_UserID))
+        Dim vRequest As System.Net.HttpWebRequest = System.Net.WebRequest.Create(If(System.Configuration.ConfigurationManager.AppSettings("SsoTokenUrl"), "http://portal.example/ngw/approval/sso/token?id=") + Uri.EscapeDataString(_UserID))
         vRequest.Method = "GET"
         vRequest.ContentType = "application/x-www-form-urlencoded; charset=utf-8"
         Dim vResponse As System.Net.WebResponse = vRequest.GetResponse()
         Dim vStream As System.IO.Stream = vResponse.GetResponseStream()
         Dim vReader As New System.IO.StreamReader(vStream)
         Dim vReplace As String = vReader.ReadToEnd()
+        vResponse.Close()
         vReplace = vReplace.Replace("{", "")
         vReplace = vReplace.Replace("}", "")
         vReplace = vReplace.Replace(vbCr, "")

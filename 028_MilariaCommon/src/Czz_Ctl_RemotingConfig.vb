@@ -260,8 +260,9 @@ Public Class Czz_Ctl_RemotingConfig
             Else
                 oClass = System.Activator.CreateInstance(oType, pArgs)
             End If
-            Dim fl As IDictionary = ChannelServices.GetChannelSinkProperties(oClass)
-            If fl IsNot Nothing Then
+            Dim fl As IDictionary = If(RemotingServices.IsObjectOutOfAppDomain(oClass), ChannelServices.GetChannelSinkProperties(oClass), Nothing)
+            '//원격 객체이고 서버 계정이 지정된 경우에만 채널 인증 정보 설정 (계정이 없으면 익명 접속)
+            If fl IsNot Nothing AndAlso ServerAccountID <> "" Then
                 fl("username") = ServerAccountID
                 fl("password") = ServerAccountPWD
                 fl("domain") = ServerDomain

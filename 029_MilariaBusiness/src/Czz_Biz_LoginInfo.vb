@@ -134,7 +134,7 @@ Public Function GetModuleList(ByVal strSystem As String, ByVal companyCode As St
         ' The system code is limited to 2 characters.
         objDP.Add("@CD_SYSTEM", ParameterDirection.Input, 0, 0, 2, SqlDbType.VarChar, strSystem)
 
-        oObj.SelectData(companyCode, oDataSet, Nothing, objDP.Render)
+        oObj.SelectData(companyCode, oDataSet, "", objDP.Render)
 
         Return oDataSet
     Catch e As Exception
@@ -180,7 +180,7 @@ Public Function GetDeployedAssemList(ByVal strVer() As String, ByVal companyCode
         objDP.Add("@DT_DX", ParameterDirection.Input, 0, 0, 8, SqlDbType.DateTime, strVer(6))
         objDP.Add("@DT_DZ", ParameterDirection.Input, 0, 0, 8, SqlDbType.DateTime, strVer(7))
 
-        oObj.SelectData(companyCode, oDataSet, Nothing, objDP.Render)
+        oObj.SelectData(companyCode, oDataSet, "", objDP.Render)
 
         Return oDataSet
     Catch e As Exception

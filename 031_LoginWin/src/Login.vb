@@ -390,7 +390,7 @@ Partial Public Class Login
     Sub sbGetServerVersion()
 
         Dim ds As New DataSet
-        Dim objData As Object
+        Dim objData As Czz_Biz_Common_Select
 
         objData = New Czz_Biz_Common_Select
 
@@ -681,28 +681,77 @@ Partial Public Class Login
 
 #End Region
 
+#Region "Login Proc"
+
+    ' 로그인: 사용자 구분(그룹웨어 사용자 여부)을 읽고 겸직 부서 목록을 조회하여 WebAgentControl 에 넘긴다.
+    ' 부서가 없으면 WebAgentControl 이 "허가없는 사용자" 메시지를, 여럿이면 부서 선택 창을 띄운 뒤 UpdateProcessor 를 실행한다.
+    Private Sub LoginProcess()
+        Dim dsUserType As New DataSet
+        Dim dsGyumjik As New DataSet
+        Try
+            Me.Cursor = Cursors.WaitCursor
+
+            Dim oUserTypeParams As New ParametersInfo
+            oUserTypeParams.Add("@ID_USER", ParameterDirection.Input, 0, 0, 15, SqlDbType.VarChar)
+            userTypeParam = New Czz_Ctl_Parameters
+            userTypeParam.SelectParameters = oUserTypeParams
+
+            Dim objUserType As New Czz_Biz_User_Type_Select
+            objUserType.SelectData(LogingCD_Site, dsUserType, "USERTYPE", userTypeParam.CreateParameters(True, False, False, False, False, False))
+            If dsUserType.Tables(0).Rows.Count > 0 Then
+                YN_GW = dsUserType.Tables(0).Rows(0).Item("YN_GW").ToString
+            Else
+                YN_GW = "N"
+            End If
+
+            Dim oGyumjikParams As New ParametersInfo
+            With oGyumjikParams
+                .Add("@ID_USER", ParameterDirection.Input, 0, 0, 15, SqlDbType.VarChar)
+                .Add("@ID_PASSWORD", ParameterDirection.Input, 0, 0, 128, SqlDbType.VarChar)
+                .Add("@YN_LOGINDENY", ParameterDirection.Input, 0, 0, 1, SqlDbType.Char)
+                .Add("@YN_GW", ParameterDirection.Input, 0, 0, 1, SqlDbType.Char)
+                .Add("@YN_ENCRYPT", ParameterDirection.Input, 0, 0, 1, SqlDbType.Char)
+            End With
+            uccParam = New Czz_Ctl_Parameters
+            uccParam.SelectParameters = oGyumjikParams
+
+            Dim objGyumjik As New Czz_Biz_GyumJik_Select_STD
+            objGyumjik.SelectData(LogingCD_Site, dsGyumjik, "GYUMJIK", uccParam.CreateParameters(True, False, False, False, False, False))
+
+            ' 부서가 없어도 표가 남도록 스키마와 함께 넘긴다.
+            Dim sw As New StringWriter
+            dsGyumjik.WriteXml(sw, XmlWriteMode.WriteSchema)
+
+            LoginAgent.USERID = txtUserId.Text.ToUpper
+            LoginAgent.PASSWORD = txtPwd.Text
+            LoginAgent._strServerIP = LoginIP
+            LoginAgent._strCD_Site = LogingCD_Site
+            LoginAgent.SetGyumjikInfo = sw.ToString
+            LoginAgent.ExecSub = True
+
+            If LoginAgent.ExecSub Then
+                pcbCancel_Click(pcbCancel, EventArgs.Empty)
+            Else
+                txtPwd.Focus()
+            End If
+        Catch ex As Exception
+            Czz_Ctl_Message.DisplayMsg(ex, "[LoginProcess@Milaria.Forms.Login]")
+        Finally
+            If uccParam IsNot Nothing Then uccParam.Dispose()
+            If userTypeParam IsNot Nothing Then userTypeParam.Dispose()
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+#End Region
+
 #Region "Update Proc"
 
 
     Function DownloadAssemblyExecute(ByVal sDownFile As String) As String
-        Dim sDownURL As String
-        Dim wc As System.Net.WebClient
-
-        Try
-            sDownURL = "http://" + LoginIP + "/Download/"
-            wc = New System.Net.WebClient()
-            If IO.Directory.Exists(PATH_Common) = False Then
-                IO.Directory.CreateDirectory(PATH_Common)
-            End If
-            wc.DownloadFile(sDownURL + sDownFile, PATH_Common + "\" + sDownFile)
-            Return "OK"
-        Catch ex As Exception
-            Return ex.Message
-        Finally
-            If Not wc Is Nothing Then
-                wc = Nothing
-            End If
-        End Try
+        LoginSetup.PATH_Common = PATH_Common
+        LoginSetup.strServerIP = LoginIP
+        Return LoginSetup.DownloadAssemblyExecute(sDownFile)
     End Function
 
 #End Region

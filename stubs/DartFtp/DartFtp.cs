@@ -141,8 +141,9 @@ namespace Dart.PowerTCP.Ftp
                 if (!string.IsNullOrEmpty(Connection.Charset)) client.Encoding = Encoding.GetEncoding(Connection.Charset);
                 client.Config.DataConnectionType = Passive ? FtpDataConnectionType.AutoPassive : FtpDataConnectionType.AutoActive;
                 if (!string.IsNullOrEmpty(ClientDataPort)) client.Config.ActivePorts = new[] { int.Parse(ClientDataPort) };
-                client.Config.ConnectTimeout = client.Config.ReadTimeout = Timeout;
-                client.Config.DataConnectionConnectTimeout = client.Config.DataConnectionReadTimeout = Timeout;
+                // Timeout bounds the wait for the server's replies; opening a connection keeps FluentFTP's own limit.
+                client.Config.ReadTimeout = Timeout;
+                client.Config.DataConnectionReadTimeout = Timeout;
                 try { client.Connect(); }
                 catch (FtpCommandException e) { Close(); throw new ProtocolException("Login", e.Message); }
             }

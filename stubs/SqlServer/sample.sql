@@ -53,3 +53,6 @@ REPLACE INTO CZZ_USERGROUP (ID_USER, ID_GROUP) VALUES
 
 REPLACE INTO CZZ_AUTHORITY (ID_GROUP, ID_FORM, GR_SEARCH, TY_AUTH) VALUES
   ('G_ADMIN', 'CZZ_FRM_USER', 'ALL', 'W'), ('G_USER', 'CZZ_FRM_USER', 'DEPT', 'R');
+
+-- FTP server of the file attachment (stubs/Ftp), read through the user's authority row (NO_FTPIP..NO_FTPPWD)
+REPLACE INTO CZZ_USERINFO (ID_USER, CD_INFO, DS_VALUE) VALUES ('*','NO_FTPIP','127.0.0.1'),('*','NO_FTPPORT','2121'),('*','NO_FTPID','milaria'),('*','NO_FTPPWD','milaria');

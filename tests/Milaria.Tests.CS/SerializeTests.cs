@@ -2,6 +2,9 @@ using System.Data;
 using Milaria.Library.SerializeLibrary;
 using Xunit;
 
+// WinForms under Mono takes one UI thread at a time: the test classes run one after another.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 namespace Milaria.Tests
 {
     public class SerializeTests

@@ -2,6 +2,9 @@ Imports System.Data.SqlClient
 Imports Milaria.Library
 Imports Xunit
 
+' WinForms under Mono takes one UI thread at a time: the test classes run one after another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ' The parameter XML that clsParamBuilder renders, read back by DatabaseProcess as every business call does.
 Public Class ParamXmlTests
 

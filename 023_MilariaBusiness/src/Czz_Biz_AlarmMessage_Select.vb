@@ -1,0 +1,54 @@
+Imports System.EnterpriseServices
+Imports Milaria.Library
+
+#Region "사용자 알림 메시지"
+<EventTrackingEnabled(True)> _
+<Transaction(TransactionOption.NotSupported)> _
+<JustInTimeActivation(True)> _
+Public Class Czz_Biz_AlarmMessage_Select : Inherits Czz_Biz_Select
+    Private Const ucME As String = "@Milaria.Business.Czz_Biz_AlarmMessage_Select]"
+#Region "RemotingFormat"
+
+    Protected Overrides Sub Activate()
+        MyBase.Activate()
+
+        Me.SystemCode = "CUBECON"
+    End Sub
+
+    ''' <summary>
+    ''' 알림 메시지 조회 (stored procedure SCZZ_ALARMMESSAGE_SELECT를 호출하여 알림 메시지와 결재 현황을 조회한다.)
+    ''' </summary>
+    Public Overrides Function SelectData(ByVal CD_DBINFO As String, ByRef dataSet As DataSet, ByVal tableName As String, ByVal parameter As String) As Integer
+        Dim CGlxDB As New Milaria.Library.DatabaseProcess
+
+        CGlxDB.SystemCode = CD_DBINFO
+
+        Dim lngOutputRow As Integer
+
+        Try
+
+            CGlxDB.ConnectionOpen()
+
+            Try
+
+                lngOutputRow = CGlxDB.SelectData(dataSet, tableName, "SCZZ_ALARMMESSAGE_SELECT", parameter)
+
+            Finally
+
+                CGlxDB.ConnectionClose()
+                CGlxDB.Dispose()
+
+            End Try
+
+        Catch oException As Exception
+
+            Throw New Exception("자료 조회간 오류가 발생했습니다![SelectData" & ucME, oException)
+
+        End Try
+
+        Return lngOutputRow
+    End Function
+
+#End Region
+End Class
+#End Region

@@ -1,0 +1,282 @@
+Imports System.Data.SqlClient
+Imports System.Linq
+Imports System.Reflection
+Imports Milaria.Common
+Imports Milaria.Common.Cryptography
+Imports Xunit
+
+' The input controls (002 calendars, 010 text calendar, 017 amount, 025 DB combo, 004 code find) on a shown form,
+' driven as a user drives them: keys typed into the box, focus leaving it, buttons pressed, a row picked in the
+' dialog. Modal windows the code opens (022 message boxes, calendar and code-find dialogs) are answered by a
+' WinForms timer on the test thread, which ticks inside their modal loop. Rows come from db/40_controls.sql
+' procedures against the stand-ins (stubs/start).
+<Collection("Controls")>
+Public Class ControlTests
+    Private Const Site As String = "TELTAVAN"
+
+#Region "helpers"
+    ' Answers every modal form the code opens: records the message text of a message box and closes it, or hands
+    ' another form to the test's handler.
+    Friend Class ModalAnswer
+        Implements IDisposable
+        Public ReadOnly Messages As New List(Of String)
+        Private ReadOnly _timer As New Timer With {.Interval = 100}
+        Private ReadOnly _handler As Func(Of Form, Boolean)
+        Private ReadOnly _done As New HashSet(Of Form)
+
+        Public Sub New(Optional ByVal handler As Func(Of Form, Boolean) = Nothing)
+            _handler = handler
+            AddHandler _timer.Tick, AddressOf Tick
+            _timer.Start()
+        End Sub
+
+        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                If Not f.Modal OrElse _done.Contains(f) Then Continue For
+                If f.GetType().Name = "frmNewMsg" Then
+                    Messages.Add(f.Controls.Find("tbMessage", True)(0).Text)
+                    _done.Add(f)
+                    f.DialogResult = DialogResult.OK
+                ElseIf _handler IsNot Nothing AndAlso _handler(f) Then
+                    _done.Add(f)
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _timer.Dispose()
+        End Sub
+    End Class
+
+    Friend Shared Sub Raise(ByVal ctl As Control, ByVal method As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, New Object() {e})
+    End Sub
+
+    ' Types text as a user does: KeyDown, KeyPress (a handled key is dropped), the character in place of the
+    ' selection, KeyUp. Digits carry their key code, as the amount box reads it.
+    Friend Shared Sub TypeText(ByVal box As TextBox, ByVal text As String)
+        For Each ch As Char In text
+            Dim key As Keys = CType(AscW(Char.ToUpper(ch)), Keys)
+            Raise(box, "OnKeyDown", New KeyEventArgs(key))
+            Dim press As New KeyPressEventArgs(ch)
+            Raise(box, "OnKeyPress", press)
+            If Not press.Handled Then
+                Dim start As Integer = box.SelectionStart
+                box.Text = box.Text.Substring(0, start) & ch & box.Text.Substring(start + box.SelectionLength)
+                box.SelectionStart = start + 1
+                box.Modified = True
+            End If
+            Raise(box, "OnKeyUp", New KeyEventArgs(key))
+        Next
+    End Sub
+
+    Friend Shared Sub Leave(ByVal box As Control)
+        Raise(box, "OnLeave", EventArgs.Empty)
+        Raise(box, "OnLostFocus", EventArgs.Empty)
+    End Sub
+
+    Friend Shared Function Host(ByVal ParamArray controls() As Control) As Form
+        Dim f As New Form With {.ShowInTaskbar = False}
+        For Each c As Control In controls
+            f.Controls.Add(c)
+        Next
+        f.Controls.Add(New TextBox)
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Friend Shared Function Inner(Of T As Control)(ByVal ctl As Control, ByVal name As String) As T
+        Return CType(ctl.Controls.Find(name, True)(0), T)
+    End Function
+
+    ' The program's login sets the site (AuthClient.CD_DBINFO); here it is set as the login would.
+    ' The business objects are made as the controls make them: a proxy where this domain has the type registered
+    ' (BusinessRemotingTests registers some, once, and a second registration throws, so none is made here), else
+    ' in process beside the COM+ stand-in.
+    Friend Shared Sub LogIn()
+        GetType(AuthClient).GetField("_CD_DBINFO", BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, Site)
+    End Sub
+
+    Friend Shared Sub Rows(ByVal group As String, ByVal ParamArray rows()() As String)
+        Dim config As New Xml.XmlDocument
+        config.Load("/MILARIA/CZZ/czz_SystemCode.Config")
+        Using cn As New SqlConnection(config.DocumentElement(Site).InnerText)
+            cn.Open()
+            Using del As New SqlCommand("DELETE FROM CZZ_CTL_CODE WHERE CD_GROUP = @p0", cn)
+                del.Parameters.AddWithValue("@p0", group)
+                del.ExecuteNonQuery()
+            End Using
+            For Each r As String() In rows
+                Using cmd As New SqlCommand("INSERT INTO CZZ_CTL_CODE (CD_GROUP, CD_CODE, DS_CODE, DS_ENC, YN_USE, DT_REG) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)", cn)
+                    cmd.Parameters.AddWithValue("@p0", group)
+                    For i As Integer = 0 To 4
+                        cmd.Parameters.AddWithValue("@p" & (i + 1), r(i))
+                    Next
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+#End Region
+
+#Region "017 Czz_Ctl_TextAmount"
+    <Fact>
+    Public Sub TextAmount_TypedDigitsShowThousandsCommas_AndRefusesLetters()
+        Dim amt As New Czz_Ctl_TextAmount
+        Using f As Form = Host(amt)
+            amt.SelectAll()
+            TypeText(amt, "12a34567")
+            Assert.Equal("1,234,567", amt.Text)
+            Assert.Equal(1234567.0, amt.NumericValue)
+            Assert.Equal("1234567", amt.NumericText)
+        End Using
+    End Sub
+#End Region
+
+#Region "010 Czz_Ctl_TextCalendar, 002 Czz_Ctl_NewCalendar"
+    <Theory>
+    <InlineData(0, 1, "20240315", "2024-03-15", "20240315")>
+    <InlineData(1, 3, "2024.03", "2024.03", "202403")>
+    <InlineData(0, 0, "20240229", "20240229", "20240229")>
+    Public Sub TextCalendar_TypedDateInEachFormat(ByVal format As Integer, ByVal delim As Integer, ByVal typed As String, ByVal shown As String, ByVal dates As String)
+        Dim cal As New Czz_Ctl_TextCalendar With {.Deliminate = delim, .DateFormat = format}
+        Using f As Form = Host(cal), answer As New ModalAnswer
+            Dim box As TextBox = Inner(Of TextBox)(cal, "txtCalendar")
+            TypeText(box, typed)
+            Leave(box)
+            Assert.Empty(answer.Messages)
+            Assert.Equal(shown, cal.TextInCalendar)
+            Assert.Equal(dates, cal.DateText)
+            Assert.Equal("2024", cal.Year)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TextCalendar_WrongDate_ShowsDateErrorAndClears()
+        Dim cal As New Czz_Ctl_TextCalendar
+        Using f As Form = Host(cal), answer As New ModalAnswer
+            Dim box As TextBox = Inner(Of TextBox)(cal, "txtCalendar")
+            TypeText(box, "20241345")
+            Leave(box)
+            Assert.Equal({"날짜가 올바르지 않습니다."}, answer.Messages)
+            Assert.Equal("", cal.TextInCalendar)
+            Assert.Equal("", cal.DateText)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NewCalendar_TypedAndPickedDates()
+        Dim cal As New Czz_Ctl_NewCalendar With {.DateFormat = Czz_Ctl_NewCalendar.DateFormat_enum.Normal}
+        Using f As Form = Host(cal), answer As New ModalAnswer(Function(dlg)
+                                                                   Dim picker As CalendarNewForm = TryCast(dlg, CalendarNewForm)
+                                                                   If picker Is Nothing Then Return False
+                                                                   picker.SelectionStart = New Date(2022, 12, 1)
+                                                                   picker.DialogResult = DialogResult.OK
+                                                                   Return True
+                                                               End Function)
+            Dim box As TextBox = Inner(Of TextBox)(cal, "txtCalendar")
+            TypeText(box, "20240230")
+            Leave(box)
+            Assert.Equal({"날짜가 올바르지 않습니다."}, answer.Messages)
+            Assert.Equal("", cal.DateText)
+
+            box.SelectAll()
+            TypeText(box, "20240131")
+            Leave(box)
+            Assert.Equal("2024-01-31", cal.TextInCalendar)
+            Assert.Equal("01", cal.Month)
+
+            cal.OpenCalendar()
+            Assert.Equal("2022-12-01", cal.TextInCalendar)
+            Assert.Equal("20221201", cal.DateText)
+        End Using
+    End Sub
+#End Region
+
+#Region "025 Czz_Ctl_DBCombo"
+    <Fact>
+    Public Sub DBCombo_FilledFromProcedure_WithTotalItem_SelectsByCode()
+        LogIn()
+        Rows("CB", {"A", "가나", "", "Y", ""}, {"B", "다라", "", "Y", ""}, {"C", "미사용", "", "N", ""})
+        Dim cbo As New Czz_Ctl_DBCombo With {.SPname = "SCZZ_COMBO_SELECT", .SpParmNm = "@CD_GROUP", .UseTotalItem = True}
+        cbo.arrParm(0) = "CB"
+        Using f As Form = Host(cbo)
+            Dim changed As Integer = 0
+            AddHandler cbo.SelectedIndexChanged, Sub(s, e) changed += 1
+            cbo.sbComboSelect()
+            Assert.Equal({"전체", "가나", "다라"}, cbo.ctlDBCbo.Items.Cast(Of Object).Select(Function(o) CStr(o)).ToArray())
+            Assert.Equal("전체|가나|다라", cbo.Combolist)
+            Assert.Equal(0, changed)
+            Assert.Equal("", cbo.GetSelectedValue())
+
+            Assert.True(cbo.SetSelectedValue("B"))
+            Assert.Equal("다라", cbo.Text)
+            Assert.Equal("B", cbo.GetSelectedValue())
+            Assert.Equal(1, changed)
+            Assert.False(cbo.SetSelectedValue("C"))
+        End Using
+    End Sub
+#End Region
+
+#Region "004 Czz_Ctl_DBCodeFind_Ctl"
+    Private Shared Function CodeFindCtl() As Czz_Ctl_DBCodeFind_Ctl
+        LogIn()
+        Dim ctl As New Czz_Ctl_DBCodeFind_Ctl With {.ValidateBefoeClick = True, .DialogTitle = "코드", .DialogNumberOfDataOnGrid = 2,
+                                                    .DialogWidth = 400, .DialogHeight = 300, .UserData = {"T1"}}
+        ctl.SpName = "SCZZ_CODEFIND_SELECT"
+        Return ctl
+    End Function
+
+    <Fact>
+    Public Sub CodeFind_OneMatch_FillsCodeAndName_NoMatch_Clears()
+        Rows("T1", {"B100", "사과", "", "Y", ""}, {"A100", "배", "", "Y", ""})
+        Dim ctl As Czz_Ctl_DBCodeFind_Ctl = CodeFindCtl()
+        Using f As Form = Host(ctl), answer As New ModalAnswer
+            Dim states As New List(Of Czz_Ctl_DBCodeFind_Ctl.RowStatusEnum)
+            AddHandler ctl.RowStatusChange, Sub(s) states.Add(s)
+            TypeText(ctl.txtFindText, "b1")
+            Leave(ctl.txtFindText)
+            Assert.Empty(answer.Messages)
+            Assert.Equal("B100", ctl.FindText)
+            Assert.Equal("사과", ctl.DescText)
+            Assert.Equal({"B100", "사과", ""}, ctl.ResultData)
+
+            ctl.txtFindText.SelectAll()
+            TypeText(ctl.txtFindText, "zz")
+            Leave(ctl.txtFindText)
+            Assert.Equal({"검색된 자료가 없습니다."}, answer.Messages)
+            Assert.Equal("", ctl.FindText)
+            Assert.Equal("", ctl.DescText)
+            Assert.True(states.Count >= 2)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CodeFind_PartialCode_OpensDialog_NextPage_DecryptsCryptCols_PicksRow()
+        Dim secret As String = Czz_Lib_Cryptography.GetAESEncrypt("비밀")
+        Rows("T1", {"A100", "하나", "", "Y", ""}, {"A200", "둘", "", "Y", ""}, {"A300", "셋", secret, "Y", ""})
+        Dim ctl As Czz_Ctl_DBCodeFind_Ctl = CodeFindCtl()
+        ctl.CryptCols.Add(3, Library.GlobalLibrary.Czz_Enum_CryptographyType.AES)
+        Dim seen As New List(Of String)
+        Using f As Form = Host(ctl), answer As New ModalAnswer(Function(dlg)
+                                                                   If dlg.GetType().Name <> "Czz_Ctl_DBCodeFind_Dlg" Then Return False
+                                                                   Dim grid = Inner(Of C1.Win.C1FlexGrid.C1FlexGrid)(dlg, "grdData")
+                                                                   seen.Add(CStr(grid(grid.Rows.Count - 1, 1)))
+                                                                   Inner(Of Button)(dlg, "btnFindNext").PerformClick()
+                                                                   seen.Add(CStr(grid(grid.Rows.Count - 1, 1)) & "/" & CStr(grid(grid.Rows.Count - 1, 3)))
+                                                                   grid.Row = 2
+                                                                   Inner(Of Button)(dlg, "btnOk").PerformClick()
+                                                                   Return True
+                                                               End Function)
+            TypeText(ctl.txtFindText, "a")
+            Leave(ctl.txtFindText)
+            Assert.Empty(answer.Messages)
+            Assert.Equal({"A200", "A300/비밀"}, seen)
+            Assert.Equal("A200", ctl.FindText)
+            Assert.Equal("둘", ctl.DescText)
+        End Using
+    End Sub
+#End Region
+
+End Class

@@ -1,0 +1,407 @@
+Imports System.Data.SqlClient
+Imports System.IO
+Imports System.Linq
+Imports System.Reflection
+Imports C1.Win.C1FlexGrid
+Imports Milaria.Common
+Imports Milaria.Common.Czz_Ctl_DBCodeFind_Ctl
+Imports Milaria.Forms
+Imports Xunit
+
+' The screen base classes (011) on screens derived from them: the example's CEX_FRM_ITEM (Czz_uif_UpdateGrid) and
+' small screens here over the same table (db/50_example.sql), driven as a user drives them (picture buttons, keys,
+' grid typing) on a shown form, with the session the host sets up, against the stand-ins (stubs/start). Modal
+' windows (022 message boxes, parameter XML, version, loading) are answered by a WinForms timer on the test thread.
+<Collection("Controls")>
+Public Class FormTests
+    Private Const Site As String = "TELTAVAN"
+
+#Region "helpers"
+    ' Answers every modal window: a message box's text is recorded and the box answered with Reply; another window
+    ' goes to the handler (True = done).
+    Private Class Answer
+        Implements IDisposable
+        Public ReadOnly Messages As New List(Of String)
+        Public Reply As DialogResult = DialogResult.OK
+        Private ReadOnly _timer As New Timer With {.Interval = 100}
+        Private ReadOnly _handler As Func(Of Form, Boolean)
+        Private ReadOnly _done As New HashSet(Of Form)
+
+        Public Sub New(Optional ByVal handler As Func(Of Form, Boolean) = Nothing)
+            _handler = handler
+            AddHandler _timer.Tick, AddressOf Tick
+            _timer.Start()
+        End Sub
+
+        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                If Not f.Modal OrElse _done.Contains(f) Then Continue For
+                If TypeOf f Is frmNewMsg Then
+                    Messages.Add(f.Controls.Find("tbMessage", True)(0).Text)
+                    _done.Add(f)
+                    f.DialogResult = Reply
+                ElseIf _handler IsNot Nothing AndAlso _handler(f) Then
+                    _done.Add(f)
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _timer.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Sub Exec(ByVal sql As String, ByVal ParamArray values() As Object)
+        Dim config As New Xml.XmlDocument
+        config.Load("/MILARIA/CZZ/czz_SystemCode.Config")
+        Using cn As New SqlConnection(config.DocumentElement(Site).InnerText), cmd As New SqlCommand(sql, cn)
+            For i As Integer = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ' The host's part: server address and the session of a sample user (ADMIN writes CEX_FRM_ITEM, HONG reads it).
+    Private Shared Function Open(Of T As {Form, New})(Optional ByVal user As String = "ADMIN", Optional ByVal name As String = Nothing) As T
+        Czz_Ctl_RemotingConfig.ServerIPAddress = "127.0.0.1"
+        AuthClient.SetUserInfo(user, If(user = "HONG", "D200", "D100"), "", Site)
+        Dim f As New T With {.ShowInTaskbar = False}
+        If name IsNot Nothing Then f.Name = name
+        Dim opened As Boolean = If(TypeOf f Is Czz_uif_Base, CType(CObj(f), Czz_uif_Base).fnCanBeOpened(True), CType(CObj(f), Czz_uif_Dialog).fnCanBeOpened(True))
+        If Not opened Then f.Dispose() : Return Nothing
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Private Shared Sub Raise(ByVal ctl As Control, ByVal method As String, ByVal e As EventArgs)
+        Dim m As MethodInfo = Nothing
+        Dim t As Type = ctl.GetType()
+        While m Is Nothing
+            m = t.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
+            t = t.BaseType
+        End While
+        m.Invoke(ctl, New Object() {e})
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub Key(ByVal f As Form, ByVal k As Keys)
+        Raise(f, "OnKeyDown", New KeyEventArgs(k))
+    End Sub
+
+    Private Shared Sub Click(ByVal f As Form, ByVal name As String)
+        Raise(f.Controls.Find(name, True)(0), "OnClick", EventArgs.Empty)
+    End Sub
+
+    ' Enabled of the toolbar buttons new, delete, save, query.
+    Private Shared Function Buttons(ByVal f As Czz_uif_Base) As Boolean()
+        Return {0, 1, 2, 4}.Select(Function(i) f.tbrNavigator.Buttons(i).Enabled).ToArray()
+    End Function
+
+    Private Shared Function Grid(ByVal f As Form) As DataGrid.Czz_Ctl_DataGrid
+        Return CType(f.Controls.Find("grdData", True)(0), DataGrid.Czz_Ctl_DataGrid)
+    End Function
+
+    Private Shared Function Codes(ByVal g As C1FlexGrid) As String()
+        Return Enumerable.Range(g.Rows.Fixed, g.Rows.Count - g.Rows.Fixed).Select(Function(r) CStr(g(r, 0)) & CStr(g(r, 1))).ToArray()
+    End Function
+
+    Private Shared Function RowOf(ByVal g As C1FlexGrid, ByVal code As String) As Integer
+        Return Enumerable.Range(g.Rows.Fixed, g.Rows.Count - g.Rows.Fixed).First(Function(r) CStr(g(r, 1)) = code)
+    End Function
+
+    ' Selects a cell and types into it as a user does (the first key opens the editor), then ends the edit.
+    Private Shared Sub TypeInto(ByVal g As C1FlexGrid, ByVal row As Integer, ByVal col As Integer, ByVal text As String)
+        g.Select(row, col)
+        Raise(g, "OnKeyPress", New KeyPressEventArgs(text(0)))
+        g.Editor.Text = text
+        g.FinishEditing()
+    End Sub
+
+    Private Shared Sub ResetItems()
+        Exec("DELETE FROM CEX_ITEM WHERE CD_ITEM LIKE @p0", "T%")
+        Exec("REPLACE INTO CEX_ITEM (CD_ITEM, NM_ITEM, TY_ITEM, DT_REG, AM_PRICE, CD_DEPT, NM_FILE) VALUES (@p0, @p1, '02', @p2, @p3, @p4, '')", "A002", "볼트", "20240210", 120, "D300")
+        Exec("REPLACE INTO CEX_ITEM (CD_ITEM, NM_ITEM, TY_ITEM, DT_REG, AM_PRICE, CD_DEPT, NM_FILE) VALUES (@p0, @p1, '02', @p2, @p3, @p4, '')", "A003", "포장재", "20240315", 800, "D200")
+    End Sub
+
+    ' Screens here over the example's table: its select object, no filter, a grid like the example's.
+    Private Shared Function ItemGrid() As DataGrid.Czz_Ctl_DataGrid
+        Dim g As New DataGrid.Czz_Ctl_DataGrid With {.Name = "grdData", .Dock = DockStyle.Fill}
+        g.Cols.Count = 8
+        g.Rows.Count = 1
+        Return g
+    End Function
+
+    Private Shared Function ItemParams() As ParametersInfo
+        Dim p As New ParametersInfo
+        p.Add("@CD_DEPT", ParameterDirection.Input, 0, 0, 10, SqlDbType.VarChar)
+        p.Add("@TY_ITEM", ParameterDirection.Input, 0, 0, 2, SqlDbType.VarChar)
+        p.Add("@DT_FROM", ParameterDirection.Input, 0, 0, 8, SqlDbType.VarChar)
+        p.Add("@AM_MIN", ParameterDirection.Input, 15, 2, 0, SqlDbType.Decimal)
+        Return p
+    End Function
+
+    Private Class ItemView
+        Inherits Czz_uif_DisplayGrid
+        Public Sub New()
+            Name = "CEX_FRM_ITEM"
+            _KeyGrid = ItemGrid()
+            pnlData.Controls.Add(_KeyGrid)
+            _Czz_Biz_Select = New FormsExample.CEX_Biz_Item_Select
+            Czz_Parameters.SelectParameters = ItemParams()
+        End Sub
+        Private Sub Params(ByVal sender As Object, ByVal e As SetParameterEventArgs) Handles Czz_Parameters.SetParameter
+            e.RowData.Parameters(3).Value = 0
+        End Sub
+    End Class
+
+    Private Class ItemViewEis
+        Inherits Czz_uif_DisplayGrid_EIS
+        Public Sub New()
+            Name = "CEX_FRM_ITEM"
+            _KeyGrid = ItemGrid()
+            pnlData.Controls.Add(_KeyGrid)
+            _Czz_Biz_Select = New FormsExample.CEX_Biz_Item_Select
+            Czz_Parameters.SelectParameters = ItemParams()
+        End Sub
+        Private Sub Params(ByVal sender As Object, ByVal e As SetParameterEventArgs) Handles Czz_Parameters.SetParameter
+            e.RowData.Parameters(3).Value = 0
+        End Sub
+    End Class
+
+    Private Class ItemEditEis
+        Inherits Czz_uif_UpdateGrid_EIS
+        Public Sub New()
+            Name = "CEX_FRM_ITEM"
+            _KeyGrid = ItemGrid()
+            pnlData.Controls.Add(_KeyGrid)
+            _Czz_Biz_Select = New FormsExample.CEX_Biz_Item_Select
+            Czz_Parameters.SelectParameters = ItemParams()
+        End Sub
+        Private Sub Params(ByVal sender As Object, ByVal e As SetParameterEventArgs) Handles Czz_Parameters.SetParameter
+            e.RowData.Parameters(3).Value = 0
+        End Sub
+    End Class
+
+    Private Class TestDialog
+        Inherits Czz_uif_Dialog
+        Public ReadOnly First As New TextBox With {.Name = "txtFirst", .TabIndex = 0}
+        Public ReadOnly Second As New TextBox With {.Name = "txtSecond", .TabIndex = 1, .Top = 30}
+        Public Sub New()
+            Name = "CEX_FRM_ITEM"
+            Controls.AddRange({First, Second})
+        End Sub
+    End Class
+#End Region
+
+    <Fact>
+    Public Sub UpdateGrid_QueryAddEditDeleteSave_SendsTheSections_AndRequeryShowsTheSavedRows()
+        ResetItems()
+        Dim xml As New List(Of String)
+        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New Answer(
+                Function(dlg)
+                    If TypeOf dlg IsNot ParameterXMLDialog Then Return False
+                    xml.Add(dlg.Controls.OfType(Of TextBox)().First().Text)
+                    dlg.Close()
+                    Return True
+                End Function)
+            Dim g As C1FlexGrid = Grid(f)
+            Assert.Equal({False, False, False, True}, Buttons(f))
+            Assert.Equal("자료건수 : 0 - 0 건 / INIT", f.stbMsg)
+
+            Key(f, Keys.F5)
+            Assert.Equal({"A001", "A002", "A003", "B001"}, Codes(g))
+            Assert.Equal("강판", g(1, 2))
+            Assert.Matches("^자료건수 : \d+ - 4 건 / QUERY$", f.stbMsg)
+            Assert.Equal({True, True, False, True}, Buttons(f))
+
+            Click(f, "pcbNew")
+            Assert.Equal(RowStatusEnum.INSERT, f.RowStatus)
+            Assert.Equal({True, True, True, True}, Buttons(f))
+            Dim values() As Object = {"T001", "시험 품목", "01", "20240501", 10, "D100", ""}
+            For c As Integer = 0 To 6 : g(1, c + 1) = values(c) : Next
+            Click(f, "pcbNew")
+            g(1, 1) = "T002"
+            Click(f, "pcbDelete")
+            Assert.Equal({"IT001", "A001", "A002", "A003", "B001"}, Codes(g))
+
+            TypeInto(g, RowOf(g, "A002"), 2, "볼트 M8")
+            Assert.Equal("UA002", Codes(g)(2))
+            Assert.Equal(RowStatusEnum.UPDATE, f.RowStatus)
+            Click(f, "pcbDelete")
+            Assert.Equal("DA002", Codes(g)(2))
+            Click(f, "pcbDelete")
+            Assert.Equal("UA002", Codes(g)(2))
+            g.Select(RowOf(g, "A003"), 1)
+            Click(f, "pcbDelete")
+            Click(f, "pcbDelete")
+            Assert.Equal("A003", Codes(g)(3))
+            Click(f, "pcbDelete")
+            Assert.Equal({"IT001", "A001", "UA002", "DA003", "B001"}, Codes(g))
+
+            CType(f.GetType().GetProperty("Czz_Parameters", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), Czz_Ctl_Parameters).ShowParameterbeforeSubmit = True
+            Click(f, "pcbSave")
+            Assert.Empty(answer.Messages)
+            Assert.Contains("<InsertParameters>", xml(0))
+            Assert.Contains("<DeleteParameters>", xml(0))
+            Assert.Contains("<UpdateParameters>", xml(0))
+            Assert.Contains("<Value>T001</Value>", xml(0))
+            Assert.Contains("<Value>볼트 M8</Value>", xml(0))
+            Assert.Contains("<SelectParameters>", xml(1))
+            Assert.Equal({"A001", "A002", "B001", "T001"}, Codes(g))
+            Assert.Equal({"볼트 M8", "시험 품목"}, {g(2, 2), g(4, 2)})
+            Assert.Equal(RowStatusEnum.QUERY, f.RowStatus)
+        End Using
+        ResetItems()
+    End Sub
+
+    <Fact>
+    Public Sub Authority_NoRowRefusesTheScreen_ReadOnlyDisablesNewDeleteSave()
+        Using answer As New Answer
+            Assert.Null(Open(Of FormsExample.CEX_FRM_ITEM)(name:="CEX_FRM_NONE"))
+            Assert.Equal({"해당 화면에 대한 사용 권한이 없습니다."}, answer.Messages)
+            Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)("HONG")
+                Key(f, Keys.F5)
+                Assert.Equal(4, Grid(f).Rows.Count - 1)
+                Assert.Equal({False, False, False, True}, Buttons(f))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Closing_WithAnEditedRow_Asks_CancelKeepsTheScreen_NoCloses()
+        ResetItems()
+        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New Answer With {.Reply = DialogResult.Cancel}
+            Key(f, Keys.F5)
+            TypeInto(Grid(f), 1, 2, "강판 2T")
+            f.Close()
+            Application.DoEvents()
+            Assert.Equal({"저장되지 않은 데이타가 있습니다." & vbCrLf & "저장후 종료하시겠습니까?"}, answer.Messages)
+            Assert.False(f.IsDisposed)
+            answer.Reply = DialogResult.No
+            f.Close()
+            Application.DoEvents()
+            Assert.Equal(2, answer.Messages.Count)
+            Assert.True(f.IsDisposed)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DisplayGrid_AndTheEisScreens_Query_DisplayGridHidesNewDeleteSave()
+        ResetItems()
+        Using answer As New Answer, v As ItemView = Open(Of ItemView)(), ve As ItemViewEis = Open(Of ItemViewEis)(), ue As ItemEditEis = Open(Of ItemEditEis)()
+            For Each f As Czz_uif_Base In New Czz_uif_Base() {v, ve, ue}
+                Key(f, Keys.F5)
+                Assert.Equal({"A001", "A002", "A003", "B001"}, Codes(Grid(f)))
+                Assert.Equal(RowStatusEnum.QUERY, f.RowStatus)
+            Next
+            Assert.Equal({False, False, False, True}, {"pcbNew", "pcbDelete", "pcbSave", "pcbQuery"}.Select(Function(n) v.Controls.Find(n, True)(0).Visible).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Dialog_EscRaisesClosingActionAndCloses()
+        Using d As TestDialog = Open(Of TestDialog)()
+            Dim closing As Integer = 0
+            AddHandler d.ClosingAction, Sub(s, e) closing += 1
+            Key(d, Keys.Escape)
+            Assert.True(d.IsDisposed)
+            Assert.True(closing >= 1)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub F11_CapturesTheScreenIntoTheChosenFile()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "formtests-capture.jpg")
+        IO.File.Delete(file)
+        Dim suggested As String = Nothing
+        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New Answer(
+                Function(dlg)
+                    Dim name As Control = dlg.Controls.OfType(Of ComboBox)().First(Function(c) c.Text <> "")
+                    suggested = name.Text
+                    name.Text = file
+                    dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
+                    Return True
+                End Function)
+            Key(f, Keys.F11)
+            Assert.Empty(answer.Messages)
+            Assert.Equal("품목관리(CEX_FRM_ITEM)", suggested)
+            Using img As Image = Image.FromFile(file)
+                Assert.Equal(f.Size, img.Size)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub F10_ListsTheReferencedAssemblies_F3_OpensTheQuickMenuOverTheMenuGrids()
+        Dim seen As New List(Of String)
+        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New Answer(
+                Function(dlg)
+                    If TypeOf dlg IsNot Czz_uif_VersionInfoDlg Then Return False
+                    Dim g As C1FlexGrid = dlg.Controls.Find("grdData", True)(0)
+                    seen.Add(dlg.Controls.Find("lblFormIDAS", True)(0).Text)
+                    seen.AddRange(Enumerable.Range(1, g.Rows.Count - 1).Select(Function(r) CStr(g(r, 1))))
+                    dlg.Close()
+                    Return True
+                End Function)
+            Key(f, Keys.F10)
+            Assert.Equal("FormsExample.CEX_FRM_ITEM", seen(0))
+            Assert.Contains("Milaria.Forms", seen)
+
+            ' The main menu's part: its menu and favourites grids on its panel.
+            Dim menuPanel As New Panel
+            AuthClient.PnlMainMenu = menuPanel
+            AuthClient.RefGrid = New C1FlexGrid
+            AuthClient.RefGridWork = New C1FlexGrid
+            menuPanel.Controls.AddRange({AuthClient.RefGrid, AuthClient.RefGridWork})
+            Key(f, Keys.F3)
+            Dim quick As Czz_QuickMenu = Application.OpenForms.OfType(Of Czz_QuickMenu)().Single()
+            Assert.Same(quick.pnlData, AuthClient.RefGrid.Parent)
+            Assert.Equal("YX", AuthClient.TY_FromQuick)
+            quick.Close()
+            Assert.Same(menuPanel, AuthClient.RefGrid.Parent)
+            Assert.Equal("N", AuthClient.TY_FromQuick)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Query_WithMLoding_ShowsTheLoadingForm()
+        Dim shown As Boolean = False
+        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New Answer
+            AddHandler f.AfterSelectData, Sub(s, e) shown = Application.OpenForms.OfType(Of Czz_uif_Loding)().Any()
+            f.MLoding = True
+            Click(f, "pcbQuery")
+            Dim until As Date = Now.AddSeconds(10)
+            While f.RowStatus <> RowStatusEnum.QUERY AndAlso Now < until
+                Application.DoEvents()
+            End While
+            Assert.Equal(4, Grid(f).Rows.Count - 1)
+            Assert.True(shown)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Help_ReadsNM_WEBHELP_AndOpensItOnTheServer()
+        Exec("REPLACE INTO CZZ_FORM_HELP (CD_MODULE, ID_FORM, NM_WEBHELP) VALUES (@p0, @p1, @p2)", "CEX", "CEX_FRM_ITEM", "cex_item.html")
+        ' The browser the screen starts: a stand-in on PATH that writes down its argument.
+        Dim bin As String = Path.Combine(Path.GetTempPath(), "formtests-bin")
+        Dim record As String = Path.Combine(bin, "url.txt")
+        Directory.CreateDirectory(bin)
+        File.Delete(record)
+        File.WriteAllText(Path.Combine(bin, "IExplore.exe"), "#!/bin/sh" & vbLf & "echo ""$1"" > " & record & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(bin, "IExplore.exe")).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New Answer
+            Click(f, "pcbHelp")
+            Dim until As Date = Now.AddSeconds(10)
+            While Not File.Exists(record) AndAlso Now < until
+                Threading.Thread.Sleep(100)
+            End While
+            Assert.Empty(answer.Messages)
+            Assert.Equal("http://127.0.0.1/DocHelp/cex_item.html", File.ReadAllText(record).Trim())
+        End Using
+    End Sub
+
+End Class
