@@ -5,84 +5,17 @@ Imports Milaria.Library
 <EventTrackingEnabled(True)> _
 <Transaction(TransactionOption.NotSupported)> _
 <JustInTimeActivation(True)> _
-Public Class Czz_Biz_CodeFind_Select : Inherits Czz_Biz_Select
-    Private Const ucME As String = "@Milaria.Business.Czz_Biz_CodeFind_Select]"
+Public Class Czz_Biz_CodeFind_Select : Inherits Czz_Biz_Common_Select
     ' 프로시저 파라미터 목록 조회 (COLUMN_NAME, TYPE_NAME, COLUMN_TYPE; 0번 행 = 반환값, COLUMN_TYPE 5)
     Private Const StoredProcedure_Columns As String = "sp_sproc_columns"
 #Region "RemotingFormat"
-
-    Protected Overrides Sub Activate()
-        MyBase.Activate()
-
-        Me.SystemCode = "CUBECON"
-    End Sub
-
-    ''' <summary>
-    ''' 코드 찾기 조회 (코드 찾기 stored procedure(spName)를 실행한다. flag에 DB 코드가 있으면 CD_DBINFO 대신 그 DB를 조회한다.)
-    ''' </summary>
-    Public Overrides Function SelectData(ByVal CD_DBINFO As String, ByRef dataSet As DataSet, ByVal tableName As String, ByVal parameter As String, ByVal spName As String, ByVal flag As String) As Integer
-        Dim CGlxDB As New Milaria.Library.DatabaseProcess
-
-        CGlxDB.SystemCode = IIf(Len(flag) > 0, flag, CD_DBINFO)
-
-        Dim lngOutputRow As Integer
-
-        Try
-
-            CGlxDB.ConnectionOpen()
-
-            Try
-
-                lngOutputRow = CGlxDB.SelectData(dataSet, tableName, spName, parameter)
-
-            Finally
-
-                CGlxDB.ConnectionClose()
-                CGlxDB.Dispose()
-
-            End Try
-
-        Catch oException As Exception
-
-            Throw New Exception("자료 조회간 오류가 발생했습니다![SelectData" & ucME, oException)
-
-        End Try
-
-        Return lngOutputRow
-    End Function
 
     ''' <summary>
     ''' 코드 찾기 프로시저의 파라미터 목록 조회 (parameter(0) = @procedure_name 파라미터 XML)
     ''' </summary>
     Public Overrides Function SelectData(ByVal CD_DBINFO As String, ByRef dataSet As DataSet, ByVal tableName As String, ByVal parameter() As String, ByVal flag As String) As Integer
-        Dim CGlxDB As New Milaria.Library.DatabaseProcess
-
-        CGlxDB.SystemCode = IIf(Len(flag) > 0, flag, CD_DBINFO)
-
-        Dim lngOutputRow As Integer
-
-        Try
-
-            CGlxDB.ConnectionOpen()
-
-            Try
-
-                lngOutputRow = CGlxDB.SelectData(dataSet, tableName, StoredProcedure_Columns, parameter(0))
-
-            Finally
-
-                CGlxDB.ConnectionClose()
-                CGlxDB.Dispose()
-
-            End Try
-
-        Catch oException As Exception
-
-            Throw New Exception("자료 조회간 오류가 발생했습니다![SelectData" & ucME, oException)
-
-        End Try
-
-        Return lngOutputRow
+        ' 코드 찾기 조회 자체(spName 실행)는 Czz_Biz_Common_Select 와 같다.
+        Return MyBase.SelectData(CD_DBINFO, dataSet, tableName, parameter(0), StoredProcedure_Columns, flag)
     End Function
 
 #End Region
