@@ -8,5 +8,6 @@ export MONO_IOMAP=all
 dotnet build Milaria.sln -nologo -v q -clp:ErrorsOnly
 if [ "${1:-}" = "test" ]; then
   if [ -x stubs/start ]; then bash stubs/start; fi
-  xvfb-run -a dotnet test Milaria.sln --no-build -nologo
+  # A window manager on the virtual display: Mono sends SendKeys keys to the window it names active.
+  xvfb-run -a bash -c 'openbox >/dev/null 2>&1 & sleep 1; dotnet test Milaria.sln --no-build -nologo'
 fi

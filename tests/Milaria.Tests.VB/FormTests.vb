@@ -312,6 +312,35 @@ Public Class FormTests
         End Using
     End Sub
 
+    ' Enter sends {TAB} through SendKeys, which the modal loop's key preprocessing turns into focus moving on
+    ' (DoEvents would hand the key to the text box unprocessed); a multiline text box keeps its Enter.
+    <Fact>
+    Public Sub Dialog_EnterMovesToTheNextControl_ButNotOutOfAMultilineTextBox()
+        Czz_Ctl_RemotingConfig.ServerIPAddress = "127.0.0.1"
+        AuthClient.SetUserInfo("ADMIN", "D100", "", Site)
+        Dim onKeyDown As MethodInfo = GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Dim focused As New List(Of String)
+        Using d As New TestDialog With {.ShowInTaskbar = False}, t As New Timer With {.Interval = 200}
+            Assert.True(d.fnCanBeOpened(True))
+            Dim tick As Integer = 0
+            AddHandler t.Tick, Sub()
+                                   tick += 1
+                                   If tick = 2 Then
+                                       d.First.Focus()
+                                   ElseIf tick = 4 Then
+                                       d.Second.Multiline = True
+                                   ElseIf tick = 6 Then
+                                       d.Close()
+                                   End If
+                                   If tick = 2 OrElse tick = 4 Then onKeyDown.Invoke(d, {New KeyEventArgs(Keys.Enter)})
+                                   If tick = 3 OrElse tick = 5 Then focused.Add(d.ActiveControl.Name)
+                               End Sub
+            t.Start()
+            d.ShowDialog()
+        End Using
+        Assert.Equal({"txtSecond", "txtSecond"}, focused)
+    End Sub
+
     <Fact>
     Public Sub F11_CapturesTheScreenIntoTheChosenFile()
         Dim file As String = Path.Combine(Path.GetTempPath(), "formtests-capture.jpg")
