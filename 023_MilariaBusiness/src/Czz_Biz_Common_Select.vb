@@ -19,9 +19,16 @@ Public Class Czz_Biz_Common_Select : Inherits Czz_Biz_Select
     ''' 호출자가 지정한 stored procedure(spName)를 실행하여 자료를 조회한다. flag에 DB 코드가 있으면 CD_DBINFO 대신 그 DB를 조회한다.
     ''' </summary>
     Public Overrides Function SelectData(ByVal CD_DBINFO As String, ByRef dataSet As DataSet, ByVal tableName As String, ByVal parameter As String, ByVal spName As String, ByVal flag As String) As Integer
+        Return SelectProcedure(IIf(Len(flag) > 0, flag, CD_DBINFO), dataSet, tableName, spName, parameter, ucME)
+    End Function
+
+    ''' <summary>
+    ''' systemCode의 DB에서 stored procedure(spName)를 실행하여 dataSet의 tableName 테이블에 채운다. 오류는 호출한 컴포넌트의 표시(ucME)와 함께 던진다.
+    ''' </summary>
+    Friend Shared Function SelectProcedure(ByVal systemCode As String, ByRef dataSet As DataSet, ByVal tableName As String, ByVal spName As String, ByVal parameter As String, ByVal ucME As String) As Integer
         Dim CGlxDB As New Milaria.Library.DatabaseProcess
 
-        CGlxDB.SystemCode = IIf(Len(flag) > 0, flag, CD_DBINFO)
+        CGlxDB.SystemCode = systemCode
 
         Dim lngOutputRow As Integer
 

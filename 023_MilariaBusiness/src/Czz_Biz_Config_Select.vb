@@ -19,34 +19,7 @@ Public Class Czz_Biz_Config_Select : Inherits Czz_Biz_Select
     ''' 시스템 설정 조회 (stored procedure SCZZ_CONFIG_SELECT를 호출하여 CD_SYSTEM+CD_CODE 키와 값을 조회한다.)
     ''' </summary>
     Public Overrides Function SelectData(ByVal CD_DBINFO As String, ByRef dataSet As DataSet, ByVal tableName As String, ByVal parameter As String) As Integer
-        Dim CGlxDB As New Milaria.Library.DatabaseProcess
-
-        CGlxDB.SystemCode = CD_DBINFO
-
-        Dim lngOutputRow As Integer
-
-        Try
-
-            CGlxDB.ConnectionOpen()
-
-            Try
-
-                lngOutputRow = CGlxDB.SelectData(dataSet, tableName, "SCZZ_CONFIG_SELECT", parameter)
-
-            Finally
-
-                CGlxDB.ConnectionClose()
-                CGlxDB.Dispose()
-
-            End Try
-
-        Catch oException As Exception
-
-            Throw New Exception("자료 조회간 오류가 발생했습니다![SelectData" & ucME, oException)
-
-        End Try
-
-        Return lngOutputRow
+        Return Czz_Biz_Common_Select.SelectProcedure(CD_DBINFO, dataSet, tableName, "SCZZ_CONFIG_SELECT", parameter, ucME)
     End Function
 
 #End Region

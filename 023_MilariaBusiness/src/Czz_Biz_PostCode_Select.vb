@@ -19,38 +19,10 @@ Public Class Czz_Biz_PostCode_Select : Inherits Czz_Biz_Select
     ''' 우편번호 조회 (flag "Zip" = 우편번호로 SCZZ_POST_SELECT_ZIP, 그 밖에는 동이름으로 SCZZ_POST_SELECT를 호출한다. parameter(0) = 파라미터 XML)
     ''' </summary>
     Public Overrides Function SelectData(ByVal CD_DBINFO As String, ByRef dataSet As DataSet, ByVal tableName As String, ByVal parameter() As String, ByVal flag As String) As Integer
-        Dim CGlxDB As New Milaria.Library.DatabaseProcess
-
-        CGlxDB.SystemCode = CD_DBINFO
-
-        Dim lngOutputRow As Integer
-
-        Try
-
-            CGlxDB.ConnectionOpen()
-
-            Try
-
-                If UCase(flag) = "ZIP" Then
-                    lngOutputRow = CGlxDB.SelectData(dataSet, tableName, "SCZZ_POST_SELECT_ZIP", parameter(0))
-                Else
-                    lngOutputRow = CGlxDB.SelectData(dataSet, tableName, "SCZZ_POST_SELECT", parameter(0))
-                End If
-
-            Finally
-
-                CGlxDB.ConnectionClose()
-                CGlxDB.Dispose()
-
-            End Try
-
-        Catch oException As Exception
-
-            Throw New Exception("자료 조회간 오류가 발생했습니다![SelectData" & ucME, oException)
-
-        End Try
-
-        Return lngOutputRow
+        If UCase(flag) = "ZIP" Then
+            Return Czz_Biz_Common_Select.SelectProcedure(CD_DBINFO, dataSet, tableName, "SCZZ_POST_SELECT_ZIP", parameter(0), ucME)
+        End If
+        Return Czz_Biz_Common_Select.SelectProcedure(CD_DBINFO, dataSet, tableName, "SCZZ_POST_SELECT", parameter(0), ucME)
     End Function
 
 #End Region
