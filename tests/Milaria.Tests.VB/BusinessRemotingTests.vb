@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports System.Runtime.Remoting
 Imports Milaria.Business
 Imports Milaria.Library
@@ -19,19 +18,6 @@ Public Class BusinessRemotingTests
         If entry IsNot Nothing AndAlso entry.ObjectUrl = url Then Return New T
         Return CType(Activator.GetObject(GetType(T), url), T)
     End Function
-
-    ' SQL on the site's database, values as parameters @p0, @p1, ...
-    Private Shared Sub Exec(ByVal sql As String, ByVal ParamArray values() As Object)
-        Dim config As New Xml.XmlDocument
-        config.Load("/MILARIA/CZZ/czz_SystemCode.Config")
-        Using cn As New SqlConnection(config.DocumentElement(Site).InnerText), cmd As New SqlCommand(sql, cn)
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            cn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
 
     ' Parameter XML of one section: name/value pairs, VarChar (Int for Integer values).
     Private Shared Function Xml(ByVal kind As clsParamBuilder.BuilderParamType, ByVal ParamArray pairs() As Object) As String

@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Reflection
 Imports System.Reflection.Emit
@@ -18,18 +17,6 @@ Imports Xunit
 Public Class CommonCoreTests
     Private Const Site As String = "TELTAVAN"
     Private Shared _client As AppDomain
-
-    Private Shared Sub Exec(ByVal sql As String, ByVal ParamArray values() As Object)
-        Dim config As New Xml.XmlDocument
-        config.Load("/MILARIA/CZZ/czz_SystemCode.Config")
-        Using cn As New SqlConnection(config.DocumentElement(Site).InnerText), cmd As New SqlCommand(sql, cn)
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            cn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
 
     ' Users CCUSER (write right on CCFORM01) and CCREAD (read right) in department CCD1; CCFORM02 has no right.
     Private Shared Sub SeedUsers()
@@ -243,7 +230,7 @@ Public Class CommonCoreTests
                                     Dim panel As Control = dlg.Controls.Find("pnlBottom", True)(0).Controls(0)
                                     found = New String() {panel.Name, dlg.Controls.Find("tbMessage", True)(0).Text, dlg.Controls.Find("tbDetail", True)(0).Text}
                                     Dim btn As Control = panel.Controls.Cast(Of Control)().FirstOrDefault(Function(c) c.Name.StartsWith(button, StringComparison.OrdinalIgnoreCase))
-                                    If btn IsNot Nothing Then GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(btn, New Object() {EventArgs.Empty})
+                                    If btn IsNot Nothing Then ControlTests.Raise(btn, "OnClick", EventArgs.Empty)
                                 ElseIf ticks > 25 Then
                                     dlg.DialogResult = DialogResult.Abort
                                 End If
@@ -323,7 +310,7 @@ Public Class CommonCoreTests
                                     Next
                                 End Sub
             tm.Start()
-            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.Controls.Find("btnSend", True)(0), New Object() {EventArgs.Empty})
+            ControlTests.Raise(frm.Controls.Find("btnSend", True)(0), "OnClick", EventArgs.Empty)
         End Using
     End Sub
 

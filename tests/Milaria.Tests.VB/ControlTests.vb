@@ -16,10 +16,11 @@ Public Class ControlTests
 
 #Region "helpers"
     ' Answers every modal form the code opens: records the message text of a message box and closes it, or hands
-    ' another form to the test's handler.
+    ' another form to the test's handler. A message box is answered with Reply.
     Friend Class ModalAnswer
         Implements IDisposable
         Public ReadOnly Messages As New List(Of String)
+        Public Reply As DialogResult = DialogResult.OK
         Private ReadOnly _timer As New Timer With {.Interval = 100}
         Private ReadOnly _handler As Func(Of Form, Boolean)
         Private ReadOnly _done As New HashSet(Of Form)
@@ -36,7 +37,7 @@ Public Class ControlTests
                 If f.GetType().Name = "frmNewMsg" Then
                     Messages.Add(f.Controls.Find("tbMessage", True)(0).Text)
                     _done.Add(f)
-                    f.DialogResult = DialogResult.OK
+                    f.DialogResult = Reply
                 ElseIf _handler IsNot Nothing AndAlso _handler(f) Then
                     _done.Add(f)
                 End If

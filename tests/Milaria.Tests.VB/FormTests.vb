@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Linq
 Imports System.Reflection
@@ -17,52 +16,6 @@ Public Class FormTests
     Private Const Site As String = "TELTAVAN"
 
 #Region "helpers"
-    ' Answers every modal window: a message box's text is recorded and the box answered with Reply; another window
-    ' goes to the handler (True = done).
-    Private Class Answer
-        Implements IDisposable
-        Public ReadOnly Messages As New List(Of String)
-        Public Reply As DialogResult = DialogResult.OK
-        Private ReadOnly _timer As New Timer With {.Interval = 100}
-        Private ReadOnly _handler As Func(Of Form, Boolean)
-        Private ReadOnly _done As New HashSet(Of Form)
-
-        Public Sub New(Optional ByVal handler As Func(Of Form, Boolean) = Nothing)
-            _handler = handler
-            AddHandler _timer.Tick, AddressOf Tick
-            _timer.Start()
-        End Sub
-
-        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
-            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                If Not f.Modal OrElse _done.Contains(f) Then Continue For
-                If TypeOf f Is frmNewMsg Then
-                    Messages.Add(f.Controls.Find("tbMessage", True)(0).Text)
-                    _done.Add(f)
-                    f.DialogResult = Reply
-                ElseIf _handler IsNot Nothing AndAlso _handler(f) Then
-                    _done.Add(f)
-                End If
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            _timer.Dispose()
-        End Sub
-    End Class
-
-    Private Shared Sub Exec(ByVal sql As String, ByVal ParamArray values() As Object)
-        Dim config As New Xml.XmlDocument
-        config.Load("/MILARIA/CZZ/czz_SystemCode.Config")
-        Using cn As New SqlConnection(config.DocumentElement(Site).InnerText), cmd As New SqlCommand(sql, cn)
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            cn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     ' The host's part: server address and the session of a sample user (ADMIN writes CEX_FRM_ITEM, HONG reads it).
     Private Shared Function Open(Of T As {Form, New})(Optional ByVal user As String = "ADMIN", Optional ByVal name As String = Nothing) As T
         Czz_Ctl_RemotingConfig.ServerIPAddress = "127.0.0.1"
@@ -77,13 +30,7 @@ Public Class FormTests
     End Function
 
     Private Shared Sub Raise(ByVal ctl As Control, ByVal method As String, ByVal e As EventArgs)
-        Dim m As MethodInfo = Nothing
-        Dim t As Type = ctl.GetType()
-        While m Is Nothing
-            m = t.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
-            t = t.BaseType
-        End While
-        m.Invoke(ctl, New Object() {e})
+        ControlTests.Raise(ctl, method, e)
         Application.DoEvents()
     End Sub
 
@@ -200,7 +147,7 @@ Public Class FormTests
     Public Sub UpdateGrid_QueryAddEditDeleteSave_SendsTheSections_AndRequeryShowsTheSavedRows()
         ResetItems()
         Dim xml As New List(Of String)
-        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New Answer(
+        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New ControlTests.ModalAnswer(
                 Function(dlg)
                     If TypeOf dlg IsNot ParameterXMLDialog Then Return False
                     xml.Add(dlg.Controls.OfType(Of TextBox)().First().Text)
@@ -259,7 +206,7 @@ Public Class FormTests
 
     <Fact>
     Public Sub Authority_NoRowRefusesTheScreen_ReadOnlyDisablesNewDeleteSave()
-        Using answer As New Answer
+        Using answer As New ControlTests.ModalAnswer
             Assert.Null(Open(Of FormsExample.CEX_FRM_ITEM)(name:="CEX_FRM_NONE"))
             Assert.Equal({"해당 화면에 대한 사용 권한이 없습니다."}, answer.Messages)
             Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)("HONG")
@@ -273,7 +220,7 @@ Public Class FormTests
     <Fact>
     Public Sub Closing_WithAnEditedRow_Asks_CancelKeepsTheScreen_NoCloses()
         ResetItems()
-        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New Answer With {.Reply = DialogResult.Cancel}
+        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New ControlTests.ModalAnswer With {.Reply = DialogResult.Cancel}
             Key(f, Keys.F5)
             TypeInto(Grid(f), 1, 2, "강판 2T")
             f.Close()
@@ -291,7 +238,7 @@ Public Class FormTests
     <Fact>
     Public Sub DisplayGrid_AndTheEisScreens_Query_DisplayGridHidesNewDeleteSave()
         ResetItems()
-        Using answer As New Answer, v As ItemView = Open(Of ItemView)(), ve As ItemViewEis = Open(Of ItemViewEis)(), ue As ItemEditEis = Open(Of ItemEditEis)()
+        Using answer As New ControlTests.ModalAnswer, v As ItemView = Open(Of ItemView)(), ve As ItemViewEis = Open(Of ItemViewEis)(), ue As ItemEditEis = Open(Of ItemEditEis)()
             For Each f As Czz_uif_Base In New Czz_uif_Base() {v, ve, ue}
                 Key(f, Keys.F5)
                 Assert.Equal({"A001", "A002", "A003", "B001"}, Codes(Grid(f)))
@@ -318,7 +265,6 @@ Public Class FormTests
     Public Sub Dialog_EnterMovesToTheNextControl_ButNotOutOfAMultilineTextBox()
         Czz_Ctl_RemotingConfig.ServerIPAddress = "127.0.0.1"
         AuthClient.SetUserInfo("ADMIN", "D100", "", Site)
-        Dim onKeyDown As MethodInfo = GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic)
         Dim focused As New List(Of String)
         Using d As New TestDialog With {.ShowInTaskbar = False}, t As New Timer With {.Interval = 200}
             Assert.True(d.fnCanBeOpened(True))
@@ -332,7 +278,7 @@ Public Class FormTests
                                    ElseIf tick = 6 Then
                                        d.Close()
                                    End If
-                                   If tick = 2 OrElse tick = 4 Then onKeyDown.Invoke(d, {New KeyEventArgs(Keys.Enter)})
+                                   If tick = 2 OrElse tick = 4 Then ControlTests.Raise(d, "OnKeyDown", New KeyEventArgs(Keys.Enter))
                                    If tick = 3 OrElse tick = 5 Then focused.Add(d.ActiveControl.Name)
                                End Sub
             t.Start()
@@ -346,7 +292,7 @@ Public Class FormTests
         Dim file As String = Path.Combine(Path.GetTempPath(), "formtests-capture.jpg")
         IO.File.Delete(file)
         Dim suggested As String = Nothing
-        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New Answer(
+        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New ControlTests.ModalAnswer(
                 Function(dlg)
                     Dim name As Control = dlg.Controls.OfType(Of ComboBox)().First(Function(c) c.Text <> "")
                     suggested = name.Text
@@ -366,7 +312,7 @@ Public Class FormTests
     <Fact>
     Public Sub F10_ListsTheReferencedAssemblies_F3_OpensTheQuickMenuOverTheMenuGrids()
         Dim seen As New List(Of String)
-        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New Answer(
+        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New ControlTests.ModalAnswer(
                 Function(dlg)
                     If TypeOf dlg IsNot Czz_uif_VersionInfoDlg Then Return False
                     Dim g As C1FlexGrid = dlg.Controls.Find("grdData", True)(0)
@@ -398,7 +344,7 @@ Public Class FormTests
     <Fact>
     Public Sub Query_WithMLoding_ShowsTheLoadingForm()
         Dim shown As Boolean = False
-        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New Answer
+        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New ControlTests.ModalAnswer
             AddHandler f.AfterSelectData, Sub(s, e) shown = Application.OpenForms.OfType(Of Czz_uif_Loding)().Any()
             f.MLoding = True
             Click(f, "pcbQuery")
@@ -422,7 +368,7 @@ Public Class FormTests
         File.WriteAllText(Path.Combine(bin, "IExplore.exe"), "#!/bin/sh" & vbLf & "echo ""$1"" > " & record & vbLf)
         Process.Start("chmod", "+x " & Path.Combine(bin, "IExplore.exe")).WaitForExit()
         Environment.SetEnvironmentVariable("PATH", bin & ":" & Environment.GetEnvironmentVariable("PATH"))
-        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New Answer
+        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New ControlTests.ModalAnswer
             Click(f, "pcbHelp")
             Dim until As Date = Now.AddSeconds(10)
             While Not File.Exists(record) AndAlso Now < until

@@ -1,7 +1,6 @@
 Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Linq
-Imports System.Reflection
 Imports LoginWin
 Imports Xunit
 
@@ -52,7 +51,7 @@ Public Class LoginTests
     End Function
 
     Private Shared Sub Click(ByVal ctl As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, New Object() {EventArgs.Empty})
+        ControlTests.Raise(ctl, "OnClick", EventArgs.Empty)
     End Sub
 
     Private Shared Sub Pump(ByVal ms As Integer)

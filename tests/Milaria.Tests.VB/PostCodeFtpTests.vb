@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Linq
 Imports C1.Win.C1FlexGrid
@@ -53,18 +52,6 @@ Public Class PostCodeFtpTests
 
     Private Shared Sub Click(ByVal f As Form, ByVal name As String)
         CType(Find(f, name), Button).PerformClick()
-    End Sub
-
-    Private Shared Sub Exec(ByVal sql As String, ByVal ParamArray values() As Object)
-        Dim config As New Xml.XmlDocument
-        config.Load("/MILARIA/CZZ/czz_SystemCode.Config")
-        Using cn As New SqlConnection(config.DocumentElement(Site).InnerText), cmd As New SqlCommand(sql, cn)
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            cn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
     End Sub
 
     ' The FTP columns of AuthClient.UserInfo as SetUserInfo leaves them (a full row of UserInfoEnum's length).
