@@ -32,7 +32,8 @@ Public Class BusinessRemotingTests
         Return Xml(clsParamBuilder.BuilderParamType.SelectParameters, pairs)
     End Function
 
-    ' User BZUSER (password pw1234) in departments BZD1, BZD2 of corporation BZC, group BZG with read right on BZFORM01.
+    ' User BZUSER (password pw1234) in departments BZD1, BZD2 of corporation BZC, group BZG with read right on BZFORM01;
+    ' module Q91 of system Q9.
     Private Shared Sub SeedUser()
         Exec("REPLACE INTO CZZ_CORP (CD_CORP, DS_CORP) VALUES ('BZC', '비즈 법인')")
         Exec("REPLACE INTO CZZ_DEPT (CD_DEPT, DS_DEPT, CD_CORP, CD_LOGIN_DEPT) VALUES ('BZD1', '비즈 일팀', 'BZC', ''), ('BZD2', '비즈 이팀', 'BZC', '')")
@@ -42,6 +43,7 @@ Public Class BusinessRemotingTests
         Exec("REPLACE INTO CZZ_USERGROUP (ID_USER, ID_GROUP) VALUES (@p0, 'BZG')", UserId)
         Exec("REPLACE INTO CZZ_AUTHORITY (ID_GROUP, ID_FORM, GR_SEARCH, TY_AUTH) VALUES ('BZG', 'BZFORM01', '', 'R')")
         Exec("DELETE FROM CZZ_USERTYPE WHERE ID_USER = @p0", UserId)
+        Exec("REPLACE INTO CZZ_MODULE (CD_MODULE, NM_MODULE, CD_SYSTEM, NO_ORDER) VALUES ('Q91', '비즈 모듈', 'Q9', 1)")
     End Sub
 
     <Fact>
@@ -49,7 +51,6 @@ Public Class BusinessRemotingTests
         SeedUser()
         Exec("REPLACE INTO CZZ_COMCONFIG (CD_MODULE, NO_PORT, DS_HOST) VALUES ('BZ1', 50001, '127.0.0.1')")
         Exec("REPLACE INTO CZZ_COMLIST (CD_MODULE, DS_OBJECTURI, DS_TYPE) VALUES ('BZ1', 'Czz_Biz_Common_Select.rem', 'Milaria.Business.Czz_Biz_Common_Select, Milaria.Business.CommonCom')")
-        Exec("REPLACE INTO CZZ_MODULE (CD_MODULE, NM_MODULE, CD_SYSTEM, NO_ORDER) VALUES ('Q91', '비즈 모듈', 'Q9', 1)")
         Exec("REPLACE INTO CZZ_DEPLOYEMGT (CD_SYSTEM, NM_ASSEMBLY, NO_BUILD, DT_DEPLOY) VALUES ('DH', 'BZ.Deployed.dll', 7, '2030-01-02')")
         Dim li As Czz_Biz_LoginInfo = Remote(Of Czz_Biz_LoginInfo)("IISBaseHost")
         Assert.True(RemotingServices.IsTransparentProxy(li))
