@@ -1,6 +1,6 @@
 // COM+ stand-in (stubs/EnterpriseServices): the members of System.EnterpriseServices that the business objects use.
 // COM+ itself is not to be had under Mono; this keeps the object life cycle (Activate on creation, Deactivate on
-// Dispose) and the transaction vote, so that a business object runs locally or as a remoted SingleCall object.
+// Dispose), so that a business object runs locally or as a remoted SingleCall object.
 using System;
 
 namespace System.EnterpriseServices
@@ -64,19 +64,12 @@ namespace System.EnterpriseServices
         }
     }
 
-    /// <summary>The transaction vote of the current call. With no distributed transaction here, it is only recorded.</summary>
+    /// <summary>The transaction vote of the current call. With no distributed transaction here, there is nothing to vote on.</summary>
     public sealed class ContextUtil
     {
-        [ThreadStatic] private static bool _myTransactionVoteCommit;
-        [ThreadStatic] private static bool _deactivateOnReturn;
-
         private ContextUtil() { }
 
-        public static bool IsInTransaction { get { return false; } }
-        public static bool MyTransactionVoteCommit { get { return _myTransactionVoteCommit; } }
-        public static bool DeactivateOnReturn { get { return _deactivateOnReturn; } }
-
-        public static void SetComplete() { _myTransactionVoteCommit = true; _deactivateOnReturn = true; }
-        public static void SetAbort() { _myTransactionVoteCommit = false; _deactivateOnReturn = true; }
+        public static void SetComplete() { }
+        public static void SetAbort() { }
     }
 }
