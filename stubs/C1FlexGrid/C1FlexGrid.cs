@@ -391,7 +391,6 @@ namespace C1.Win.C1FlexGrid
             BeforeSort?.Invoke(this, before);
             if (before.Cancel) return;
             FinishEditing(false);
-            var previous = new List<GridRow>(rows.list);
             int f = rows.Fixed;
             Comparer<object> cmp = Comparer<object>.Create(CompareValues);
             var data = rows.list.Skip(f);
@@ -400,10 +399,8 @@ namespace C1.Win.C1FlexGrid
             rows.list.AddRange(sorted);
             cols[col].Sort = order;
             SyncRows();
-            var after = new SortColEventArgs(col, order);
-            OnAfterSort(after);
-            // A handler that cancels AfterSort keeps the rows in their previous order.
-            if (after.Cancel) { rows.list.Clear(); rows.list.AddRange(previous); SyncRows(); }
+            // Only BeforeSort's Cancel stops a sort: the rows stay as AfterSort's handlers leave them.
+            OnAfterSort(new SortColEventArgs(col, order));
         }
 
         static int CompareValues(object a, object b)

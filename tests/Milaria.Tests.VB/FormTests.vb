@@ -204,6 +204,24 @@ Public Class FormTests
         ResetItems()
     End Sub
 
+    ' A header click (multi-column mode) goes to the screen's SortSettingGrid; the rows stay in the order it wrote.
+    <Fact>
+    Public Sub HeaderClick_LeavesTheRowsInTheOrderTheScreenWrote()
+        ResetItems()
+        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)()
+            Dim g As C1FlexGrid = Grid(f)
+            Key(f, Keys.F5)
+            Dim clickPrice = Sub()
+                                 Dim cell As Rectangle = g.GetCellDisplayRectangle(5, 0, False)
+                                 Raise(g, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0))
+                             End Sub
+            clickPrice()
+            Assert.Equal({"A002", "A003", "A001", "B001"}, Codes(g))
+            clickPrice()
+            Assert.Equal({"B001", "A001", "A003", "A002"}, Codes(g))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Authority_NoRowRefusesTheScreen_ReadOnlyDisablesNewDeleteSave()
         Using answer As New ControlTests.ModalAnswer
