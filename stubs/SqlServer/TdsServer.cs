@@ -621,9 +621,21 @@ namespace Milaria.Stubs.SqlServer
             B(0xE3); U16(1 + 1 + c.Length + 1); B(7); B(c.Length); Bytes(c); B(0);
         }
 
+        /// <summary>SQL Server's number for the MariaDB errors the client branches on: duplicate key 2627, foreign-key
+        /// refusal 547. Others (a procedure's SIGNAL with its own number of 50000 or more among them) keep their number.</summary>
+        static int SqlServerNumber(int mariaDb)
+        {
+            switch (mariaDb)
+            {
+                case 1062: case 1586: return 2627;
+                case 1216: case 1217: case 1451: case 1452: return 547;
+                default: return mariaDb;
+            }
+        }
+
         public void Error(Exception e)
         {
-            int number = e is MySqlException me ? me.Number : e is TdsException te ? te.Number : 50000;
+            int number = e is MySqlException me ? SqlServerNumber(me.Number) : e is TdsException te ? te.Number : 50000;
             string msg = e.Message;
             var t = new Tds();
             t.I32(number); t.B(1); t.B(16); t.UsVarChar(msg); t.BVarChar("MILARIA"); t.BVarChar(""); t.I32(1);

@@ -204,6 +204,20 @@ Public Class FormTests
         ResetItems()
     End Sub
 
+    ' A duplicate code is refused by the database (SQL Server's number 2627 through the stand-in): 022's duplicate-data message.
+    <Fact>
+    Public Sub Save_OfADuplicateCode_ShowsTheDuplicateDataMessage()
+        ResetItems()
+        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New ControlTests.ModalAnswer
+            Key(f, Keys.F5)
+            Click(f, "pcbNew")
+            Dim values() As Object = {"A001", "중복 품목", "01", "20240501", 10, "D100", ""}
+            For c As Integer = 0 To 6 : Grid(f)(1, c + 1) = values(c) : Next
+            Click(f, "pcbSave")
+            Assert.Equal({"중복된 데이터를 입력 할 수 없습니다. 중복된 자료를 확인해 주십시요."}, answer.Messages)
+        End Using
+    End Sub
+
     ' A header click (multi-column mode) goes to the screen's SortSettingGrid; the rows stay in the order it wrote.
     <Fact>
     Public Sub HeaderClick_LeavesTheRowsInTheOrderTheScreenWrote()
