@@ -65,6 +65,12 @@ Public Class BusinessRemotingTests
 
         Assert.Equal("Q91", li.GetModuleList("Q9", Site).Tables(0).Rows(0)("CD_MODULE"))
 
+        ' The newest start patch: the highest numbered folder of the server's D:\Erp.Net\StartPatch (beside the IIS stand-in).
+        For Each n As String In {"3", "7", "12"}
+            IO.Directory.CreateDirectory(CommonCoreTests.RepoPath("stubs/RemoteHost/D:/Erp.Net/StartPatch/" & n))
+        Next
+        Assert.Equal("12", li.GetServerRecentlyVersion())
+
         Dim dates() As String = Enumerable.Repeat("2030-01-01", 8).ToArray()
         Assert.Contains("BZ.Deployed.dll", li.GetDeployedAssemList(dates, Site).Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("NM_ASSEMBLY"))))
         dates(0) = "2030-01-03"

@@ -30,7 +30,7 @@ Public Class CommonCoreTests
         Exec("REPLACE INTO CZZ_AUTHORITY (ID_GROUP, ID_FORM, GR_SEARCH, TY_AUTH) VALUES ('CCGW', 'CCFORM01', '', 'W'), ('CCGR', 'CCFORM01', '', 'R')")
     End Sub
 
-    Private Shared Function RepoPath(ByVal rel As String) As String
+    Friend Shared Function RepoPath(ByVal rel As String) As String
         Dim d As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
         While Not Directory.Exists(Path.Combine(d.FullName, "stubs"))
             d = d.Parent
