@@ -123,6 +123,7 @@ Partial Class CalendarNewForm
         Me.Controls.Add(Me.Panel2)
         Me.Controls.Add(Me.btnDay)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.KeyPreview = True
         Me.Name = "CalendarNewForm"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "calendar"

@@ -34,7 +34,7 @@ Public Class CalendarNewForm
         MinDate = m_MinDate
     End Sub
 
-    Private Sub calendar_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub calendar_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         ' CreateCal must run first so that TLList is in the panel before setRowColumns builds the
         ' cells.
@@ -42,7 +42,7 @@ Public Class CalendarNewForm
         SetCalMonthLoad()
     End Sub
 
-    Private TLList As TableLayoutPanel
+    Private TLList As New TableLayoutPanel
 
     ' #######################################################################################################
     '// 전년
@@ -182,6 +182,11 @@ Public Class CalendarNewForm
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
+    End Sub
+
+    '// ESC 키로 취소
+    Private Sub CalendarNewForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.Escape Then btnCancel_Click(sender, e)
     End Sub
 
     ' #######################################################################################################

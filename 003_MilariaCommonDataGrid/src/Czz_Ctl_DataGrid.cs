@@ -109,6 +109,9 @@ namespace Milaria.Common.DataGrid
         /// </summary>
         private bool isCall = false;
 
+        /// <summary>The forms Personalize has been called for (the first call takes OriginalInfo).</summary>
+        private readonly HashSet<Form> personalizedForms = new HashSet<Form>();
+
         private ToolStripItemCollection _tsiDefaults;
         private string[] _addMenu = null;
         private string[] _addMenuTag = null;
@@ -235,9 +238,10 @@ namespace Milaria.Common.DataGrid
         /// </summary>
         public void Personalize(string userID, Form parent)
         {
-            // The closing handler is attached on every call, so calling Personalize again on the
-            // same form adds another handler and the save runs once per call.
-            if (IsPersonalization)
+            // The closing handler is attached and the original layout taken on the first call for a
+            // form only; a later call (each right-click) keeps both.
+            bool firstCall = personalizedForms.Add(parent);
+            if (IsPersonalization && firstCall)
             {
                 //Form이 종료될때 개인화를 설정.
                 parent.FormClosing += (s, e) =>
@@ -267,7 +271,7 @@ namespace Milaria.Common.DataGrid
             this.AssemblyName = this.GetAssemblyName(parent);
 
             //기본설정 정보
-            this.OriginalInfo = this.GetCurrentDataGridInfo();
+            if (firstCall) this.OriginalInfo = this.GetCurrentDataGridInfo();
             //개인설정 정보
             if (IsPersonalization)
             {

@@ -108,7 +108,7 @@ Public Class Czz_Ctl_PreViewFTP
                     Exit Sub
                 End If
                 '------------------------------------------
-                _txtNM_FileName.Text = Mid(_strClientFilePath, InStrRev(_strClientFilePath, "\") + 1)
+                _txtNM_FileName.Text = IO.Path.GetFileName(_strClientFilePath)
                 _strServerFilePathNew = _strModuleFilePath + _txtNM_FileName.Text
                 _boolYnChangeFile = True
 
@@ -132,8 +132,8 @@ Public Class Czz_Ctl_PreViewFTP
             Dim strName As String = ""
             Dim strFileName As String = ""
 
-            strName = Mid(_strClientFilePath, InStrRev(_strClientFilePath, "\") + 1)
-            strPath = Strings.Left(_strClientFilePath, InStrRev(_strClientFilePath, "\"))
+            strName = IO.Path.GetFileName(_strClientFilePath)
+            strPath = IO.Path.GetDirectoryName(_strClientFilePath)
             strFileName = strPath & "\" & strName
 
             ' Only warns. It does not stop the caller.
@@ -197,8 +197,8 @@ Public Class Czz_Ctl_PreViewFTP
                 ' An empty client path after a delete means the old file is removed and nothing is
                 ' uploaded.
                 If _strClientFilePath <> "" Then '파일변경 했을경우 신규파일 수 있을경우
-                    strClientName = Mid(_strClientFilePath, InStrRev(_strClientFilePath, "\") + 1)
-                    strClientPath = Strings.Left(_strClientFilePath, InStrRev(_strClientFilePath, "\"))
+                    strClientName = IO.Path.GetFileName(_strClientFilePath)
+                    strClientPath = IO.Path.GetDirectoryName(_strClientFilePath)
                     strClientFile = strClientPath & "\" & strClientName
                     If _strAsNewFileName <> "" Then
                         _TempFileSave("S", strClientFile, _strAsNewFileName)

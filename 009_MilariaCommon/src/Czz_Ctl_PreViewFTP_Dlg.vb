@@ -414,10 +414,9 @@ Partial Friend Class Czz_Ctl_PreViewFTP_Dlg
                     End If
                 End With
 
-                ' This uses the same last-"\" split as strServerFilePath. MaxLength 16 on the
-                ' box limits only typing, not this assignment, so longer names are kept in
-                ' full.
-                _txtNM_FileName.Text = Mid(_strClientFilePath, InStrRev(_strClientFilePath, "\") + 1) '파일명
+                ' The file name of the local path. MaxLength 16 on the box limits only typing,
+                ' not this assignment, so longer names are kept in full.
+                _txtNM_FileName.Text = IO.Path.GetFileName(_strClientFilePath) '파일명
                 ' No separator is inserted, so strModuleFilePath needs a trailing "\". For
                 ' example, "\CH\TEST\" and "abc.jpg" give "\CH\TEST\abc.jpg".
                 _strServerFilePathNew = _strModuleFilePath & _txtNM_FileName.Text       '서버의 파일명
@@ -450,10 +449,10 @@ Partial Friend Class Czz_Ctl_PreViewFTP_Dlg
             Dim FullPath As String = "", FTPUrl As String = "", LocalPath As String = ""
 
             '화일명 추출
-            FTPUrl = Mid(_strClientFilePath, InStrRev(_strClientFilePath, "\") + 1)
+            FTPUrl = IO.Path.GetFileName(_strClientFilePath)
 
             '화일 Full Path 추출
-            FullPath = Strings.Left(_strClientFilePath, InStrRev(_strClientFilePath, "\"))
+            FullPath = IO.Path.GetDirectoryName(_strClientFilePath)
 
             '실제 화일이 있는 UR를 계산. 
             LocalPath = FullPath & "\" & FTPUrl

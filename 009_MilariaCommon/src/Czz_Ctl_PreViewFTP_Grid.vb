@@ -189,11 +189,11 @@ Partial Public Class Czz_Ctl_PreViewFTP_Grid
 
                     '->2) 클라이언트 File이 있을 경우 CreateFile start=================
                     If SettingFileDlg.strClientFilePath <> "" Then
-                        ' The client path is split and rejoined the same way. For example,
-                        ' "C:\Test\test.txt" gives "C:\Test\\test.txt".
-                        strClientFile = Mid(SettingFileDlg.strClientFilePath, InStrRev(SettingFileDlg.strClientFilePath, "\") + 1)
+                        ' The client path is split into folder and name and rejoined. For example,
+                        ' "C:\Test\test.txt" gives "C:\Test\test.txt".
+                        strClientFile = IO.Path.GetFileName(SettingFileDlg.strClientFilePath)
 
-                        strClientFilePath = Strings.Left(SettingFileDlg.strClientFilePath, InStrRev(SettingFileDlg.strClientFilePath, "\"))
+                        strClientFilePath = IO.Path.GetDirectoryName(SettingFileDlg.strClientFilePath)
                         strClientFilePath = strClientFilePath & "\" & strClientFile
 
                         If SettingFileDlg.strAsNewFileName <> "" Then

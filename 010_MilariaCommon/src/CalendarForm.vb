@@ -7,7 +7,7 @@ Partial Public Class CalendarForm
     ''' Inside this class the field hides VB's Now. All views are built around this date, and the
     ''' pagers and cell clicks move it.
     ''' </summary>
-    Dim now As Date 'calendar 로드시에 시작할 데이트값
+    Dim now As Date = Date.Today 'calendar 로드시에 시작할 데이트값
     Public MinDate As Date ' 넘어온 MinDate 값
     Dim DateFormat As Czz_Ctl_TextCalendar.DateFormat_enum ' 캘린더에서 넘어온 설정값
     Dim ymdType As String

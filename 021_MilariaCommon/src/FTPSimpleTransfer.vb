@@ -231,12 +231,9 @@ Public Class FTPSimpleTransfer
         Try
             For i = 0 To UBound(LN)
                 If fnIsExist(Trim(LN(i))) Then
-                    ' InStrRev is 1-based and Substring is 0-based. For "C:\a\b.txt", idx is
-                    ' 5, DN is "C:\a" and FN is "b.txt". With no backslash idx is 0,
-                    ' Substring(0, -1) throws, and the Catch returns False.
-                    idx = InStrRev(LN(i), "\")
-                    DN = LN(i).Substring(0, idx - 1)
-                    FN = LN(i).Substring(idx)
+                    ' For "C:\a\b.txt" (or "/tmp/a/b.txt"), DN is "C:\a" and FN is "b.txt".
+                    DN = IO.Path.GetDirectoryName(LN(i))
+                    FN = IO.Path.GetFileName(LN(i))
                     FC.UPFile_Info(i).Path = DN
                     FC.UPFile_Info(i).Name = FN
                     FC.UPFile_Info(i).TransferSucc = False

@@ -462,7 +462,7 @@ Public Class SFTPTransfer : Inherits System.Windows.Forms.Form
                     pFn = Trim(EHKPro.FileName)
                     ' Keeps the folder of the chosen path for the rest of the batch, e.g.
                     ' "C:\dl\a.txt" gives "C:\dl".
-                    sFTP_Comm.LocalDir = EHKPro.FileName.Substring(0, InStrRev(EHKPro.FileName, "\", , CompareMethod.Binary) - 1)
+                    sFTP_Comm.LocalDir = IO.Path.GetDirectoryName(EHKPro.FileName)
                 End If
             Else
                 pFn = ""

@@ -323,9 +323,10 @@ Description("버튼 타입을 선택하세요.")> _
 
 #Region " 버튼 클릭  "
     Private Sub btnButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnButton.Click
-        ' Raises this control's own Click, so handlers on the outer control also see clicks on
-        ' btnButton.
+        ' Raises this control's own Click and ButtonClick, so handlers on the outer control also
+        ' see clicks on btnButton.
         MyBase.OnClick(e)
+        RaiseEvent ButtonClick(Me, e)
     End Sub
 
 #End Region

@@ -89,6 +89,7 @@ Partial Class Czz_PopupBase
         Me.ClientSize = New System.Drawing.Size(200, 200)
         Me.Controls.Add(Me.pnlBase)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.KeyPreview = True
         Me.Name = "Czz_PopupBase"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Form1"

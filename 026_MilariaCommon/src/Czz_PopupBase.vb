@@ -44,7 +44,7 @@ Public Class Czz_PopupBase
     ''' Date : 2013-11-05
     ''' Memo : ESC 키에 의한 폼 종료 이벤트
     '''</summary>
-    Private Sub Czz_PopupBase_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Czz_PopupBase_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If (e.KeyCode = Keys.Escape) Then Me.Dispose()
     End Sub
 

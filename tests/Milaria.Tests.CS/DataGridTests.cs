@@ -67,8 +67,15 @@ namespace Milaria.Tests
             return items.Cast<ToolStripItem>().First(i => i.Text == text);
         }
 
+        // A right-click personalizes again for the session's user (AuthClient.ID_USER, which the host's login sets).
+        private static void RightClick(Czz_Ctl_DataGrid grid)
+        {
+            Type.GetType("Milaria.Common.AuthClient, Milaria.Common.AuthClient", true).GetField("_ID_USER", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, User);
+            typeof(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(grid, new object[] { new MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0) });
+        }
+
         [Fact]
-        public void LayoutIsSavedOnCloseRestoredAndReset()
+        public void LayoutIsSavedOnCloseRestoredKeptAfterARightClickAndReset()
         {
             string file = Path.Combine(Path.GetDirectoryName(Application.StartupPath), "Personal", User + ".jsx");
             File.Delete(file);
@@ -83,12 +90,23 @@ namespace Milaria.Tests
             first.Close();
             Assert.Contains("grdList", File.ReadAllText(file));
 
+            // A right-click personalizes again; closing afterwards keeps the saved layout.
+            var again = new Form { Name = "frmGridTest" };
+            grid = NewGrid(again);
+            grid.Personalize(User, again);
+            again.Show();
+            RightClick(grid);
+            again.Close();
+            Assert.Contains("grdList", File.ReadAllText(file));
+
             using (var second = new Form { Name = "frmGridTest" })
             {
                 grid = NewGrid(second);
                 grid.Personalize(User, second);
                 Assert.False(grid.Cols[2].Visible);
                 Assert.Equal(width + 70, grid.Cols[3].Width);
+                second.Show();
+                RightClick(grid);
 
                 // "SHEET 초기화" asks first; Yes puts the designed layout back and drops the saved entry.
                 using (new WhenOpen<Form>(box => box.Controls.OfType<Button>().First(b => b.Text.Replace("&", "") == "Yes").PerformClick(),

@@ -8,6 +8,13 @@ Imports T = Milaria.Tests.ControlTests
 <Collection("Controls")>
 Public Class ControlTests2
 
+    ' A key pressed while ctl has the focus: its key-down message as the window system hands it on (the form sees it
+    ' first when it has KeyPreview).
+    Private Shared Sub PressKey(ByVal ctl As Control, ByVal key As Keys)
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctl, New Object() {Message.Create(ctl.Handle, &H100, New IntPtr(key), IntPtr.Zero)})
+        Application.DoEvents()
+    End Sub
+
 #Region "010 Czz_Ctl_TextCalendar picker"
     ' The picker is 010's own CalendarForm (002 has a class of the same name): its cells are buttons tagged with
     ' the date they stand for, in the view the format opens (days, or the months of the year).
@@ -52,6 +59,45 @@ Public Class ControlTests2
             T.Raise(box, "OnKeyDown", New KeyEventArgs(Keys.F1))
             Assert.Equal("2024-03-10", cal.TextInCalendar)
             Assert.Equal(1, closed)
+        End Using
+    End Sub
+
+    ' With no date typed, F1 opens the picker on today's month.
+    <Fact>
+    Public Sub TextCalendar_EmptyBox_PickerOpensOnToday()
+        Dim cal As New Czz_Ctl_TextCalendar
+        Dim header As String = Nothing
+        Using f As Form = T.Host(cal), answer As New T.ModalAnswer(Function(dlg)
+                                                                       If dlg.GetType().Name <> "CalendarForm" Then Return False
+                                                                       header = T.Inner(Of Control)(dlg, "lblDay").Text
+                                                                       dlg.Close()
+                                                                       Return True
+                                                                   End Function)
+            T.Raise(T.Inner(Of TextBox)(cal, "txtCalendar"), "OnKeyDown", New KeyEventArgs(Keys.F1))
+            Assert.Empty(answer.Messages)
+            Assert.Equal(Date.Today.ToString("yyyy년 MM월"), header)
+        End Using
+    End Sub
+
+    ' 002's popup builds the month's day cells when it loads; Esc pressed on a cell closes it and the text stays.
+    <Fact>
+    Public Sub NewCalendar_PopupShowsTheDayCells_EscClosesIt()
+        Dim cal As New Czz_Ctl_NewCalendar With {.DateFormat = Czz_Ctl_NewCalendar.DateFormat_enum.Normal}
+        Dim seen As New List(Of String)
+        Using f As Form = T.Host(cal), answer As New T.ModalAnswer(Function(dlg)
+                                                                       If TypeOf dlg IsNot CalendarNewForm Then Return False
+                                                                       Dim cells = T.Inner(Of Panel)(dlg, "pnlCal1").Controls(0).Controls.Cast(Of Button)()
+                                                                       seen.Add(T.Inner(Of Button)(dlg, "btnDay").Text & " " & cells.Count(Function(b) b.Enabled))
+                                                                       PressKey(cells.First(), Keys.Escape)
+                                                                       If dlg.DialogResult = DialogResult.None Then seen.Add("still open") : dlg.Close()
+                                                                       Return True
+                                                                   End Function)
+            Dim box As TextBox = T.Inner(Of TextBox)(cal, "txtCalendar")
+            T.TypeText(box, "20240210")
+            T.Leave(box)
+            cal.OpenCalendar()
+            Assert.Equal({"2024년 02월 42"}, seen)
+            Assert.Equal("2024-02-10", cal.TextInCalendar)
         End Using
     End Sub
 #End Region
@@ -128,15 +174,16 @@ Public Class ControlTests2
     End Sub
 
     ' The button is set up as the designer writes it (a Text, here unused for the SAVE type): under Mono a window
-    ' without text can't be made. Its click is the inner button's.
+    ' without text can't be made. Its click is the inner button's, raised as Click and ButtonClick. Esc closes the popup.
     <Fact>
-    Public Sub Button_ClickOnFace_RaisesClick_PopupDraggedByTitleBar()
+    Public Sub Button_ClickOnFace_RaisesClickAndButtonClick_PopupDraggedByTitleBar_EscClosesIt()
         Dim btn As New Czz_Ctl_Button With {.Text = "Czz_Ctl_Button1", .ButtoType = Czz_Ctl_Button.ButtonTypeList.SAVE}
-        Dim clicked As Integer = 0
-        AddHandler btn.Click, Sub(o, e) clicked += 1
+        Dim clicked As New List(Of String)
+        AddHandler btn.Click, Sub(o, e) clicked.Add("Click")
+        AddHandler btn.ButtonClick, Sub(o, e) clicked.Add("ButtonClick")
         Using f As Form = T.Host(btn), popup As New Czz_PopupBase With {.StartPosition = FormStartPosition.Manual, .Location = New Point(50, 60)}
             T.Inner(Of Button)(btn, "btnButton").PerformClick()
-            Assert.Equal(1, clicked)
+            Assert.Equal({"Click", "ButtonClick"}, clicked)
             Assert.Equal("저장", T.Inner(Of Button)(btn, "btnButton").Text)
 
             popup.Show()
@@ -144,6 +191,9 @@ Public Class ControlTests2
             T.Raise(bar, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 10, 5, 0))
             T.Raise(bar, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 1, 14, 9, 0))
             Assert.Equal(New Point(54, 64), popup.Location)
+
+            PressKey(T.Inner(Of Label)(popup, "labTitle"), Keys.Escape)
+            Assert.True(popup.IsDisposed)
         End Using
     End Sub
 #End Region

@@ -88,13 +88,16 @@ Public Class PostCodeFtpTests
         Return Directory.GetFiles(Path.Combine(FtpRoot, folder)).Select(Function(p) Path.GetFileName(p) & "=" & File.ReadAllText(p)).OrderBy(Function(s) s).ToArray()
     End Function
 
-    ' The "..." button: the file typed into the open dialog's name box, then Open.
+    ' A file dialog answered as a user does: the path typed into its name box, then Open or Save.
+    Private Shared Sub PickFile(ByVal f As Form, ByVal file As String, ByVal button As String)
+        If Not f.Controls.OfType(Of Button)().Any(Function(b) b.Text = button) Then Return
+        f.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = file
+        f.Controls.OfType(Of Button)().First(Function(b) b.Text = button).PerformClick()
+    End Sub
+
+    ' The "..." button: the file picked in the open dialog.
     Private Shared Function Attach(ByVal ctl As Czz_Ctl_PreViewFTP, ByVal file As String) As List(Of String)
-        Return Driven(Sub() ctl.btnFileOpen.PerformClick(),
-                      Sub(f)
-                          f.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = file
-                          f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
-                      End Sub)
+        Return Driven(Sub() ctl.btnFileOpen.PerformClick(), Sub(f) PickFile(f, file, "Open"))
     End Function
 #End Region
 
@@ -207,9 +210,15 @@ Public Class PostCodeFtpTests
         Try
             Using ftp As New FTPSimpleTransfer
                 ftp.sbFTPIPSet()
-                Assert.Empty(Driven(Sub() ftp.Upload({src & "\a.txt", src & "\b.txt"}, "\" & folder, False, False)))
+                Assert.Empty(Driven(Sub() ftp.Upload({Path.Combine(src, "a.txt"), Path.Combine(src, "b.txt")}, "\" & folder, False, False)))
                 Assert.Equal({"a.txt=첫째 파일", "b.txt=second"}, ServerFiles(folder))
                 Assert.Equal(2, SFTPProperty.SuccCount)
+
+                ' one file through the save dialog (DownloadPath, here or in another test, leaves HardPath set), which answers a '/' path
+                SFTPProperty.HardPath = False
+                Dim saved As String = Path.Combine(dst, "c.txt")
+                Assert.Empty(Driven(Sub() ftp.Download(remote(1), "\" & folder, False, False), Sub(f) PickFile(f, saved, "Save")))
+                Assert.Equal("second", File.ReadAllText(saved))
 
                 Assert.Empty(Driven(Sub() ftp.DownloadPath(dst, remote, "\" & folder)))
                 Assert.Equal({"첫째 파일", "second"}, {File.ReadAllText(dst & "\a.txt"), File.ReadAllText(dst & "\b.txt")})
@@ -264,14 +273,14 @@ Public Class PostCodeFtpTests
                 host.Controls.Add(ctl)
                 host.Show()
                 ctl.strModuleFilePath = "\" & folder
-                Attach(ctl, dir & "\old.txt")
+                Attach(ctl, Path.Combine(dir, "old.txt"))
                 Assert.True(ctl.boolChangeFile)
                 Driven(AddressOf ctl.FinalWork)
                 Assert.Equal({"old.txt=old"}, ServerFiles(folder))
 
                 ' the screen keeps the stored path; a new file, saved under the screen's own name, replaces it
                 ctl.strServerFilePath = "\" & folder & "\old.txt"
-                Attach(ctl, dir & "\photo.jpg")
+                Attach(ctl, Path.Combine(dir, "photo.jpg"))
                 ctl.strAsNewFileName = asName
                 Driven(AddressOf ctl.FinalWork)
                 Assert.Equal({asName & ".jpg=new photo"}, ServerFiles(folder))
