@@ -32,6 +32,8 @@ Partial Class CEX_FRM_ITEM
         '
         Me.lblDept.Text = "부서" : Me.lblDept.SetBounds(8, 9, 40, 16)
         Me.fndDept.Name = "fndDept" : Me.fndDept.SetBounds(48, 5, 230, 22)
+        Me.fndDept.ValidateBefoeClick = True : Me.fndDept.DialogNumberOfDataOnGrid = 100
+        Me.fndDept.DialogWidth = 300 : Me.fndDept.DialogHeight = 375
         Me.lblType.Text = "구분" : Me.lblType.SetBounds(290, 9, 40, 16)
         Me.cboType.Name = "cboType" : Me.cboType.SetBounds(330, 5, 120, 22)
         Me.lblDtFrom.Text = "등록일" : Me.lblDtFrom.SetBounds(462, 9, 48, 16)

@@ -63,7 +63,8 @@ Public Class CEX_FRM_ITEM
     Private Sub grdData_RowColChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdData.RowColChange
         If grdData.Row < grdData.Rows.Fixed Then Exit Sub
         ftpFile.txtNM_FileName.Text = CStr(grdData(grdData.Row, 7))
-        ftpFile.strServerFilePath = ftpFile.txtNM_FileName.Text
+        ' 서버 경로: FinalWork 가 올린 곳 (모듈 폴더 + 파일명)
+        ftpFile.strServerFilePath = If(ftpFile.txtNM_FileName.Text = "", "", ftpFile.strModuleFilePath & "\" & ftpFile.txtNM_FileName.Text)
     End Sub
 
     '첨부 파일을 바꾸면 그 행을 수정(U)으로 표시
@@ -74,6 +75,18 @@ Public Class CEX_FRM_ITEM
             grdData(grdData.Row, 0) = "U"
             RowStatus = RowStatusEnum.UPDATE
         End If
+    End Sub
+
+    'Excel 버튼(Ctrl+E): Grid 메뉴의 "엑셀다운로드" 와 같이 grdData 를 엑셀로 내린다.
+    Protected Overrides Sub ExcelData()
+        Dim oExcel As New Czz_Ctl_Excel
+        Dim oGrid As C1.Win.C1FlexGrid.C1FlexGrid = grdData
+        Try
+            oExcel.Initial(True)
+            oExcel.GridToExcel4("", "", oGrid, True, Czz_Ctl_Excel.ExcelDownMode.Title_Value_Box, True, True)
+        Finally
+            oExcel.FinishExcel()
+        End Try
     End Sub
 
     '저장 전에 바뀐 첨부 파일을 올린다.

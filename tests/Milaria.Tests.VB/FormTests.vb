@@ -204,6 +204,43 @@ Public Class FormTests
         ResetItems()
     End Sub
 
+    ' The example's code find, set up as its designer sets it: a code that one department starts with fills code and
+    ' name, and the query filters on it.
+    <Fact>
+    Public Sub Example_CodeFind_OneHitFillsTheDepartment_TheQueryFiltersOnIt()
+        ResetItems()
+        Exec("REPLACE INTO CZZ_DEPT (CD_DEPT, DS_DEPT, CD_CORP, CD_LOGIN_DEPT) VALUES ('D300', '생산팀', 'C02', 'D300')")
+        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New ControlTests.ModalAnswer
+            Dim fnd As Czz_Ctl_DBCodeFind_Ctl = CType(f.Controls.Find("fndDept", True)(0), Czz_Ctl_DBCodeFind_Ctl)
+            ControlTests.TypeText(fnd.txtFindText, "D3")
+            ControlTests.Leave(fnd.txtFindText)
+            Assert.Empty(answer.Messages)
+            Assert.Equal({"D300", "생산팀"}, {fnd.FindText, fnd.DescText})
+            Key(f, Keys.F5)
+            Assert.Equal({"A001", "A002"}, Codes(Grid(f)))
+        End Using
+    End Sub
+
+    ' Ctrl+E with the example's session (Excel allowed): the grid's header and rows go to a new Excel_<time>.csv.
+    <Fact>
+    Public Sub Example_CtrlE_WritesTheGridRowsToAnExcelFile()
+        ResetItems()
+        Dim folder As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
+        If folder = "" OrElse Not Directory.Exists(folder) Then folder = Path.GetTempPath()
+        Dim before() As String = Directory.GetFiles(folder, "Excel_*.csv")
+        Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New ControlTests.ModalAnswer
+            FormsExample.ExampleMain.SetSession()
+            Key(f, Keys.F5)
+            Key(f, Keys.Control Or Keys.E)
+            Assert.Empty(answer.Messages)
+        End Using
+        Dim written As String = Directory.GetFiles(folder, "Excel_*.csv").Except(before).Single()
+        Dim lines() As String = File.ReadAllLines(written)
+        File.Delete(written)
+        Assert.Equal({"품목코드,품목명,구분,등록일,단가,부서,첨부파일", "A001,강판,01,20240105,15000.00,D300,", "A002,볼트,02,20240210,120.00,D300,"}, lines.Skip(1).Take(3).ToArray())
+        Assert.Equal(6, lines.Length)
+    End Sub
+
     ' A duplicate code is refused by the database (SQL Server's number 2627 through the stand-in): 022's duplicate-data message.
     <Fact>
     Public Sub Save_OfADuplicateCode_ShowsTheDuplicateDataMessage()
@@ -357,17 +394,21 @@ Public Class FormTests
             Assert.Equal("FormsExample.CEX_FRM_ITEM", seen(0))
             Assert.Contains("Milaria.Forms", seen)
 
-            ' The main menu's part: its menu and favourites grids on its panel.
-            Dim menuPanel As New Panel
-            AuthClient.PnlMainMenu = menuPanel
-            AuthClient.RefGrid = New C1FlexGrid
-            AuthClient.RefGridWork = New C1FlexGrid
-            menuPanel.Controls.AddRange({AuthClient.RefGrid, AuthClient.RefGridWork})
+            ' The main menu's part, as the example's session sets it up: the sample user's menu grids on a panel.
+            Exec("REPLACE INTO CZZ_MENU (CD_SYSTEM, ID_MENU, ID_PARENT, NM_MENU, ID_FORM, NO_ORDER) VALUES ('CE', 'CE00', '', '예제', '', 1), ('CE', 'CE01', 'CE00', '품목 관리', 'CEX_FRM_ITEM', 2)")
+            FormsExample.ExampleMain.SetSession()
+            Dim menuPanel As Panel = AuthClient.PnlMainMenu
             Key(f, Keys.F3)
             Dim quick As Czz_QuickMenu = Application.OpenForms.OfType(Of Czz_QuickMenu)().Single()
             Assert.Same(quick.pnlData, AuthClient.RefGrid.Parent)
             Assert.Equal("YX", AuthClient.TY_FromQuick)
-            quick.Close()
+            CType(quick.Controls.Find("chkSDI", True)(0), CheckBox).Checked = True
+            Assert.Equal("YO", AuthClient.TY_FromQuick)
+            Dim leaf As Integer = Enumerable.Range(1, quick.trMenu.Rows.Count - 1).Single(Function(r) CStr(quick.trMenu(r, 3)) = "CEX_FRM_ITEM")
+            Assert.Equal("품목 관리", quick.trMenu(leaf, 2))
+            quick.trMenu.Select(leaf, 2)
+            Raise(quick.trMenu, "OnDoubleClick", EventArgs.Empty)
+            Assert.True(quick.IsDisposed)
             Assert.Same(menuPanel, AuthClient.RefGrid.Parent)
             Assert.Equal("N", AuthClient.TY_FromQuick)
         End Using
