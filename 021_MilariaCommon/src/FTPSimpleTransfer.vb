@@ -222,7 +222,6 @@ Public Class FTPSimpleTransfer
     Private Function fnSetUPFiles(ByVal LN() As String) As Boolean
         Dim i As Short
         Dim FN, DN As String
-        Dim idx As Short
 
         FC.UPFile_Info = Nothing
         ' One slot is reserved per input path, so the indexes line up with LN.

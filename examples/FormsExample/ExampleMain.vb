@@ -51,15 +51,8 @@ Public Class ExampleMain
     '메뉴 Grid: 0행은 열 이름, 열은 프로시저 결과의 순서 (3 = ID_FORM)
     Private Shared Function fnMenuGrid(ByVal oTable As DataTable) As C1.Win.C1FlexGrid.C1FlexGrid
         Dim oGrid As New C1.Win.C1FlexGrid.C1FlexGrid
-        oGrid.Cols.Count = oTable.Columns.Count
         oGrid.Cols.Fixed = 0
-        oGrid.Rows.Count = oTable.Rows.Count + 1
-        For c As Integer = 0 To oTable.Columns.Count - 1
-            oGrid(0, c) = oTable.Columns(c).ColumnName
-            For r As Integer = 0 To oTable.Rows.Count - 1
-                oGrid(r + 1, c) = oTable.Rows(r)(c)
-            Next
-        Next
+        oGrid.DataSource = oTable
         Return oGrid
     End Function
 End Class
