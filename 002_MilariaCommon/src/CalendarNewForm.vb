@@ -2,7 +2,7 @@ Imports Milaria.Library.GlobalLibrary
 
 Public Class CalendarNewForm
     Private abc As String
-    Private now As Date
+    Private now As Date = Date.Today
     Public MinDate As Date       '입력 최소일자
     Private DateFormat As Czz_Ctl_NewCalendar.DateFormat_enum
 

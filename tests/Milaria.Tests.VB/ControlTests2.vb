@@ -100,6 +100,25 @@ Public Class ControlTests2
             Assert.Equal("2024-02-10", cal.TextInCalendar)
         End Using
     End Sub
+
+    ' With the box empty (a new record) the calendar button opens the popup on today's month, and a day picked there
+    ' lands in the box.
+    <Fact>
+    Public Sub NewCalendar_EmptyBox_PopupOpensOnToday_PickedDayFillsTheBox()
+        Dim cal As New Czz_Ctl_NewCalendar With {.DateFormat = Czz_Ctl_NewCalendar.DateFormat_enum.Normal}
+        Dim header As String = Nothing
+        Using f As Form = T.Host(cal), answer As New T.ModalAnswer(Function(dlg)
+                                                                       If TypeOf dlg IsNot CalendarNewForm Then Return False
+                                                                       header = T.Inner(Of Button)(dlg, "btnDay").Text
+                                                                       T.Inner(Of Panel)(dlg, "pnlCal1").Controls(0).Controls.Cast(Of Button)().First(Function(b) b.Enabled AndAlso b.Text = "15").PerformClick()
+                                                                       Return True
+                                                                   End Function)
+            T.Raise(T.Inner(Of PictureBox)(cal, "btnOpenCalen"), "OnClick", EventArgs.Empty)
+            Assert.Empty(answer.Messages)
+            Assert.Equal(Date.Today.ToString("yyyy년 MM월"), header)
+            Assert.Equal(Date.Today.ToString("yyyy-MM-") & "15", cal.TextInCalendar)
+        End Using
+    End Sub
 #End Region
 
 #Region "004 Czz_Ctl_DBPGCodeFind_Ctl"
