@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports System.Linq
 Imports System.Reflection
 Imports Milaria.Common
@@ -100,24 +99,10 @@ Public Class ControlTests
     End Sub
 
     Friend Shared Sub Rows(ByVal group As String, ByVal ParamArray rows()() As String)
-        Dim config As New Xml.XmlDocument
-        config.Load("/MILARIA/CZZ/czz_SystemCode.Config")
-        Using cn As New SqlConnection(config.DocumentElement(Site).InnerText)
-            cn.Open()
-            Using del As New SqlCommand("DELETE FROM CZZ_CTL_CODE WHERE CD_GROUP = @p0", cn)
-                del.Parameters.AddWithValue("@p0", group)
-                del.ExecuteNonQuery()
-            End Using
-            For Each r As String() In rows
-                Using cmd As New SqlCommand("INSERT INTO CZZ_CTL_CODE (CD_GROUP, CD_CODE, DS_CODE, DS_ENC, YN_USE, DT_REG) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)", cn)
-                    cmd.Parameters.AddWithValue("@p0", group)
-                    For i As Integer = 0 To 4
-                        cmd.Parameters.AddWithValue("@p" & (i + 1), r(i))
-                    Next
-                    cmd.ExecuteNonQuery()
-                End Using
-            Next
-        End Using
+        Exec("DELETE FROM CZZ_CTL_CODE WHERE CD_GROUP = @p0", group)
+        For Each r As String() In rows
+            Exec("INSERT INTO CZZ_CTL_CODE (CD_GROUP, CD_CODE, DS_CODE, DS_ENC, YN_USE, DT_REG) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)", group, r(0), r(1), r(2), r(3), r(4))
+        Next
     End Sub
 #End Region
 

@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Linq
 Imports LoginWin
@@ -82,22 +81,11 @@ Public Class LoginTests
     End Function
 
     Private Shared Sub SetUpdaterBuild(ByVal build As Integer)
-        Dim config As New Xml.XmlDocument
-        config.Load("/MILARIA/CZZ/czz_SystemCode.Config")
-        Using cn As New SqlConnection(config.DocumentElement("TELTAVAN").InnerText),
-              cmd As New SqlCommand("UPDATE CZZ_EXEMODULE SET buildNumber = @p0 WHERE CD_MODULE = 'UpdateProcessorVer'", cn)
-            cmd.Parameters.AddWithValue("@p0", build)
-            cn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
+        Exec("UPDATE CZZ_EXEMODULE SET buildNumber = @p0 WHERE CD_MODULE = 'UpdateProcessorVer'", build)
     End Sub
 
     Private Shared Function Shipped(ByVal name As String) As String
-        Dim d As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        While Not Directory.Exists(Path.Combine(d.FullName, "settings/Login"))
-            d = d.Parent
-        End While
-        Return Path.Combine(d.FullName, "settings/Login", name)
+        Return CommonCoreTests.RepoPath("settings/Login/" & name)
     End Function
 #End Region
 
