@@ -299,14 +299,14 @@ namespace Milaria.Common.DataGrid
             // ColumnList[i - 1] in the same order.
             for (int i = c1FlexGrid1.Cols.Fixed; i < c1FlexGrid1.Cols.Count; i++)
             {
-                // An empty cell in the index or width row throws here, before SavePersonalization
-                // runs.
+                // An empty cell in the index row throws here, before SavePersonalization
+                // runs. An empty width cell keeps the column's current width.
                 info.ColumnList.Add(new DataGridColumnInfo()
                 {
                     Index   = Int32.Parse(c1FlexGrid1[3, i].ToString()),
                     Caption = c1FlexGrid1[0, i].ToString(),
                     Visible = c1FlexGrid1.GetCellCheck(1, i) == CheckEnum.Checked ? true : false,
-                    Width   = Convert.ToInt16(c1FlexGrid1[2, i].ToString())
+                    Width   = String.IsNullOrEmpty(Convert.ToString(c1FlexGrid1[2, i])) ? this.info.ColumnList[i - 1].Width : Convert.ToInt16(c1FlexGrid1[2, i].ToString())
                 });    
             }
 

@@ -120,6 +120,39 @@ namespace Milaria.Tests
         }
 
         [Fact]
+        public void ConfigDialogSavesTickedColumnsAndWidthsAndKeepsTheWidthOfAClearedCell()
+        {
+            string file = Path.Combine(Path.GetDirectoryName(Application.StartupPath), "Personal", User + ".jsx");
+            File.Delete(file);
+            using (var form = new Form { Name = "frmGridConfig" })
+            {
+                var grid = NewGrid(form);
+                grid.Personalize(User, form);
+                int width = grid.Cols[3].Width;
+                form.Show();
+
+                using (new WhenOpen<Czz_Dlg_Config>(dlg =>
+                {
+                    var cells = (C1FlexGrid)WhenOpen<Form>.Find(dlg, "c1FlexGrid1");
+                    Assert.Equal("이름", cells[0, 2]);
+                    cells.SetCellCheck(1, 2, CheckEnum.Unchecked);
+                    cells[2, 1] = 120;
+                    cells[2, 3] = "";
+                    using (new WhenOpen<Form>(box => box.Controls.OfType<Button>().First(b => b.Text.Replace("&", "") == "Yes").PerformClick(),
+                                              f => f.GetType().Name.Contains("MessageBox")))
+                        WhenOpen<Form>.Click(dlg, "btnSave");
+                }))
+                    MenuItem(grid, "SHEET 설정").PerformClick();
+
+                Assert.False(grid.Cols[2].Visible);
+                Assert.Equal(120, grid.Cols[1].Width);
+                Assert.Equal(width, grid.Cols[3].Width);
+                Assert.Contains("frmGridConfig", File.ReadAllText(file));
+            }
+            File.Delete(file);
+        }
+
+        [Fact]
         public void SortDialogChoiceRaisesSortSetting()
         {
             using (var form = new Form { Name = "frmGridTest" })
