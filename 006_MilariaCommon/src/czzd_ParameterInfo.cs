@@ -450,7 +450,7 @@ namespace Milaria.Common
 				
 				DisplayListParamstoGrid(this._CurrentSelectedLsvItemIndex);
 			}
-			else if (this.lsvParams.Items.Count == 1)
+			else if (this.lsvParams.Items.Count == 0)
 			{
 				this.grdInfo.Rows.Count = 1;
 				this.btnDelete.Enabled	= false;
@@ -585,6 +585,7 @@ namespace Milaria.Common
 				{
 					this.grdInfo.SetData(5,1,"50");
 				}
+				this.lsvParams.Items[this._CurrentSelectedLsvItemIndex].SubItems[4].Text = this.grdInfo.GetData(5,1).ToString();
 			}
 		}
 

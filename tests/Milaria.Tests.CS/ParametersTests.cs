@@ -1,5 +1,7 @@
+using System;
 using System.Collections.Generic;
 using System.Data;
+using System.Reflection;
 using System.Windows.Forms;
 using Milaria.Common;
 using Milaria.Common.DataGrid;
@@ -116,6 +118,14 @@ namespace Milaria.Tests
                 using (new WhenOpen<Czzd_ParameterInfo>(d =>
                 {
                     WhenOpen<Form>.Click(d, "btnAdd");
+                    // Picking Int in the SqlDbType row's list sets the size row to Int's 4.
+                    var grid = (C1.Win.C1FlexGrid.C1FlexGrid)WhenOpen<Form>.Find(d, "grdInfo");
+                    grid.Select(6, 1);
+                    Invoke(grid, "ProcessDataGridViewKey", new KeyEventArgs(Keys.F2));
+                    var combo = (ComboBox)grid.Editor;
+                    combo.SelectedItem = "Int";
+                    Invoke(combo, "OnDropDownClosed", EventArgs.Empty);
+                    Assert.Equal("4", grid.GetData(5, 1));
                     WhenOpen<Form>.Click(d, "btnOK");
                 }))
                     dlg.ShowDialog();
@@ -124,8 +134,33 @@ namespace Milaria.Tests
                 Assert.Equal(2, dlg.ParamInfos.Count);
                 Assert.Equal(SqlDbType.Char, dlg.ParamInfos["@CD_SITE"].SqlDbType);
                 Assert.Equal("@Parameter1", dlg.ParamInfos[1].Name);
-                Assert.Equal(50, dlg.ParamInfos[1].Size);
+                Assert.Equal(SqlDbType.Int, dlg.ParamInfos[1].SqlDbType);
+                Assert.Equal(4, dlg.ParamInfos[1].Size);
             }
+        }
+
+        [Fact]
+        public void ParameterEditorEmptiedByDeleteShowsNoStaleValues()
+        {
+            var p = new Czz_Ctl_Parameters();
+            p.CustomParameters = new ParametersInfo();
+            p.CustomParameters.Add("@CD_SITE,Input,0,0,10,Char");
+
+            using (var dlg = new Czzd_ParameterInfo { CallerControl = p, ParameterType = ParameterTypeEnum.Data })
+            using (new WhenOpen<Czzd_ParameterInfo>(d =>
+            {
+                ((ListView)WhenOpen<Form>.Find(d, "lsvParams")).Items[0].Selected = true;
+                WhenOpen<Form>.Click(d, "btnDelete");
+                Assert.Equal(1, ((C1.Win.C1FlexGrid.C1FlexGrid)WhenOpen<Form>.Find(d, "grdInfo")).Rows.Count);
+                Assert.False(WhenOpen<Form>.Find(d, "btnDelete").Enabled);
+                WhenOpen<Form>.Click(d, "btnCancel");
+            }))
+                dlg.ShowDialog();
+        }
+
+        private static void Invoke(object target, string method, object argument)
+        {
+            target.GetType().GetMethod(method, BindingFlags.NonPublic | BindingFlags.Instance, null, new[] { argument.GetType() }, null).Invoke(target, new[] { argument });
         }
     }
 }
