@@ -247,6 +247,7 @@ namespace Milaria.Library
             finally
             {
                 bContainOutParam = false;
+                outRowType = null;
 
                 if (doc != null)
                     doc = null;
@@ -524,11 +525,18 @@ namespace Milaria.Library
                                 break;
                         }
 
+                        if (outRowType != paramType)
+                        {
+                            outRowType = paramType;
+                            outRowIndex = 0;
+                        }
+                        XmlNode rowNode = doc.SelectNodes(nodePath).Item(outRowIndex++);
+
                         for (int i = 0; i < cmd.Parameters.Count; i++)
                         {
                             if (cmd.Parameters[i].Direction != ParameterDirection.Input)
                             {
-                                doc.SelectSingleNode(nodePath).ChildNodes.Item(i).InnerXml = cmd.Parameters[i].Value.ToString();
+                                rowNode.ChildNodes.Item(i).InnerXml = cmd.Parameters[i].Value.ToString();
                             }
                         }
                     }
@@ -604,6 +612,7 @@ namespace Milaria.Library
             finally
             {
                 bContainOutParam = false;
+                outRowType = null;
 
                 if (doc != null)
                     doc = null;
@@ -2276,6 +2285,7 @@ namespace Milaria.Library
                 {
                     this._Connection.Close();
                     this._Connection.Dispose();
+                    this._Connection = null;
                 }
             }
             catch (Exception er)
@@ -2399,6 +2409,8 @@ namespace Milaria.Library
 
         private bool bContainOutParam = false;
         private XmlDocument doc;
+        private ParameterTypeEnum? outRowType = null;
+        private int outRowIndex = 0;
 
         private void DecryptFile(string sKey, string sInputFilename, ref string sOutputString)
         {

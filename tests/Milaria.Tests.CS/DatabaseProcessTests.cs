@@ -2,6 +2,7 @@ using System;
 using System.Data;
 using System.Data.SqlClient;
 using System.Linq;
+using System.Xml.Linq;
 using Milaria.Library;
 using Milaria.Library.SerializeLibrary;
 using Xunit;
@@ -135,6 +136,15 @@ namespace Milaria.Tests
                 db.ExecuteOut("TST_ITEM_COUNT", ref exec);
                 Assert.True(int.Parse(db.GetOutParamValue(save, ParameterTypeEnum.Insert, 3)) > 0);
                 Assert.Equal(new[] { _cd, "101", "1.50" }, db.GetOutParamValue(exec, ParameterTypeEnum.Execute));
+
+                // Closed and opened again, the same instance saves; each row gets its own output values.
+                db.ConnectionClose();
+                db.ConnectionOpen();
+                string two = "<ParametersInfo>" + Section("InsertParameters", InsertParams + Param("@NO_SEQ", "Output", 0, "Int"),
+                                                           new[] { _cd + "B", "나", "2.00", "" }, new[] { _cd + "C", "다", "3.00", "" }) + "</ParametersInfo>";
+                Assert.Equal(2, db.SaveDataOut("TST_ITEM_INSERT", "", "", ref two));
+                int[] seq = XDocument.Parse(two).Descendants("Row").Select(r => int.Parse(r.Elements("Value").ElementAt(3).Value)).ToArray();
+                Assert.True(seq[1] > seq[0] && seq[0] > int.Parse(db.GetOutParamValue(save, ParameterTypeEnum.Insert, 3)));
             }
         }
 
