@@ -1,4 +1,4 @@
--- Login and configuration procedures (JOBS.md 2.1), MariaDB. Parameters are named as the code passes them,
+-- Login and configuration procedures, MariaDB. Parameters are named as the code passes them,
 -- without '@'; inside a body a bare name is the parameter, so columns are always written with their table alias.
 -- Loaded by stubs/SqlServer/run.sh after 00_schema.sql; safe to load again.
 DELIMITER //

@@ -10,7 +10,7 @@ using Xunit;
 namespace Milaria.Tests
 {
     /// <summary>
-    /// DatabaseProcess (LIB-1) against the running SQL Server stand-in (stubs/SqlServer over MariaDB), with the
+    /// DatabaseProcess against the running SQL Server stand-in (stubs/SqlServer over MariaDB), with the
     /// connection strings of /MILARIA/CZZ/czz_SystemCode.Config. Rows are written by the test itself through the
     /// procedures of tests/db/test_procs.sql, under a code prefix of its own.
     /// </summary>
