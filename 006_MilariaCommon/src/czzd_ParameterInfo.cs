@@ -513,71 +513,71 @@ namespace Milaria.Common
 			// For example, Int sets 4, Text sets 256, and any type not listed sets 50.
 			if(e.Row == 6)
 			{
-				if((string)this.grdInfo.GetData(e.Row,e.Col).ToString()=="VarChar")
+				if(this.grdInfo.GetData(e.Row,e.Col).ToString()=="VarChar")
 				{
 					this.grdInfo.SetData(5,1,"50");
 				}
-				else if((string)this.grdInfo.GetData(e.Row,e.Col).ToString()=="BigInt")
+				else if(this.grdInfo.GetData(e.Row,e.Col).ToString()=="BigInt")
 				{
 					this.grdInfo.SetData(5,1,"8");
 				}
-				else if((string)this.grdInfo.GetData(e.Row,e.Col).ToString()=="Bit")
+				else if(this.grdInfo.GetData(e.Row,e.Col).ToString()=="Bit")
 				{
 					this.grdInfo.SetData(5,1,"1");
 				}
-				else if((string)this.grdInfo.GetData(e.Row,e.Col).ToString()=="DateTime")
+				else if(this.grdInfo.GetData(e.Row,e.Col).ToString()=="DateTime")
 				{
 					this.grdInfo.SetData(5,1,"8");
 				}
-				else if((string)this.grdInfo.GetData(e.Row,e.Col).ToString()=="SmallDateTime")
+				else if(this.grdInfo.GetData(e.Row,e.Col).ToString()=="SmallDateTime")
 				{
 					this.grdInfo.SetData(5,1,"4");
 				}
-				else if((string)this.grdInfo.GetData(e.Row,e.Col).ToString()=="Decimal")
+				else if(this.grdInfo.GetData(e.Row,e.Col).ToString()=="Decimal")
 				{
 					this.grdInfo.SetData(5,1,"9");
 				}
-				else if((string)this.grdInfo.GetData(e.Row,e.Col).ToString()=="Float")
+				else if(this.grdInfo.GetData(e.Row,e.Col).ToString()=="Float")
 				{
 					this.grdInfo.SetData(5,1,"8");
 				}
-				else if((string)this.grdInfo.GetData(e.Row,e.Col).ToString()=="Int")
+				else if(this.grdInfo.GetData(e.Row,e.Col).ToString()=="Int")
 				{
 					this.grdInfo.SetData(5,1,"4");
 				}
-				else if((string)this.grdInfo.GetData(e.Row,e.Col).ToString()=="Money")
+				else if(this.grdInfo.GetData(e.Row,e.Col).ToString()=="Money")
 				{
 					this.grdInfo.SetData(5,1,"8");
 				}
-				else if((string)this.grdInfo.GetData(e.Row,e.Col).ToString()=="Real")
+				else if(this.grdInfo.GetData(e.Row,e.Col).ToString()=="Real")
 				{
 					this.grdInfo.SetData(5,1,"4");
 				}
-				else if((string)this.grdInfo.GetData(e.Row,e.Col).ToString()=="SmallInt")
+				else if(this.grdInfo.GetData(e.Row,e.Col).ToString()=="SmallInt")
 				{
 					this.grdInfo.SetData(5,1,"2");
 				}
-				else if((string)this.grdInfo.GetData(e.Row,e.Col).ToString()=="SmallMoney")
+				else if(this.grdInfo.GetData(e.Row,e.Col).ToString()=="SmallMoney")
 				{
 					this.grdInfo.SetData(5,1,"4");
 				}
-				else if((string)this.grdInfo.GetData(e.Row,e.Col).ToString()=="TinyInt")
+				else if(this.grdInfo.GetData(e.Row,e.Col).ToString()=="TinyInt")
 				{
 					this.grdInfo.SetData(5,1,"1");
 				}
-				else if((string)this.grdInfo.GetData(e.Row,e.Col).ToString()=="UniqueIdentifier")
+				else if(this.grdInfo.GetData(e.Row,e.Col).ToString()=="UniqueIdentifier")
 				{
 					this.grdInfo.SetData(5,1,"16");
 				}
-				else if((string)this.grdInfo.GetData(e.Row,e.Col).ToString()=="Text")
+				else if(this.grdInfo.GetData(e.Row,e.Col).ToString()=="Text")
 				{
 					this.grdInfo.SetData(5,1,"256");
 				}
-				else if((string)this.grdInfo.GetData(e.Row,e.Col).ToString()=="Char")
+				else if(this.grdInfo.GetData(e.Row,e.Col).ToString()=="Char")
 				{
 					this.grdInfo.SetData(5,1,"10");
 				}
-				else if((string)this.grdInfo.GetData(e.Row,e.Col).ToString()=="UniqueIdentifier")
+				else if(this.grdInfo.GetData(e.Row,e.Col).ToString()=="UniqueIdentifier")
 				{
 					this.grdInfo.SetData(5,1,"16");
 				}
