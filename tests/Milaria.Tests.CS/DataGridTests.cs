@@ -34,6 +34,15 @@ namespace Milaria.Tests
 
         public static void Click(Control root, string name) => ((Button)Find(root, name)).PerformClick();
 
+        // Calls a control's protected handler (OnMouseClick, OnDropDownClosed, ...) as its window's own message would.
+        public static void Invoke(object target, string method, object argument) =>
+            target.GetType().GetMethod(method, BindingFlags.NonPublic | BindingFlags.Instance, null, new[] { argument.GetType() }, null).Invoke(target, new[] { argument });
+
+        // Answers Yes to the next message box.
+        public static WhenOpen<Form> AnswerYes() =>
+            new WhenOpen<Form>(box => box.Controls.OfType<Button>().First(b => b.Text.Replace("&", "") == "Yes").PerformClick(),
+                               f => f.GetType().Name.Contains("MessageBox"));
+
         public void Dispose()
         {
             Application.Idle -= idle;
@@ -45,6 +54,9 @@ namespace Milaria.Tests
     public class DataGridTests
     {
         private const string User = "gridtester";
+
+        // The per-user layout file Personalize reads and the form's closing writes.
+        private static readonly string PersonalFile = Path.Combine(Path.GetDirectoryName(Application.StartupPath), "Personal", User + ".jsx");
 
         private static Czz_Ctl_DataGrid NewGrid(Form form)
         {
@@ -71,14 +83,13 @@ namespace Milaria.Tests
         private static void RightClick(Czz_Ctl_DataGrid grid)
         {
             Type.GetType("Milaria.Common.AuthClient, Milaria.Common.AuthClient", true).GetField("_ID_USER", BindingFlags.NonPublic | BindingFlags.Static).SetValue(null, User);
-            typeof(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(grid, new object[] { new MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0) });
+            WhenOpen<Form>.Invoke(grid, "OnMouseClick", new MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0));
         }
 
         [Fact]
         public void LayoutIsSavedOnCloseRestoredKeptAfterARightClickAndReset()
         {
-            string file = Path.Combine(Path.GetDirectoryName(Application.StartupPath), "Personal", User + ".jsx");
-            File.Delete(file);
+            File.Delete(PersonalFile);
 
             var first = new Form { Name = "frmGridTest" };
             var grid = NewGrid(first);
@@ -88,7 +99,7 @@ namespace Milaria.Tests
             grid.Cols[2].Visible = false;
             grid.Cols[3].Width = width + 70;
             first.Close();
-            Assert.Contains("grdList", File.ReadAllText(file));
+            Assert.Contains("grdList", File.ReadAllText(PersonalFile));
 
             // A right-click personalizes again; closing afterwards keeps the saved layout.
             var again = new Form { Name = "frmGridTest" };
@@ -97,7 +108,7 @@ namespace Milaria.Tests
             again.Show();
             RightClick(grid);
             again.Close();
-            Assert.Contains("grdList", File.ReadAllText(file));
+            Assert.Contains("grdList", File.ReadAllText(PersonalFile));
 
             using (var second = new Form { Name = "frmGridTest" })
             {
@@ -109,21 +120,19 @@ namespace Milaria.Tests
                 RightClick(grid);
 
                 // "SHEET 초기화" asks first; Yes puts the designed layout back and drops the saved entry.
-                using (new WhenOpen<Form>(box => box.Controls.OfType<Button>().First(b => b.Text.Replace("&", "") == "Yes").PerformClick(),
-                                          f => f.GetType().Name.Contains("MessageBox")))
+                using (WhenOpen<Form>.AnswerYes())
                     MenuItem(grid, "SHEET 초기화").PerformClick();
                 Assert.True(grid.Cols[2].Visible);
                 Assert.Equal(width, grid.Cols[3].Width);
-                Assert.DoesNotContain("grdList", File.ReadAllText(file));
+                Assert.DoesNotContain("grdList", File.ReadAllText(PersonalFile));
             }
-            File.Delete(file);
+            File.Delete(PersonalFile);
         }
 
         [Fact]
         public void ConfigDialogSavesTickedColumnsAndWidthsAndKeepsTheWidthOfAClearedCell()
         {
-            string file = Path.Combine(Path.GetDirectoryName(Application.StartupPath), "Personal", User + ".jsx");
-            File.Delete(file);
+            File.Delete(PersonalFile);
             using (var form = new Form { Name = "frmGridConfig" })
             {
                 var grid = NewGrid(form);
@@ -138,8 +147,7 @@ namespace Milaria.Tests
                     cells.SetCellCheck(1, 2, CheckEnum.Unchecked);
                     cells[2, 1] = 120;
                     cells[2, 3] = "";
-                    using (new WhenOpen<Form>(box => box.Controls.OfType<Button>().First(b => b.Text.Replace("&", "") == "Yes").PerformClick(),
-                                              f => f.GetType().Name.Contains("MessageBox")))
+                    using (WhenOpen<Form>.AnswerYes())
                         WhenOpen<Form>.Click(dlg, "btnSave");
                 }))
                     MenuItem(grid, "SHEET 설정").PerformClick();
@@ -147,9 +155,9 @@ namespace Milaria.Tests
                 Assert.False(grid.Cols[2].Visible);
                 Assert.Equal(120, grid.Cols[1].Width);
                 Assert.Equal(width, grid.Cols[3].Width);
-                Assert.Contains("frmGridConfig", File.ReadAllText(file));
+                Assert.Contains("frmGridConfig", File.ReadAllText(PersonalFile));
             }
-            File.Delete(file);
+            File.Delete(PersonalFile);
         }
 
         [Fact]

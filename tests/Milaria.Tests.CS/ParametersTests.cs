@@ -1,7 +1,6 @@
 using System;
 using System.Collections.Generic;
 using System.Data;
-using System.Reflection;
 using System.Windows.Forms;
 using Milaria.Common;
 using Milaria.Common.DataGrid;
@@ -121,10 +120,10 @@ namespace Milaria.Tests
                     // Picking Int in the SqlDbType row's list sets the size row to Int's 4.
                     var grid = (C1.Win.C1FlexGrid.C1FlexGrid)WhenOpen<Form>.Find(d, "grdInfo");
                     grid.Select(6, 1);
-                    Invoke(grid, "ProcessDataGridViewKey", new KeyEventArgs(Keys.F2));
+                    WhenOpen<Form>.Invoke(grid, "ProcessDataGridViewKey", new KeyEventArgs(Keys.F2));
                     var combo = (ComboBox)grid.Editor;
                     combo.SelectedItem = "Int";
-                    Invoke(combo, "OnDropDownClosed", EventArgs.Empty);
+                    WhenOpen<Form>.Invoke(combo, "OnDropDownClosed", EventArgs.Empty);
                     Assert.Equal("4", grid.GetData(5, 1));
                     WhenOpen<Form>.Click(d, "btnOK");
                 }))
@@ -156,11 +155,6 @@ namespace Milaria.Tests
                 WhenOpen<Form>.Click(d, "btnCancel");
             }))
                 dlg.ShowDialog();
-        }
-
-        private static void Invoke(object target, string method, object argument)
-        {
-            target.GetType().GetMethod(method, BindingFlags.NonPublic | BindingFlags.Instance, null, new[] { argument.GetType() }, null).Invoke(target, new[] { argument });
         }
     }
 }
