@@ -185,7 +185,7 @@ Public Class Czz_Ctl_RemotingConfig
 
             End Try
 
-            If pFormName.Substring(0, 4).ToUpper = "MILARIA" Then
+            If pFormName.ToUpper.StartsWith("MILARIA") Then
                 oType = oAsm.GetType(pFormName, True, True)
             Else
                 oType = oAsm.GetType("Milaria.Forms." & pFormName, True, True)
@@ -410,7 +410,7 @@ Public Class Czz_Ctl_RemotingConfig
 
             End Try
 
-            If pFormName.Substring(0, 4).ToUpper = "MILARIA" Then
+            If pFormName.ToUpper.StartsWith("MILARIA") Then
                 oType = oAsm.GetType(pFormName, True, True)
             Else
                 oType = oAsm.GetType("Milaria.Forms." & pFormName, True, True)

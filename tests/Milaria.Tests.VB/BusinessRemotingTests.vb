@@ -302,6 +302,14 @@ Public Class BusinessRemotingTests
         Assert.Equal({"N", "Y"}, chosen())
     End Sub
 
+    ' A screen named in full is taken as it is; a short name would be put under Milaria.Forms.
+    <Fact>
+    Public Sub CreateFormWithRegObjTakesAFullFormNameAsItIs()
+        Using f As Form = Milaria.Common.Czz_Ctl_RemotingConfig.CreateFormWithRegObj("Milaria.Forms", "Milaria.Forms.Czz_uif_VersionInfoDlg", Site, Nothing)
+            Assert.IsType(Of Milaria.Forms.Czz_uif_VersionInfoDlg)(f)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub GetTokenAsksTheSsoServiceOfTheSetting()
         Dim sso As Czz_Biz_Get_Token = Remote(Of Czz_Biz_Get_Token)()
