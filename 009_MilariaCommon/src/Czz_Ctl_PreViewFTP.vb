@@ -25,8 +25,8 @@ Public Class Czz_Ctl_PreViewFTP
     Private _strModuleFilePath As String = ""
 
     ''' <summary>
-    ''' Load blanks the name box and forces the size limit back to 1 MB, so strServerFilePath and
-    ''' MxFileSize must be set after the control has loaded or their effect is lost.
+    ''' Load blanks the name box, so strServerFilePath must be set after the control has loaded or
+    ''' its effect is lost.
     ''' </summary>
     Private Sub Czz_Ctl_PreViewFTP_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
@@ -38,7 +38,6 @@ Public Class Czz_Ctl_PreViewFTP
             _txtNM_FileName.BackColor = MilariaColor.ControlReadonlyColor
 
             _txtNM_FileName.Text = ""
-            _MxFileSize = 1
         Catch ex As Exception
             Czz_Ctl_Message.DisplayMsg(ex, "[Czz_Ctl_PreViewFTP_Load" & ucME)
         End Try
@@ -95,12 +94,10 @@ Public Class Czz_Ctl_PreViewFTP
         Try
 
             If MyOpenFileDialog1.ShowDialog() = DialogResult.OK Then
-                _strClientFilePath = MyOpenFileDialog1.FileName
-
                 '------------------------------------------
                 '업로드 파일크기 확인
                 '------------------------------------------
-                Dim MyFileInfo As New System.IO.FileInfo(_strClientFilePath)
+                Dim MyFileInfo As New System.IO.FileInfo(MyOpenFileDialog1.FileName)
                 ' The limit is MxFileSize megabytes in bytes, e.g. 1 gives 1,048,576. The product
                 ' is Integer, so MxFileSize must stay below 2048.
                 If MyFileInfo.Length > (1024 * 1024 * _MxFileSize) Then
@@ -108,6 +105,7 @@ Public Class Czz_Ctl_PreViewFTP
                     Exit Sub
                 End If
                 '------------------------------------------
+                _strClientFilePath = MyOpenFileDialog1.FileName
                 _txtNM_FileName.Text = IO.Path.GetFileName(_strClientFilePath)
                 _strServerFilePathNew = _strModuleFilePath + _txtNM_FileName.Text
                 _boolYnChangeFile = True

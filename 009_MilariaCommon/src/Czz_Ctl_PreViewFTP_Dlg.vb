@@ -388,7 +388,6 @@ Partial Friend Class Czz_Ctl_PreViewFTP_Dlg
         Try
             If dlgOpen.ShowDialog = Windows.Forms.DialogResult.OK Then
 
-                _strClientFilePath = dlgOpen.FileName               '선택한 파일의 전체경로
                 '----------------------------------
                 '2009.03.20 : MxFileSize 기본값 수정.
                 '             첨부파일 size 체크.
@@ -396,7 +395,7 @@ Partial Friend Class Czz_Ctl_PreViewFTP_Dlg
                 With Me
                     ' FileInfo.Length throws if the file is gone by now, and the Catch below
                     ' reports it.
-                    Dim _fi As New FileInfo(._strClientFilePath)
+                    Dim _fi As New FileInfo(dlgOpen.FileName)
 
                     ' The limit is MxFileSize megabytes in bytes: 3 gives 3 * 1048576 =
                     ' 3145728. A file of exactly that size passes because the test is strictly
@@ -407,13 +406,13 @@ Partial Friend Class Czz_Ctl_PreViewFTP_Dlg
 
                         Czz_Ctl_Message.DisplayMsg("최대 " & ._MxFileSize.ToString() & " MB 까지만 업로드 가능합니다.")
 
-                        ' At this point _strClientFilePath already holds the rejected path.
-                        ' The shown name, the change flag and ChangedFile are left as they
-                        ' were.
+                        ' The path, the shown name, the change flag and ChangedFile are left
+                        ' as they were.
                         Return
                     End If
                 End With
 
+                _strClientFilePath = dlgOpen.FileName               '선택한 파일의 전체경로
                 ' The file name of the local path. MaxLength 16 on the box limits only typing,
                 ' not this assignment, so longer names are kept in full.
                 _txtNM_FileName.Text = IO.Path.GetFileName(_strClientFilePath) '파일명

@@ -263,6 +263,20 @@ Public Class PostCodeFtpTests
     End Sub
 
     <Fact>
+    Public Sub PreViewFtpKeepsTheEarlierFileWhenTheNextIsRefused()
+        Dim dir As String = LocalFiles("a.jpg", "a")
+        File.WriteAllBytes(dir & "\big.jpg", New Byte(1024 * 1024) {})
+        Using host As New Form, ctl As New Czz_Ctl_PreViewFTP
+            host.Controls.Add(ctl)
+            host.Show()
+            Attach(ctl, dir & "\a.jpg")
+            Assert.Equal({"최대 1 MB 까지만 업로드 가능합니다."}, Attach(ctl, dir & "\big.jpg"))
+            Assert.Equal("a.jpg", ctl.txtNM_FileName.Text)
+            Assert.EndsWith("a.jpg", ctl.strClientFilePath)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PreViewFtpFinalWorkReplacesTheServerFileAndPreviewDownloadsIt()
         FtpLogin()
         Dim folder As String = NewName("PV")
