@@ -360,9 +360,7 @@ Public Class AuthClient
     End Sub
 
     Public Shared Sub SetDept(ByVal strDeptCode As String)
-        ' This reloads through SetUserInfo with the default IP and site, so Local_IP becomes ""
-        ' and CD_DBINFO goes back to the default site.
-        Call SetUserInfo(_ID_USER, strDeptCode)
+        Call SetUserInfo(_ID_USER, strDeptCode, _LocalIP, _CD_DBINFO)
     End Sub
 
     Public Shared Sub sbRefreshAuthTable(ByRef AuthTable As DataTable, Optional ByVal strForm As String = "")
