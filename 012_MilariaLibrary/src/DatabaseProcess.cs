@@ -769,13 +769,6 @@ namespace Milaria.Library
         {
             try
             {
-                int iCount = 0;
-                for (iCount = 0; iCount < tableNames.Length; iCount++)
-                {
-                    if (!dataSet.Tables.Contains(tableNames[iCount]))
-                        dataSet.Tables.Add(tableNames[iCount]);
-                }
-
                 ParametersCollectionAssembly paramAssembly = XMLtoParametersCollectionAssembly(parameter, ParameterTypeEnum.Select);
                 int rows = 0;
 
@@ -791,6 +784,12 @@ namespace Milaria.Library
                 else
                 {
                     this.Select(dataSet, selectSP, null);
+                }
+
+                int iCount = 0;
+                for (iCount = 0; iCount < tableNames.Length; iCount++)
+                {
+                    dataSet.Tables[iCount].TableName = tableNames[iCount];
                 }
 
                 return rows;
@@ -924,13 +923,6 @@ namespace Milaria.Library
                 string strReturnValue = string.Empty;
                 DataSet dataset = new DataSet();
 
-                int iCount = 0;
-                for (iCount = 0; iCount < tableNames.Length; iCount++)
-                {
-                    if (!dataset.Tables.Contains(tableNames[iCount]))
-                        dataset.Tables.Add(tableNames[iCount]);
-                }
-
                 ParametersCollectionAssembly paramAssembly = XMLtoParametersCollectionAssembly(parameter, ParameterTypeEnum.Select);
 
                 if (paramAssembly != null)
@@ -945,6 +937,12 @@ namespace Milaria.Library
                 else
                 {
                     this.Select(dataset, selectSP, null);
+                }
+
+                int iCount = 0;
+                for (iCount = 0; iCount < tableNames.Length; iCount++)
+                {
+                    dataset.Tables[iCount].TableName = tableNames[iCount];
                 }
 
                 if (dataset.Tables.Count > 0 && dataset.Tables[0].Rows.Count > 0)

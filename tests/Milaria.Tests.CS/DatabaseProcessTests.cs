@@ -92,6 +92,20 @@ namespace Milaria.Tests
         }
 
         [Fact]
+        public void SelectDataNamesTheFilledTablesFromTheArray()
+        {
+            DataSet ds = new DataSet();
+            using (DatabaseProcess db = Open())
+            {
+                InsertItems(db);
+                db.SelectData(ds, new[] { "ITEM", "SUM" }, "TST_ITEM_SELECT", ByPrefix(_cd));
+                Assert.Equal(_cd + "A", db.SelectData(new[] { "ITEM" }, "TST_ITEM_SELECT", ByPrefix(_cd)));
+            }
+            Assert.Equal(2, ds.Tables["ITEM"].Rows.Count);
+            Assert.Equal(2L, ds.Tables["SUM"].Rows[0]["CNT"]);
+        }
+
+        [Fact]
         public void SelectAsXmlDelimitedTextAndFirstCell()
         {
             using (DatabaseProcess db = Open())
