@@ -458,8 +458,10 @@ Public Property DateFont() As Font
             Select Case Me.mDateFormat
                 Case CStr(DateFormat_enum.YYYY)
                     calendarForm.Size = New System.Drawing.Size(163, 87)
+                    calendarForm.btnOK1.Visible = True : calendarForm.btnCancel1.Visible = True
                 Case CStr(DateFormat_enum.YYYY_MM)
                     calendarForm.Size = New System.Drawing.Size(163, 87)
+                    calendarForm.btnOK1.Visible = True : calendarForm.btnCancel1.Visible = True
                 Case CStr(DateFormat_enum.YYYY_MM_DD)
             End Select
 

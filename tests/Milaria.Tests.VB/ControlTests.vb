@@ -120,7 +120,7 @@ Public Class ControlTests
     End Sub
 #End Region
 
-#Region "010 Czz_Ctl_TextCalendar, 002 Czz_Ctl_NewCalendar"
+#Region "010 Czz_Ctl_TextCalendar, 002 Czz_Ctl_NewCalendar and Czz_Ctl_Calendar"
     <Theory>
     <InlineData(0, 1, "20240315", "2024-03-15", "20240315")>
     <InlineData(1, 3, "2024.03", "2024.03", "202403")>
@@ -176,6 +176,23 @@ Public Class ControlTests
             cal.OpenCalendar()
             Assert.Equal("2022-12-01", cal.TextInCalendar)
             Assert.Equal("20221201", cal.DateText)
+        End Using
+    End Sub
+
+    ' In YYYY_MM the popup is cut to the year/month arrows and its own small OK: a month stepped to there is the value.
+    <Fact>
+    Public Sub Calendar_YearMonth_MonthSteppedToAndConfirmed()
+        Dim cal As New Czz_Ctl_Calendar With {.DateFormat = Czz_Ctl_Calendar.DateFormat_enum.YYYY_MM, .SetDate = "20240315"}
+        Using f As Form = Host(cal), answer As New ModalAnswer(Function(dlg)
+                                                                   If dlg.GetType().Name <> "CalendarForm" Then Return False
+                                                                   Inner(Of Button)(dlg, "btnNextMonth").PerformClick()
+                                                                   Inner(Of Button)(dlg, "btnOK1").PerformClick()
+                                                                   If dlg.DialogResult = DialogResult.None Then dlg.Close()
+                                                                   Return True
+                                                               End Function)
+            cal.OpenCalendar()
+            Assert.Equal("2024-04", cal.DateValue)
+            Assert.Equal("202404", cal.DateText)
         End Using
     End Sub
 #End Region
