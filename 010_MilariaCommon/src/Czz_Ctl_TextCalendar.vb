@@ -781,6 +781,7 @@ Category("_Milaria.Dialog")> _
                             txtCalendar.ForeColor = Color.Blue
                         ElseIf dlgCalendar.SelectionStart.DayOfWeek = DayOfWeek.Sunday Then
                             txtCalendar.ForeColor = Color.Red
+                        Else : txtCalendar.ForeColor = SystemColors.WindowText
                         End If
                     Else
                         txtCalendar.ForeColor = SystemColors.WindowText

@@ -79,6 +79,28 @@ Public Class ControlTests2
         End Using
     End Sub
 
+    ' With btxtForeColor a Saturday picked is blue; a weekday picked after it is back in the window text colour.
+    <Fact>
+    Public Sub TextCalendar_WeekendColour_WeekdayPickedAfterASaturdayLosesIt()
+        Dim cal As New Czz_Ctl_TextCalendar With {.btxtForeColor = True}
+        Dim picks As New Queue(Of String)({"2024-3-16", "2024-3-15"})
+        Using f As Form = T.Host(cal), answer As New T.ModalAnswer(Function(dlg)
+                                                                       If dlg.GetType().Name <> "CalendarForm" Then Return False
+                                                                       Dim pick As String = picks.Dequeue()
+                                                                       T.Inner(Of Panel)(dlg, "pnlCal1").Controls(0).Controls.Cast(Of Button)().Single(Function(b) CStr(b.Tag) = pick).PerformClick()
+                                                                       Return True
+                                                                   End Function)
+            Dim box As TextBox = T.Inner(Of TextBox)(cal, "txtCalendar")
+            T.TypeText(box, "20240310")
+            T.Leave(box)
+            T.Raise(T.Inner(Of PictureBox)(cal, "btnOpenCalen"), "OnClick", EventArgs.Empty)
+            Assert.Equal(Color.Blue, box.ForeColor)
+            T.Raise(T.Inner(Of PictureBox)(cal, "btnOpenCalen"), "OnClick", EventArgs.Empty)
+            Assert.Equal("2024-03-15", cal.TextInCalendar)
+            Assert.Equal(SystemColors.WindowText, box.ForeColor)
+        End Using
+    End Sub
+
     ' 002's popup builds the month's day cells when it loads; Esc pressed on a cell closes it and the text stays.
     <Fact>
     Public Sub NewCalendar_PopupShowsTheDayCells_EscClosesIt()
