@@ -125,12 +125,12 @@ Partial Public Class Czz_uif_Base
             pnlRightSize.Visible = True : pnlBottomSize.Visible = True : pnlRBSize.Visible = True
             pnlRTSize.Visible = True : pnlLTSize.Visible = True : pnlLBSize.Visible = True
             Me.WindowState = FormWindowState.Normal
-            pcbMaximize.BackgroundImage = My.Resources.버튼_창조절_창축소_오버
+            pcbMaximize.BackgroundImage = My.Resources.버튼_창조절_전체화면_오버
         Else
             pnlRightSize.Visible = False : pnlBottomSize.Visible = False : pnlRBSize.Visible = False
             pnlRTSize.Visible = False : pnlLTSize.Visible = False : pnlLBSize.Visible = False
             Me.WindowState = FormWindowState.Maximized
-            pcbMaximize.BackgroundImage = My.Resources.버튼_창조절_전체화면_오버
+            pcbMaximize.BackgroundImage = My.Resources.버튼_창조절_창축소_오버
         End If
     End Sub
 #End Region
@@ -268,9 +268,9 @@ Partial Public Class Czz_uif_Base
                                 lngLoop = 1
                             ElseIf e.KeyCode = Keys.Q AndAlso Me.tbbQuery.Visible = True AndAlso Me.tbbQuery.Enabled = True Then
                                 lngLoop = 4
-                            ElseIf e.KeyCode = Keys.E AndAlso Me.tbbQuery.Visible = True AndAlso Me.tbbExcel.Enabled = True Then
+                            ElseIf e.KeyCode = Keys.E AndAlso Me.tbbExcel.Visible = True AndAlso Me.tbbExcel.Enabled = True Then
                                 lngLoop = 7
-                            ElseIf e.KeyCode = Keys.P AndAlso Me.tbbQuery.Visible = True AndAlso Me.tbbPrint.Enabled = True Then
+                            ElseIf e.KeyCode = Keys.P AndAlso Me.tbbPrint.Visible = True AndAlso Me.tbbPrint.Enabled = True Then
                                 lngLoop = 6
                             End If
                             If lngLoop > -1 Then

@@ -63,12 +63,11 @@ Partial Public Class Czz_uif_Base
                 Else
                     txtCtl = CType(cControl.Controls(j), TextBox)
                 End If
-                ' ImeMode is forced to NoControl in every case, so input method handling is left
-                ' to the system.
+                ' A text box set to ImeMode.Disable keeps it; every other one is switched to
+                ' NoControl, so input method handling is left to the system.
                 If txtCtl.ImeMode <> ImeMode.Disable Then
                     txtCtl.ImeMode = ImeMode.NoControl
                 End If
-                txtCtl.ImeMode = ImeMode.NoControl
                 ' The value is cleared even when TabStop is False. Only the read-only state and
                 ' colour depend on TabStop.
                 If pValueClear Then

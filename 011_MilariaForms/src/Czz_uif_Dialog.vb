@@ -309,7 +309,7 @@ Public Class Czz_uif_Dialog
         _CurrentAuth.ERP_TITLENAME = Milaria.Common.AuthClient.ERP_TITLENAME
         _CurrentAuth.CD_DBINFO = Milaria.Common.AuthClient.CD_DBINFO
 
-        _CurrentAuth.Local_IP = AuthClient.Local_IP
+        _CurrentAuth.Local_IP = Milaria.Common.AuthClient.Local_IP
 
     End Sub
 

@@ -221,9 +221,10 @@ Public Class FormTests
         End Using
     End Sub
 
-    ' Ctrl+E with the example's session (Excel allowed): the grid's header and rows go to a new Excel_<time>.csv.
+    ' Ctrl+E with the example's session (Excel allowed): the grid's header and rows go to a new Excel_<time>.csv; once
+    ' the screen hides its Excel button, Ctrl+E writes nothing.
     <Fact>
-    Public Sub Example_CtrlE_WritesTheGridRowsToAnExcelFile()
+    Public Sub Example_CtrlE_WritesTheGridRowsToAnExcelFile_NothingWithTheExcelButtonHidden()
         ResetItems()
         Dim folder As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
         If folder = "" OrElse Not Directory.Exists(folder) Then folder = Path.GetTempPath()
@@ -231,6 +232,8 @@ Public Class FormTests
         Using f As FormsExample.CEX_FRM_ITEM = Open(Of FormsExample.CEX_FRM_ITEM)(), answer As New ControlTests.ModalAnswer
             FormsExample.ExampleMain.SetSession()
             Key(f, Keys.F5)
+            Key(f, Keys.Control Or Keys.E)
+            f.Controls.Find("pcbExcel", True)(0).Visible = False
             Key(f, Keys.Control Or Keys.E)
             Assert.Empty(answer.Messages)
         End Using
