@@ -293,8 +293,9 @@ Public Class Czz_Ctl_Message
             oForm.TopMost = bltopMost
 
             ' exc is now the last exception the walk reached, not the one passed in; a ◇ message
-            ' here gets the compact OK-only layout.
+            ' here gets the compact OK-only layout and is shown without the marker.
             If exc.Message.StartsWith("◇") Then
+                oForm.tbMessage.Text = exc.Message.Replace("◇", "")
                 oForm.POk.Visible = True
                 oForm.pnlBottom.Controls.Add(oForm.POk)
                 oForm.POk.Location = New System.Drawing.Point(180, 6)
@@ -310,7 +311,7 @@ Public Class Czz_Ctl_Message
                 oForm.Size = New System.Drawing.Size(485, 350)
                 oForm.pnlBase.Size = New System.Drawing.Size(475, 340)
                 oForm.pnlDetail.Visible = True
-                oForm.POkEx.Location = New System.Drawing.Point(62, 6)
+                oForm.POkEx.Location = New System.Drawing.Point(121, 6)
                 oForm.btn_Expand1.Visible = False
                 oForm.tbDetail.Visible = True
                 oForm.btn_Short1.Visible = True

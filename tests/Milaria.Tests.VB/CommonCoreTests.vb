@@ -272,6 +272,13 @@ Public Class CommonCoreTests
                            Return Nothing
                        End Function, "btn_OK", seen)
             Assert.Equal(New String() {"POk", "저장할 자료가 없습니다.", ""}, seen)
+
+            ' The same message thrown by a screen's save handler itself, with no inner exception.
+            WithDialog(Function()
+                           Czz_Ctl_Message.DisplayMsg(New Exception("◇저장할 자료가 없습니다."), , , , owner)
+                           Return Nothing
+                       End Function, "btn_OK", seen)
+            Assert.Equal(New String() {"POk", "저장할 자료가 없습니다."}, seen.Take(2).ToArray())
         End Using
     End Sub
 
