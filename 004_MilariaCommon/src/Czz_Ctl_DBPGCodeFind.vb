@@ -413,7 +413,7 @@ Public Class Czz_Ctl_DBPGCodeFind
             dx.strFindText = strFindText
 
             ''Paramit 사용하더라도 위에 허용후 다시 쓰이게됨
-            dx.cboFind.SelectedIndex = nTyGubun - 1
+            dx.cboFind.SelectedIndex = If(nTyGubun = 0, 2, nTyGubun) - 1
 
 
             dx.UserData = UserData
@@ -558,7 +558,7 @@ Public Class Czz_Ctl_DBPGCodeFind
             dx.strFindText = strFindText
 
             ''Paramit 사용하더라도 위에 허용후 다시 쓰이게됨
-            dx.cboFind.SelectedIndex = nTyGubun - 1
+            dx.cboFind.SelectedIndex = If(nTyGubun = 0, 2, nTyGubun) - 1
 
 
             dx.UserData = UserData
@@ -680,7 +680,7 @@ Public Class Czz_Ctl_DBPGCodeFind
             ' nTyGubun is a 1-based index into cboFind. When it is 0 it is picked once. It becomes
             ' 2 if the first character takes two bytes in Korean code page 949, else 1 if
             ' CboFindList has one entry or the text is not empty. Empty text with several entries
-            ' leaves 0, which clears the combo selection in the dialog. Once set, it stays for
+            ' leaves 0, which the dialog takes as 2, as its Load does. Once set, it stays for
             ' later searches on this instance.
             If nTyGubun = 0 Then
                 If Len(strFindText) > 0 AndAlso System.Text.Encoding.GetEncoding(949).GetByteCount(strFindText.Chars(0)) = 2 Then
@@ -885,12 +885,10 @@ Public Class Czz_Ctl_DBPGCodeFind
                                 Case Czz_Enum_CryptographyType.SHA_ENC
                                     '되돌릴수 없습니다.
                             End Select
-                            Result.Rows.Add(ds.Tables(0).Rows(0).Item(indx))
-                        Else
-                            Result.Rows.Add(ds.Tables(0).Rows(0).Item(indx))
                         End If
 
                     Next
+                    Result = ds.Tables(0)
                 ElseIf ds.Tables(0).Rows.Count = 1 And DialogShowAlways = True Or ds.Tables(0).Rows.Count > 1 Then
                     gridCount = True
                     Result = openDlgList(strFindText, ds)

@@ -23,7 +23,7 @@ Public Class Czz_Ctl_DBPGCodeFind_Ctl
     Private CodeFind As Czz_Ctl_DBPGCodeFind
     Protected Const PASSWORDTEXT As String = "********"    '패스워드 타입의 경우 Display
     Private IsFromFindCode As Boolean
-    Private strFindText As String
+    Private strFindText As String = ""
 
     Private bAccessKey As Boolean
 #Region " Properties "

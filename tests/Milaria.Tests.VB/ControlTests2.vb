@@ -186,6 +186,47 @@ Public Class ControlTests2
             Assert.Equal("다", ctl.DescText)
         End Using
     End Sub
+
+    ' The issue's form: 12 codes QX-001 (부속 001) to QX-012 of group PG, pages of 10.
+    Private Shared Function PGCodes(ByVal multi As Boolean) As Czz_Ctl_DBPGCodeFind_Ctl
+        T.LogIn()
+        T.Rows("PG", Enumerable.Range(1, 12).Select(Function(n) {"QX-" & n.ToString("000"), "부속 " & n.ToString("000"), "", "Y", Date.Today.ToString("yyyyMMdd")}).ToArray())
+        Return New Czz_Ctl_DBPGCodeFind_Ctl With {.SelectDB = "TELTAVAN", .ValidateBefoeClick = True, .DialogNumberOfDataOnGrid = 10, .AllowMultiRowSel = multi}
+    End Function
+
+    ' The search button on an untouched box searches as an empty box does, and an empty search opens the dialog
+    ' again after a code search.
+    <Fact>
+    Public Sub PGCodeFind_UntouchedBox_AndEmptyAfterCodeSearch_OpenDialog()
+        Dim ctl = PGCodes(False)
+        Dim seen As New List(Of String), calls As Integer
+        Using f As Form = T.Host(ctl), answer As New T.ModalAnswer(Function(form)
+                                                                       Dim dlg = TryCast(form, Czz_Ctl_DBPGCodeFind_Dlg)
+                                                                       If dlg Is Nothing OrElse seen.Count = calls Then Return False
+                                                                       seen.Add(dlg.tspPgNum.Items.Count & ":" & dlg.grdData(dlg.grdData.Rows.Count - 1, 1))
+                                                                       dlg.btnCancel.PerformClick()
+                                                                       Return False
+                                                                   End Function)
+            ctl.SpName = "SCZZ_PGCODEFIND_SELECT"
+            calls = 1 : ctl.FindCode()
+            calls = 2 : ctl.FindCode("QX-01")
+            calls = 3 : ctl.FindCode("")
+            Assert.Empty(answer.Messages)
+            Assert.Equal({"2:QX-010", "1:QX-012", "2:QX-010"}, seen)
+        End Using
+    End Sub
+
+    ' With AllowMultiRowSel one hit comes back as one row, without the dialog.
+    <Fact>
+    Public Sub PGCodeFind_MultiRowSel_OneHit_FillsBoxes()
+        Dim ctl = PGCodes(True)
+        Using f As Form = T.Host(ctl), answer As New T.ModalAnswer()
+            ctl.SpName = "SCZZ_PGCODEFIND_SELECT"
+            ctl.FindCode("QX-005")
+            Assert.Empty(answer.Messages)
+            Assert.Equal({"QX-005", "부속 005"}, {ctl.FindText, ctl.DescText})
+        End Using
+    End Sub
 #End Region
 
 #Region "005 BtnCtl, 026 Czz_Ctl_Button / Czz_PopupBase"
