@@ -385,7 +385,7 @@ Public Class Czz_Ctl_DBPGCodeFind_Ctl
         End Set
     End Property
     Private _nTyGubun As Integer
-    Private _Params As NewCodeFindParameters
+    Private _Params As New NewCodeFindParameters
 
 
     '@@@@@@@@@@ Control 속성정보
@@ -711,7 +711,7 @@ Public Class Czz_Ctl_DBPGCodeFind_Ctl
     End Property
 #End Region
 
-    Private Sub Czz_Ctl_DBNewCodeFind_Ctl_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Czz_Ctl_DBNewCodeFind_Ctl_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             txtDS_Code.BackColor = Library.MilariaColor.ControlReadonlyColor
             txtDS_Code.ReadOnly = True
