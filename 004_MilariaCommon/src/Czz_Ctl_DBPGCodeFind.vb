@@ -26,7 +26,7 @@ Public Class Czz_Ctl_DBPGCodeFind
 
     Dim SelectDB As String
     ''' <summary>
-    ''' Shown instead of the value of a CryptCols column when EncrytTypeFindText is NONE_ENC.
+    ''' Shown instead of the value of a CryptCols column whose type is NONE_ENC.
     ''' </summary>
     Protected Const PASSWORDTEXT As String = "********"
 
@@ -612,6 +612,18 @@ Public Class Czz_Ctl_DBPGCodeFind
             dx.iSelPageCount = nPageCount
 
             dx.IsUseComboList = IsUseComboList
+            dx.IsUseChkBox = IsUseChkBox
+            dx.IsChkBoxValue = IsChkBoxValue
+            dx.IsUseDate = IsUseDate
+            dx.FrDate = FrDate
+            dx.ToDate = ToDate
+            dx.CboUserDataText = CboUserDataText
+            dx.CboUserDataValue = CboUserDataValue
+            dx.CboUserDataVisible = CboUserDataVisible
+            dx.CboUserDataWidth = CboUserDataWidth
+            dx.CboUserDataColumnName = CboUserDataColumnName
+            dx.CboLineSelect = CboLineSelect
+            dx.LoginWin = LoginWin
             dx.IsUseIndispensable = IsUseIndispensable
 
             dx.DialogWidthSetting = DialogWidthSetting
@@ -752,13 +764,13 @@ Public Class Czz_Ctl_DBPGCodeFind
                     gridCount = True
                     ReDim Result(ds.Tables(0).Columns.Count - 1)
                     For indx As Integer = 0 To ds.Tables(0).Columns.Count - 1
-                        ' CryptCols keys are 1-based column positions, hence indx + 1. Every
-                        ' listed column follows the one EncrytTypeFindText setting: AES_ENC is
+                        ' CryptCols keys are 1-based column positions, hence indx + 1. Each
+                        ' listed column follows its own type in CryptCols: AES_ENC is
                         ' decrypted, NONE_ENC is masked with PASSWORDTEXT, and SHA_ENC is passed
                         ' through because a hash cannot be turned back. CryptCols must not be
                         ' Nothing on this path.
                         If CryptCols.ContainsKey(indx + 1) = True Then
-                            Select Case EncrytTypeFindText
+                            Select Case CryptCols(indx + 1)
                                 Case Czz_Enum_CryptographyType.AES_ENC
                                     Result(indx) = Czz_Lib_Cryptography.GetAESDecrypt(ds.Tables(0).Rows(0).Item(indx))
                                 Case Czz_Enum_CryptographyType.NONE_ENC
@@ -877,7 +889,7 @@ Public Class Czz_Ctl_DBPGCodeFind
                     gridCount = True
                     For indx As Integer = 0 To ds.Tables(0).Columns.Count - 1
                         If CryptCols.ContainsKey(indx + 1) = True Then
-                            Select Case EncrytTypeFindText
+                            Select Case CryptCols(indx + 1)
                                 Case Czz_Enum_CryptographyType.AES_ENC
                                     ds.Tables(0).Rows(0).Item(indx) = Czz_Lib_Cryptography.GetAESDecrypt(ds.Tables(0).Rows(0).Item(indx))
                                 Case Czz_Enum_CryptographyType.NONE_ENC
@@ -1000,7 +1012,6 @@ Public Class Czz_Ctl_DBPGCodeFind
                                                 Else
                                                     e.RowData.Parameters(i - 1).Value = strFindText
                                                 End If
-                                                e.RowData.Parameters(i - 1).Value = strFindText
                                         End Select
                                     End If
                                 Next

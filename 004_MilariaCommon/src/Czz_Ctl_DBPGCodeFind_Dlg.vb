@@ -285,6 +285,15 @@ Partial Public Class Czz_Ctl_DBPGCodeFind_Dlg
                     Dim i As Integer, ii As Integer = 0
                     Dim rtnboolean As Boolean = False
                     Dim Chk_Yn As Boolean = False
+                    ' @VALUE goes as the opener sends it: a non-empty term AES_ENC encrypted, NONE_ENC
+                    ' as its SHA-512 hash, otherwise as typed.
+                    Dim findValue As String = strFindText
+                    If Not strFindText = "" Then
+                        Select Case EncrytTypeFindText
+                            Case Czz_Enum_CryptographyType.AES_ENC : findValue = Cryptography.Czz_Lib_Cryptography.GetAESEncrypt(strFindText)
+                            Case Czz_Enum_CryptographyType.NONE_ENC : findValue = Cryptography.Czz_Lib_Cryptography.GetSHA512(strFindText)
+                        End Select
+                    End If
                     ' With more than six procedure parameters and no @CHK_YN among them, UserData
                     ' must be set. Otherwise a message is shown and no parameter value is assigned
                     ' for this query.
@@ -319,7 +328,7 @@ Partial Public Class Czz_Ctl_DBPGCodeFind_Dlg
                                 Case "@PAGE_SZ"
                                     e.RowData.Parameters(i - 1).Value = DialogNumberOfDataOnGrid
                                 Case "@VALUE"
-                                    e.RowData.Parameters(i - 1).Value = strFindText
+                                    e.RowData.Parameters(i - 1).Value = findValue
                                 Case "@PAGE_NO"
                                     e.RowData.Parameters(i - 1).Value = iSelPageNo
                                 Case "@CHK_YN"
@@ -364,7 +373,7 @@ Partial Public Class Czz_Ctl_DBPGCodeFind_Dlg
                                         Case NewCFParamType.TYPE_TY : e.RowData.Parameters(i - 1).Value = sTYPE
                                         Case NewCFParamType.PAGE_SZ : e.RowData.Parameters(i - 1).Value = DialogNumberOfDataOnGrid
                                         Case NewCFParamType.PAGE_NO : e.RowData.Parameters(i - 1).Value = iSelPageNo
-                                        Case NewCFParamType.VALUE : e.RowData.Parameters(i - 1).Value = strFindText
+                                        Case NewCFParamType.VALUE : e.RowData.Parameters(i - 1).Value = findValue
                                     End Select
                                 End If
                             Next
