@@ -185,8 +185,8 @@ Public Class Czz_Ctl_DBCodeFind
 			End If
 
 			dx.strFindText = strFindText
-			' nTyGubun 1 and 2 map to combo indexes 0 and 1.
-			dx.cboFind.SelectedIndex = nTyGubun - 1
+			' nTyGubun 1 and 2 map to combo indexes 0 and 1; 0 is taken as 2, as the dialog's Load takes it.
+			dx.cboFind.SelectedIndex = If(nTyGubun = 0, 2, nTyGubun) - 1
 
 			dx.UserData = Me.UserData
 
@@ -266,7 +266,7 @@ Public Class Czz_Ctl_DBCodeFind
 			dx.YN_MultiRowSel = True
 
 			dx.strFindText = strFindText
-			dx.cboFind.SelectedIndex = nTyGubun - 1
+			dx.cboFind.SelectedIndex = If(nTyGubun = 0, 2, nTyGubun) - 1
 
 
 			dx.UserData = Me.UserData
@@ -384,10 +384,10 @@ Public Class Czz_Ctl_DBCodeFind
 
 				For iLoop = 0 To paramDs.Tables(0).Columns.Count - 1
 					' CryptCols keys are 1-based column numbers, so column iLoop is looked up as
-					' iLoop + 1. Every listed column uses EncrytTypeFindText, not the value stored
-					' in the dictionary.
+					' iLoop + 1. Each listed column is decrypted by its own type in the dictionary,
+					' as the dialog's grid does.
 					If CryptCols.ContainsKey(iLoop + 1) = True Then
-						Select Case EncrytTypeFindText
+						Select Case CryptCols(iLoop + 1)
 							Case Czz_Enum_CryptographyType.AES_128
 								strReturnVal(iLoop) = Czz_Lib_Cryptography.GetAESDecrypt(paramDs.Tables(0).Rows(0)(iLoop))
 							Case Czz_Enum_CryptographyType.SHA512
@@ -473,10 +473,11 @@ Public Class Czz_Ctl_DBCodeFind
 
 			If paramDs.Tables(0).Rows.Count = 1 And Me.DialogShowAlways = False Then
 				gridCount = True
+				returnDT = paramDs.Tables(0)
 
 				For iLoop = 0 To paramDs.Tables(0).Columns.Count - 1
 					If CryptCols.ContainsKey(iLoop + 1) = True Then
-						Select Case EncrytTypeFindText
+						Select Case CryptCols(iLoop + 1)
 							Case Czz_Enum_CryptographyType.AES_128
 								paramDs.Tables(0).Rows(0)(iLoop) = Czz_Lib_Cryptography.GetAESDecrypt(paramDs.Tables(0).Rows(0)(iLoop))
 							Case Czz_Enum_CryptographyType.SHA512
@@ -484,7 +485,6 @@ Public Class Czz_Ctl_DBCodeFind
 							Case Czz_Enum_CryptographyType.TEXT_PLAIN
 						End Select
 					End If
-					returnDT.Rows.Add(paramDs.Tables(0).Rows(0)(iLoop))
 				Next
 
 			ElseIf paramDs.Tables(0).Rows.Count = 1 And Me.DialogShowAlways = True _

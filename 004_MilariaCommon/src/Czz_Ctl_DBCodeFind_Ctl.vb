@@ -585,8 +585,8 @@ Partial Public Class Czz_Ctl_DBCodeFind_Ctl
         Set(ByVal Value As Boolean)
             Me._readOnly = Value
             Me.txtCD_Code.ReadOnly = Value
-            ' Disabling the button blocks mouse clicks only. The F1 path in txtCD_Code_KeyUp calls
-            ' the click handler directly.
+            ' Disabling the button blocks mouse clicks. The F1 path in txtCD_Code_KeyUp checks the
+            ' code box's ReadOnly itself.
             Me.btnCD_Code.Enabled = Not Value
             If Value = True Then
                 Me.txtCD_Code.BackColor = MilariaColor.ControlReadonlyColor
@@ -736,9 +736,10 @@ Partial Public Class Czz_Ctl_DBCodeFind_Ctl
             Me.txtDS_Code.ReadOnly = True
 
             Me.btnCD_Code.BackColor = MilariaColor.ButtonColor
-            If Me.DesignMode = False Then
-                ' At run time this always replaces any SelectDB value set before Load. A CodeFind
-                ' already built by the SpName setter keeps the database it was created with.
+            If Me.DesignMode = False AndAlso Me.SelectDB = "" Then
+                ' At run time an empty SelectDB takes the login's database; a value the host set is
+                ' kept. A CodeFind already built by the SpName setter keeps the database it was
+                ' created with.
                 Me.SelectDB = AuthClient.CD_DBINFO
             End If
         Catch ex As Exception
@@ -933,9 +934,9 @@ Partial Public Class Czz_Ctl_DBCodeFind_Ctl
     ''' <param name="e"></param>
     Private Sub txtCD_Code_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCD_Code.KeyUp
         Try
-            ' F1 opens the search and returns at once, skipping the empty-text check and the
-            ' txtFindText_KeyUp event.
-            If e.KeyCode = Keys.F1 Then
+            ' F1 opens the search (not in a read-only box, whose button is disabled) and returns at
+            ' once, skipping the empty-text check and the txtFindText_KeyUp event.
+            If e.KeyCode = Keys.F1 AndAlso Not Me.txtCD_Code.ReadOnly Then
                 Call btnCD_Code_Click(sender, e)
                 Exit Sub
             End If
@@ -977,7 +978,7 @@ Partial Public Class Czz_Ctl_DBCodeFind_Ctl
 #End Region
 
 #Region " Public 메서드 "
-    Private _Params As CodeFindParameters
+    Private _Params As New CodeFindParameters
     Public Sub FindCode()
         Me.IsFromFindCode = True
         ' The sender is the button and e is Nothing, so BeforeClick and AfterClick handlers get

@@ -182,10 +182,9 @@ Public Class Czz_Ctl_DBCodeFind_Dlg
                         gridWidth = gridWidth + gridCols.Width
                     End If
                 Next
-                ' With no MaximumSize set its width is 0, so the else branch always runs. For
-                ' example, with visible widths 20 + 80 + 150 and a maximum of 600, the width
-                ' becomes 280.
-                If (gridWidth < Me.MaximumSize.Width) Then
+                ' A MaximumSize width of 0 means no maximum. For example, with visible widths
+                ' 20 + 80 + 150 and a maximum of 600 or none, the width becomes 280.
+                If Me.MaximumSize.Width = 0 OrElse gridWidth < Me.MaximumSize.Width Then
                     Me.Width = gridWidth + 30
                 Else
                     Me.Width = Me.MaximumSize.Width
@@ -383,9 +382,9 @@ Public Class Czz_Ctl_DBCodeFind_Dlg
                                 Case "@MIN_VALUE" '검색다음값
                                     Select Case Me.EncrytTypeFindText
                                         Case Czz_Enum_CryptographyType.AES
-                                            e.RowData.Parameters(i - 1).Value = Cryptography.Czz_Lib_Cryptography.GetAESEncrypt(Me.strFindText)
+                                            e.RowData.Parameters(i - 1).Value = Cryptography.Czz_Lib_Cryptography.GetAESEncrypt(Me.strFindNext)
                                         Case Czz_Enum_CryptographyType.SHA512
-                                            e.RowData.Parameters(i - 1).Value = Cryptography.Czz_Lib_Cryptography.GetSHA512(Me.strFindText)
+                                            e.RowData.Parameters(i - 1).Value = Cryptography.Czz_Lib_Cryptography.GetSHA512(Me.strFindNext)
                                         Case Czz_Enum_CryptographyType.AS_GiVEN
                                             e.RowData.Parameters(i - 1).Value = Me.strFindNext
                                     End Select
@@ -848,9 +847,10 @@ Public Class Czz_Ctl_DBCodeFind_Dlg
                     dxOpener.CFResultDataTB.Columns.Add(myDC)
                 Next
                 i = 0
-                ' Only the range Selection.r1 to r2 is copied. Each selected grid row overwrites
-                ' dataDs rows 0, 1, 2 and so on in turn with grid text before it is imported.
-                For row = grdData.Selection.r1 To grdData.Selection.r2
+                ' Only the selected (picked) rows are copied. Each one overwrites dataDs rows 0, 1,
+                ' 2 and so on in turn with grid text before it is imported.
+                For row = grdData.Rows.Fixed To grdData.Rows.Count - 1
+                    If Not grdData.Rows(row).Selected Then Continue For
                     dr = Me.dataDs.Tables(0).Rows(i)
                     i = i + 1
                     For col As Integer = 0 To dxOpener.arrList.Count - 1

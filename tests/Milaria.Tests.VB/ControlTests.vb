@@ -280,6 +280,116 @@ Public Class ControlTests
             Assert.Equal("둘", ctl.DescText)
         End Using
     End Sub
+
+    ' The example screen's department find (db/50_example.sql): CboSelect and DialogMaxSize left as they come.
+    Private Shared Function DeptFindCtl() As Czz_Ctl_DBCodeFind_Ctl
+        LogIn()
+        Dim ctl As New Czz_Ctl_DBCodeFind_Ctl With {.SelectDB = Site, .ValidateBefoeClick = True, .DialogTitle = "부서",
+                                                    .DialogNumberOfDataOnGrid = 100, .DialogWidth = 300, .DialogHeight = 375}
+        ctl.SpName = "SCEX_DEPT_CODEFIND"
+        Return ctl
+    End Function
+
+    ' The grid of a code find dialog, Nothing for another form.
+    Private Shared Function CodeFindDialog(ByVal dlg As Form) As C1.Win.C1FlexGrid.C1FlexGrid
+        If dlg.GetType().Name <> "Czz_Ctl_DBCodeFind_Dlg" Then Return Nothing
+        Return Inner(Of C1.Win.C1FlexGrid.C1FlexGrid)(dlg, "grdData")
+    End Function
+
+    Private Shared Function Codes(ByVal grid As C1.Win.C1FlexGrid.C1FlexGrid) As String
+        Return String.Join(",", Enumerable.Range(1, grid.Rows.Count - 1).Select(Function(r) CStr(grid(r, 1))))
+    End Function
+
+    ' The control keeps one dialog, so each search has its own answer.
+    <Fact>
+    Public Sub CodeFind_EmptyBox_SearchTwice_OpensDialogBothTimes()
+        Dim ctl As Czz_Ctl_DBCodeFind_Ctl = DeptFindCtl()
+        Dim opened As New List(Of String), messages As New List(Of String)
+        Using f As Form = Host(ctl)
+            For i As Integer = 1 To 2
+                Using answer As New ModalAnswer(Function(dlg)
+                                                    Dim grid = CodeFindDialog(dlg)
+                                                    If grid Is Nothing Then Return False
+                                                    opened.Add(Codes(grid))
+                                                    Inner(Of Button)(dlg, "btnCancel").PerformClick()
+                                                    Return True
+                                                End Function)
+                    ctl.FindCode()
+                    messages.AddRange(answer.Messages)
+                End Using
+            Next
+            Assert.Empty(messages)
+            Assert.Equal(2, opened.Count)
+            Assert.Contains("D100,D200,D300", opened(0))
+            Assert.Equal(opened(0), opened(1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CodeFind_MultiRow_OneMatch_FillsCodeAndName_AsOneRow()
+        Dim ctl As Czz_Ctl_DBCodeFind_Ctl = DeptFindCtl()
+        ctl.AllowMultiRowSel = True
+        Using f As Form = Host(ctl), answer As New ModalAnswer
+            ctl.FindText = "D1"
+            ctl.FindCode()
+            Assert.Empty(answer.Messages)
+            Assert.Equal("D100", ctl.FindText)
+            Assert.Equal("경영지원팀", ctl.DescText)
+            Assert.Equal({New Object() {"D100", "경영지원팀"}}, ctl.ResultDataTable.Rows.Cast(Of DataRow)().Select(Function(r) r.ItemArray))
+        End Using
+    End Sub
+
+    ' In multi-row mode a click adds a row to the picked ones; OK returns the picked rows only.
+    <Fact>
+    Public Sub CodeFind_MultiRow_Dialog_ReturnsOnlyThePickedRows()
+        Dim ctl As Czz_Ctl_DBCodeFind_Ctl = DeptFindCtl()
+        ctl.AllowMultiRowSel = True
+        Using f As Form = Host(ctl), answer As New ModalAnswer(Function(dlg)
+                                                                   Dim grid = CodeFindDialog(dlg)
+                                                                   If grid Is Nothing Then Return False
+                                                                   For Each r As Integer In {1, 3}
+                                                                       Dim cell As Rectangle = grid.GetCellDisplayRectangle(1, r, False)
+                                                                       Raise(grid, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0))
+                                                                   Next
+                                                                   Inner(Of Button)(dlg, "btnOk").PerformClick()
+                                                                   Return True
+                                                               End Function)
+            ctl.FindText = "D"
+            ctl.FindCode()
+            Assert.Empty(answer.Messages)
+            Assert.Equal({"D100", "D300"}, ctl.ResultDataTable.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
+            Assert.Equal("D100", ctl.FindText)
+        End Using
+    End Sub
+
+    ' Codes kept as AES ciphertext (tests/db/ctl_codefind.sql) and shown decrypted: the next page is asked with the
+    ' last shown code encrypted again.
+    <Fact>
+    Public Sub CodeFind_EncryptedCodes_NextPage_SendsTheEncryptedLastCode()
+        Dim enc = Function(code As String) Czz_Lib_Cryptography.GetAESEncrypt(code)
+        Rows("T1", {"A100", "하나", enc("A100"), "Y", ""}, {"A200", "둘", enc("A200"), "Y", ""}, {"A300", "셋", enc("A300"), "Y", ""})
+        Dim ctl As Czz_Ctl_DBCodeFind_Ctl = CodeFindCtl()
+        ctl.SpName = "SCZZ_TEST_ENC_CODEFIND"
+        ctl.CboFindList = {"코드", "명칭"}
+        ctl.CboSelect = 1
+        ctl.EncrytTypeFindText = Library.GlobalLibrary.Czz_Enum_CryptographyType.AES
+        ctl.CryptCols.Add(1, Library.GlobalLibrary.Czz_Enum_CryptographyType.AES)
+        Dim seen As New List(Of String)
+        Using f As Form = Host(ctl), answer As New ModalAnswer(Function(dlg)
+                                                                   Dim grid = CodeFindDialog(dlg)
+                                                                   If grid Is Nothing Then Return False
+                                                                   seen.Add(Codes(grid))
+                                                                   Inner(Of Button)(dlg, "btnFindNext").PerformClick()
+                                                                   seen.Add(String.Join(",", Codes(grid).Split(","c).OrderBy(Function(c) c)))
+                                                                   Inner(Of Button)(dlg, "btnCancel").PerformClick()
+                                                                   Return True
+                                                               End Function)
+            ctl.FindCode()
+            Assert.Empty(answer.Messages)
+            Assert.Equal(2, seen(0).Split(","c).Length)
+            Assert.Equal("A100,A200,A300", seen(1))
+        End Using
+    End Sub
 #End Region
 
 End Class
