@@ -263,8 +263,8 @@ Public Class ControlTests
         ctl.CryptCols.Add(3, Library.GlobalLibrary.Czz_Enum_CryptographyType.AES)
         Dim seen As New List(Of String)
         Using f As Form = Host(ctl), answer As New ModalAnswer(Function(dlg)
-                                                                   If dlg.GetType().Name <> "Czz_Ctl_DBCodeFind_Dlg" Then Return False
-                                                                   Dim grid = Inner(Of C1.Win.C1FlexGrid.C1FlexGrid)(dlg, "grdData")
+                                                                   Dim grid = CodeFindDialog(dlg)
+                                                                   If grid Is Nothing Then Return False
                                                                    seen.Add(CStr(grid(grid.Rows.Count - 1, 1)))
                                                                    Inner(Of Button)(dlg, "btnFindNext").PerformClick()
                                                                    seen.Add(CStr(grid(grid.Rows.Count - 1, 1)) & "/" & CStr(grid(grid.Rows.Count - 1, 3)))
