@@ -239,7 +239,13 @@ Public Class CalendarNewForm
 
     '// 테이블초기화
     Private Sub SetClearTable()
+        Dim oldCells(TLList.Controls.Count - 1) As Control
+        TLList.Controls.CopyTo(oldCells, 0)
         TLList.Controls.Clear()
+        For Each oldCell As Control In oldCells
+            RemoveHandler oldCell.Click, AddressOf tb_Click
+            oldCell.Dispose()
+        Next
 
         If (ymdType = "Y") Then
             btnDay.Text = setMidYear(now.Year.ToString) + "-" + setMidYear(Convert.ToString(now.Year + 10))
