@@ -487,9 +487,10 @@ Public Class Czz_Ctl_NewCalendar
     End Sub
 
     Private Sub btnOpenCalen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenCalen.Click
+        Dim cal As CalendarNewForm = Nothing
         Try
 
-            Dim cal As New CalendarNewForm
+            cal = New CalendarNewForm
             Dim btnLocX As Integer
             Dim btnLoxY As Integer
             Dim X As Integer
@@ -591,7 +592,7 @@ Public Class Czz_Ctl_NewCalendar
                 Dim pos As Point = UILibrary.ControlPositionatScreen(btnOpenCalen)
                 btnLocX = pos.X
                 btnLoxY = pos.Y
-            ElseIf mDialoPosition = DialogPosition_enum.MousePoint Then
+            ElseIf mDialoPosition = DialogPosition_enum.MousePoint OrElse _ControlforDialogPosition Is Nothing Then
                 btnLocX = Cursor.Position.X
                 btnLoxY = Cursor.Position.Y
             Else
@@ -680,6 +681,8 @@ Public Class Czz_Ctl_NewCalendar
             cal.Dispose()
         Catch ex As Exception
             Czz_Ctl_Message.DisplayMsg(ex)
+        Finally
+            If cal IsNot Nothing Then cal.Dispose()
         End Try
 
         ' Raised whether the popup returned OK, was cancelled or threw into the Catch above. The
