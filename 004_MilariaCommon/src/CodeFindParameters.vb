@@ -30,14 +30,17 @@ Public Class CodeFindParameters : Implements System.Collections.IEnumerable
 
     Public Overloads Sub Add(ByVal pName1 As String, ByVal pType1 As CFParamType, ByVal pName2 As String, ByVal pType2 As CFParamType, ByVal pName3 As String, ByVal pType3 As CFParamType, ByVal pName4 As String, ByVal pType4 As CFParamType)
         ' Clears first, so each call replaces the whole set instead of extending it.
+        Dim previous As System.Collections.ArrayList = CType(_Params.Clone(), System.Collections.ArrayList)
         _Params.Clear()
         _Params.Add(New CodeFindParameter(pName1, pType1))
         _Params.Add(New CodeFindParameter(pName2, pType2))
         _Params.Add(New CodeFindParameter(pName3, pType3))
         _Params.Add(New CodeFindParameter(pName4, pType4))
-        ' The check runs only after all four are stored, so when it throws, the set still
-        ' holds the four entries, duplicates included.
+        ' The check runs only after all four are stored, so when it throws, the previous
+        ' set is put back first.
         If AddCheck() = False Then
+            _Params.Clear()
+            _Params.AddRange(previous)
             Throw New System.Exception("같은 Parameter Type일수 없습니다.")
         End If
     End Sub
