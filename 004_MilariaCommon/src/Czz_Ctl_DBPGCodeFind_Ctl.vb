@@ -369,12 +369,12 @@ Public Class Czz_Ctl_DBPGCodeFind_Ctl
             Return _nTyGubun
         End Get
         Set(ByVal Value As Integer)
-            ' A value may not exceed the number of combo entries. An empty list counts as 2, e.g.
-            ' with 3 entries 3 is accepted and 4 throws.
+            ' A value may not exceed the number of combo entries. A missing or empty list counts as
+            ' 2, e.g. with 3 entries 3 is accepted and 4 throws.
             Dim nComboCnt As Integer
-            nComboCnt = _cboFindList.Length
-            If _cboFindList.Length < 1 Then
-                nComboCnt = 2
+            nComboCnt = 2
+            If _cboFindList IsNot Nothing AndAlso _cboFindList.Length > 0 Then
+                nComboCnt = _cboFindList.Length
             End If
 
             If nComboCnt < Value Then
