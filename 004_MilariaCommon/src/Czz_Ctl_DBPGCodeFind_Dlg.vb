@@ -760,8 +760,8 @@ Partial Public Class Czz_Ctl_DBPGCodeFind_Dlg
 
 
         Catch ex As Exception
-            ' Errors are wrapped and rethrown, not shown, so every caller must handle them.
-            Throw New Exception("[SelectData" & ucME, ex)
+            ' Errors are shown here and are not passed on to the caller.
+            Czz_Ctl_Message.DisplayMsg(ex, "[SelectData" & ucME, Me)
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -774,6 +774,7 @@ Partial Public Class Czz_Ctl_DBPGCodeFind_Dlg
     Private Sub SelectPage()
         Try
             Me.Cursor = Cursors.WaitCursor
+            strFindNext = ""
 
             Dim dsResult As New System.Data.DataSet
             Dim i As Integer = 0
@@ -834,7 +835,7 @@ Partial Public Class Czz_Ctl_DBPGCodeFind_Dlg
                 End If
             End If
         Catch ex As Exception
-            Throw New Exception("[SelectData" & ucME, ex)
+            Czz_Ctl_Message.DisplayMsg(ex, "[SelectData" & ucME, Me)
         Finally
             Me.Cursor = Cursors.Default
         End Try
