@@ -43,6 +43,7 @@ Public Class NewCodeFindParameters
                        ByVal pName4 As String, ByVal pType4 As NewCFParamType, _
                        ByVal pName5 As String, ByVal pType5 As NewCFParamType)
             ' Clears first, so this overload replaces the whole set rather than appending to it.
+            Dim previous As ArrayList = CType(_Params.Clone(), ArrayList)
             _Params.Clear()
             _Params.Add(New NewCodeFindParameter(pName1, pType1))
             _Params.Add(New NewCodeFindParameter(pName2, pType2))
@@ -50,7 +51,10 @@ Public Class NewCodeFindParameters
             _Params.Add(New NewCodeFindParameter(pName4, pType4))
             _Params.Add(New NewCodeFindParameter(pName5, pType5))
 
-            If AddCheck() = False Then Throw New Exception("같은 Parameter Type일수 없습니다.")
+            If AddCheck() = False Then
+                _Params = previous
+                Throw New Exception("같은 Parameter Type일수 없습니다.")
+            End If
         End Sub
 
         ''' <summary>
