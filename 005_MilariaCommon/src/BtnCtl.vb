@@ -128,7 +128,7 @@ Imports System.ComponentModel
             str = Split(lb_Text, ":")
 
             '문자열 없으면 카운터는 0 있으면 문자열 갯수 리턴
-            If lb_Text.Trim <> "" Then
+            If Trim(lb_Text) <> "" Then
                 intCnt = str.Length
             Else
                 intCnt = 0
@@ -298,7 +298,9 @@ Imports System.ComponentModel
                 pb_Btn1(i).Dispose()
                 pb_Btn2(i).Image = Nothing
                 pb_Btn2(i).Dispose()
+                Dim fnt As Font = lb_Caption(i).Font
                 lb_Caption(i).Dispose()
+                fnt.Dispose()
             Next
 
             ' Clearing this flag lets the next Btn_Create build the menu again.
@@ -647,6 +649,20 @@ Public Class FntConverter
         ' appear in it.
         Dim stdValues As New StandardValuesCollection(FntNames)
         Return stdValues
+
+    End Function
+
+    Public Overrides Function CanConvertFrom(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal sourceType As System.Type) As Boolean
+
+        If sourceType Is GetType(String) Then Return True
+        Return MyBase.CanConvertFrom(context, sourceType)
+
+    End Function
+
+    Public Overrides Function ConvertFrom(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object) As Object
+
+        If TypeOf value Is String Then Return value
+        Return MyBase.ConvertFrom(context, culture, value)
 
     End Function
 
