@@ -379,6 +379,7 @@ Private Sub PostSet(ByVal flag As Boolean)
 
         _Address2 = PostWin.txtNotApart.Text
     End If
+    PostWin.Dispose()
 End Sub
 
 #End Region
