@@ -150,7 +150,7 @@ Partial Public Class UIPostvb
     End Sub
 
     Private Sub grid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grid.KeyDown
-        If e.KeyCode = Keys.Enter Then Call btnOK_Click(sender, e)
+        If e.KeyCode = Keys.Enter And btnOK.Enabled = True Then Call btnOK_Click(sender, e)
     End Sub
 #End Region
 
