@@ -169,8 +169,8 @@ Public Class Czz_Ctl_PreViewFTP
     ''' <summary>
     ''' Call this when the screen saves. It deletes the old server file, then uploads the new one.
     ''' If either step throws, the reset below is skipped, so the pending change is kept for another
-    ''' call. _strServerFilePathOrg is not updated, so the caller must set strServerFilePath to the
-    ''' new location.
+    ''' call, and the error goes to the caller. _strServerFilePathOrg is not updated, so the caller
+    ''' must set strServerFilePath to the new location.
     ''' </summary>
     Public Sub FinalWork()
         Dim FTPTransfer As New FTPSimpleTransfer
@@ -218,7 +218,7 @@ Public Class Czz_Ctl_PreViewFTP
             _strServerFilePathNew = ""
             _boolYnChangeFile = False
         Catch ex As Exception
-            Czz_Ctl_Message.DisplayMsg(ex, "[FinalWork" & ucME)
+            Throw New Exception("[FinalWork" & ucME, ex)
         Finally
             FTPTransfer.Dispose()
         End Try
