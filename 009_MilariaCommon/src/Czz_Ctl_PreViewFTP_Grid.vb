@@ -159,6 +159,7 @@ Partial Public Class Czz_Ctl_PreViewFTP_Grid
             Dim strServerSVRFilePath As String = ""
             Dim strServerFilePath As String = ""
             Dim strServerSVRFilePathNew As String = ""
+            Dim boolUploaded As Boolean = False
             Try
                 FPT.sbFTPIPSet()
 
@@ -180,8 +181,7 @@ Partial Public Class Czz_Ctl_PreViewFTP_Grid
                         strServerFilePath = Strings.Left(SettingFileDlg.strServerFilePath, InStrRev(SettingFileDlg.strServerFilePath, "\"))
                         strServerSVRFilePathNew = strServerFilePath & "\" & strServerSVRFilePath
 
-                        ' The old server file is deleted before any new file is uploaded.
-                        FPT.Delete(strServerSVRFilePathNew, SettingFileDlg.strModuleFilePath, False, False)
+                        ' The old server file is deleted only after the new file is uploaded, below.
 
 
                     End If
@@ -201,16 +201,23 @@ Partial Public Class Czz_Ctl_PreViewFTP_Grid
                             '****************************************
                             strClientFilePath = System.Windows.Forms.Application.StartupPath & "\TempFile\" & SettingFileDlg.strAsNewFileName & "." & Mid(strClientFile, InStrRev(strClientFile, ".") + 1)
                             '****************************************
-                            FPT.Upload(strClientFilePath, SettingFileDlg.strModuleFilePath, False, False)
+                            boolUploaded = FPT.Upload(strClientFilePath, SettingFileDlg.strModuleFilePath, False, False) AndAlso SFTPProperty.SuccCount > 0
                             ' The shown name matches the uploaded copy, with the new name and the
                             ' original extension.
                             txtNM_FileName.Text = SettingFileDlg.strAsNewFileName & "." & Mid(strClientFile, InStrRev(strClientFile, ".") + 1)
                         Else
-                            FPT.Upload(strClientFilePath, SettingFileDlg.strModuleFilePath, False, False)
+                            boolUploaded = FPT.Upload(strClientFilePath, SettingFileDlg.strModuleFilePath, False, False) AndAlso SFTPProperty.SuccCount > 0
                         End If
+                        strServerFilename = Mid(strClientFilePath, InStrRev(strClientFilePath, "\") + 1)
 
                     End If
                     '->2) 클라이언트 File이 있을 경우 CreateFile end===================
+
+                    ' The old server file is removed when no new file was chosen, or once the upload
+                    ' has succeeded, unless it used the same name and so already replaced it.
+                    If strServerSVRFilePathNew <> "" AndAlso (strServerFilename = "" OrElse (boolUploaded AndAlso Not String.Equals(strServerSVRFilePath, strServerFilename, StringComparison.OrdinalIgnoreCase))) Then
+                        FPT.Delete(strServerSVRFilePathNew, SettingFileDlg.strModuleFilePath, False, False)
+                    End If
 
                 End If
 
