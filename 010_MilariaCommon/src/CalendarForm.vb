@@ -290,6 +290,14 @@ Partial Public Class CalendarForm
     Private Sub SetClearTable()
         ' Switching views must go through here, not SetCalMonth alone. The fill routines index a
         ' fixed cell count: 9 for years, 12 for months, 42 for days.
+        For i As Integer = TLList.Controls.Count - 1 To 0 Step -1
+            Dim ctl As Control = TLList.Controls(i)
+            Dim fnt As Font = ctl.Font
+            Dim ownFont As Boolean = fnt IsNot TLList.Font
+            ctl.Dispose()
+            If ownFont Then fnt.Dispose()
+        Next
+        objLabel = Nothing
         TLList.Controls.Clear()
 
         If ymdType = "Y" Then
