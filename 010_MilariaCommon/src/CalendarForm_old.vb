@@ -414,6 +414,8 @@ Public Class CalendarForm_old
         ' New brushes are made for every tab drawn, so they are released here.
         _TabColor.Dispose()
         _TabFont.Dispose()
+        _Sf.Dispose()
+        If _Font IsNot e.Font Then _Font.Dispose()
     End Sub
 
 
