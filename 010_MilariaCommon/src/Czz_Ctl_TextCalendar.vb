@@ -607,9 +607,9 @@ Category("_Milaria.Dialog")> _
 #Region "이벤트-_TextChanged_ 변경에 대한 처리"
     Private Sub txtCalendar_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCalendar.TextChanged
         ' Setting Text from code resets TextBox.Modified, so a code assignment raises
-        ' CalendarTextChanged only while mCalendarTextChange is set. The flag stays set until the
-        ' next TextChanged actually fires. If the picked text equals the current text, no
-        ' TextChanged occurs and the flag carries over to the next change.
+        ' CalendarTextChanged only while mCalendarTextChange is set. The flag is cleared after the
+        ' picked text is assigned. If the picked text equals the current text, no TextChanged
+        ' occurs and no event is raised.
         If txtCalendar.Modified = True Or mCalendarTextChange = True Then
             mModified = True
             RaiseEvent CalendarTextChanged(Me, e)
@@ -623,8 +623,9 @@ Category("_Milaria.Dialog")> _
 #Region "이벤트-_btnOpenCalen_Click_ Calendar 버튼으로 달력 열기"
     Private Sub btnOpenCalen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenCalen.Click
 
+        Dim dlgCalendar As Milaria.Common.CalendarForm = Nothing
         Try
-            Dim dlgCalendar As New Milaria.Common.CalendarForm
+            dlgCalendar = New Milaria.Common.CalendarForm
             Dim setDates() As String = Nothing
             Dim x, y As Integer
             Dim cRec As System.Drawing.Rectangle
@@ -802,6 +803,7 @@ Category("_Milaria.Dialog")> _
                 ' The text shown is taken from mDateValue after FormatProcess runs, not from
                 ' mDates.
                 txtCalendar.Text = mDateValue
+                mCalendarTextChange = False
 
             End If
 
@@ -809,6 +811,8 @@ Category("_Milaria.Dialog")> _
             dlgCalendar.Dispose()
         Catch ex As Exception
             Czz_Ctl_Message.DisplayMsg(ex, Me.TopLevelControl)
+        Finally
+            If dlgCalendar IsNot Nothing Then dlgCalendar.Dispose()
         End Try
         RaiseEvent AfterCalendarClosed(Me, New System.EventArgs())
     End Sub
@@ -866,8 +870,8 @@ Category("_Milaria.Dialog")> _
 
 #Region "_Clear_ Calendar에 입력된 값을 Clear"
     ''' <summary>
-    ''' This does not reset Modified. The text is cleared from code, so CalendarTextChanged fires
-    ''' only if the picker flag is still set.
+    ''' This does not reset Modified. The text is cleared from code, so CalendarTextChanged does
+    ''' not fire.
     ''' </summary>
     Public Sub Clear()
         txtCalendar.Clear()
