@@ -688,8 +688,9 @@ Public Class Czz_Ctl_TextCalendar_old
     End Sub
 
     Private Sub btnOpenCalen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpenCalen.Click
+        Dim frmCalendar As CalendarForm_old = Nothing
         Try
-            Dim frmCalendar As New CalendarForm_old 'Call Calendar Project
+            frmCalendar = New CalendarForm_old 'Call Calendar Project
             Dim screenout() As String = Nothing
             Dim Left As Integer = Nothing
             Dim Top As Integer = Nothing
@@ -912,6 +913,8 @@ Public Class Czz_Ctl_TextCalendar_old
             frmCalendar.Dispose()
         Catch ex As Exception
             Call Czz_Ctl_Message.DisplayMsg(ex)
+        Finally
+            If frmCalendar IsNot Nothing Then frmCalendar.Dispose()
         End Try
         ' This runs after cancel and after a caught exception too. The Exit Sub paths for a
         ' bad SetDate or InitialDate leave the method before this line, so the event is not
