@@ -12,7 +12,6 @@ Public Class Czz_QuickMenu
                     ' grids.
                     Me.Close()
                 End If
-                Me.Close()
             End With
         Catch ex As Exception
         End Try
@@ -23,7 +22,6 @@ Public Class Czz_QuickMenu
                 If Len(Trim(.Item(.RowSel, 3))) <> 0 Then
                     Me.Close()
                 End If
-                Me.Close()
             End With
         Catch ex As Exception
         End Try
