@@ -93,7 +93,6 @@ Partial Public Class Czz_uif_Base
                 Case MsgBoxResult.No '종료
 
                 Case MsgBoxResult.Cancel '계속 작업 
-                    Me.Hide()
                     e.Cancel = True
                     Exit Sub
 
@@ -133,7 +132,7 @@ Partial Public Class Czz_uif_Base
                         Case MsgBoxResult.No '종료
 
                         Case MsgBoxResult.Cancel '계속 작업 
-                            ' Cancel only keeps the form open. Unlike the dirty-data branch, the
+                            ' Cancel only keeps the form open. As in the dirty-data branch, the
                             ' form is not hidden.
                             e.Cancel = True
                             Exit Sub
@@ -182,7 +181,7 @@ Partial Public Class Czz_uif_Base
     '       설명 : 화면의 내용을 파일로 저장
     Private Sub mnuCaptureSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim strFileFullPath As String
-        strFileFullPath = WindowsLib.FileSaveDialog(Text, Milaria.Common.AuthClient.ERP_TITLENAME & " Dialog Box", "C: \", "gif", "GIF파일 (*.gif)|*.gif", FileDialogMode.Save)
+        strFileFullPath = WindowsLib.FileSaveDialog(Text, Milaria.Common.AuthClient.ERP_TITLENAME & " Dialog Box", "C:\", "gif", "GIF파일 (*.gif)|*.gif", FileDialogMode.Save)
         ' An empty path from the dialog skips the capture, so no file is written.
         If strFileFullPath.Length > 0 Then
             WindowsLib.WindowCapturetoFile(Me, strFileFullPath, System.Drawing.Imaging.ImageFormat.Gif)
