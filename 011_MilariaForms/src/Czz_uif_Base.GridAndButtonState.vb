@@ -228,7 +228,7 @@ Partial Public Class Czz_uif_Base
         ' sbGridChangeEdit.
         IsRowColChanged = False
 
-        If (_RowStatus <> RowStatusEnum.INIT Or _RowStatus <> RowStatusEnum.QUERYX) AndAlso _KeyGrid.Row > _KeyGrid.Rows.Fixed - 1 AndAlso _KeyGrid.Col > _KeyGrid.Cols.Fixed - 1 Then
+        If (_RowStatus <> RowStatusEnum.INIT AndAlso _RowStatus <> RowStatusEnum.QUERYX) AndAlso _KeyGrid.Row > _KeyGrid.Rows.Fixed - 1 AndAlso _KeyGrid.Col > _KeyGrid.Cols.Fixed - 1 Then
             ' Column 0 holds the row mark. Only rows with an empty mark turn into "U", so rows
             ' already marked "I" or "D" keep their mark.
             If _KeyGrid(_KeyGrid.Row, 0) = "" AndAlso _KeyGrid(_KeyGrid.Row, _KeyGrid.Col) <> BeforeEdit Then
@@ -256,7 +256,7 @@ Partial Public Class Czz_uif_Base
             Next
         End If
 
-        If (_RowStatus <> RowStatusEnum.INIT Or _RowStatus <> RowStatusEnum.QUERYX) AndAlso _KeyGrid.Row > _KeyGrid.Rows.Fixed - 1 AndAlso _KeyGrid.Col > _KeyGrid.Cols.Fixed - 1 Then
+        If (_RowStatus <> RowStatusEnum.INIT AndAlso _RowStatus <> RowStatusEnum.QUERYX) AndAlso _KeyGrid.Row > _KeyGrid.Rows.Fixed - 1 AndAlso _KeyGrid.Col > _KeyGrid.Cols.Fixed - 1 Then
             ' The editor text is compared with BeforeEdit only on the first change after an edit
             ' starts; once IsRowColChanged is True, any later change marks the row, even if the
             ' text returns to its old value.
