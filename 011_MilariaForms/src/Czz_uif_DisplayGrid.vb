@@ -72,6 +72,7 @@ Partial Public Class Czz_uif_DisplayGrid
             End If
 
         Catch ex As System.Exception
+            ds = Nothing
             RowStatus = RowStatusEnum.EQUERY
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Throw New System.Exception("[SelectData@Milaria.Forms.Czz_uif_DisplayGrid]", ex)
@@ -130,10 +131,13 @@ Partial Public Class Czz_uif_DisplayGrid
                         End If
                         strColl = strColl & ", "
                     Next
-                    If strColl = " " Then Exit Sub
-                    ' Drops the trailing comma, e.g. " AMT Desc, NAME Asc, " becomes " AMT Desc,
-                    ' NAME Asc".
-                    strColl = strColl.Substring(0, strColl.LastIndexOf(","))
+                    If strColl = " " Then
+                        strColl = ""
+                    Else
+                        ' Drops the trailing comma, e.g. " AMT Desc, NAME Asc, " becomes " AMT Desc,
+                        ' NAME Asc".
+                        strColl = strColl.Substring(0, strColl.LastIndexOf(","))
+                    End If
 
                     dv.Sort = strColl
                     nRow = nFixRow
@@ -147,7 +151,7 @@ Partial Public Class Czz_uif_DisplayGrid
                         Next
 
                         For nCol = 0 To ds.Tables(0).Columns.Count - 1
-                            _KeyGrid(nRow, nCol + nFixCol) = RTrim(dr(nCol))
+                            _KeyGrid(nRow, nCol + nFixCol) = If(IsDBNull(dr(nCol)), "", RTrim(dr(nCol)))
                         Next
                         nRow = nRow + 1
                     Next
@@ -166,6 +170,8 @@ Partial Public Class Czz_uif_DisplayGrid
                     Else
                         Throw New System.Exception("Data를 화면에 Display 중 오류가 발생하였습니다.[DataBindToGrid@Milaria.Forms.Czz_uif_Base]", ex)
                     End If
+                Finally
+                    _KeyGrid.Redraw = True
                 End Try
             End If
             ' The cursor goes back to Arrow only when a query has created ds.
