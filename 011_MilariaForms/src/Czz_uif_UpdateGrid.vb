@@ -43,7 +43,8 @@ Public Class Czz_uif_UpdateGrid
       If ds.Tables(0).Rows.Count = 0 Then
         If (Me.Name.ToUpper.StartsWith("DR") Or Me.Name.ToUpper.StartsWith("DX")) Then
         End If
-        ' An empty result only sets QUERYX; the grid rows are left as they were.
+        ' An empty result sets QUERYX and clears the data rows, keeping the fixed header rows.
+        _KeyGrid.Rows.Count = _KeyGrid.Rows.Fixed
         RowStatus = RowStatusEnum.QUERYX
       Else
         Try
@@ -62,7 +63,7 @@ Public Class Czz_uif_UpdateGrid
             For ii As Integer = 0 To ds.Tables(0).Columns.Count - 1
               ' Grid column = data column + fixed column count; with one fixed column, table
               ' column 0 lands in grid column 1. Column 0 holds the I/U/D status.
-              _KeyGrid.Item(kk, ii + ColCount) = RTrim(ds.Tables(0).Rows(kk - RowCount).Item(ii))
+              _KeyGrid.Item(kk, ii + ColCount) = If(IsDBNull(ds.Tables(0).Rows(kk - RowCount).Item(ii)), "", RTrim(ds.Tables(0).Rows(kk - RowCount).Item(ii)))
             Next
           Next
           dv = ds.Tables(0).DefaultView
@@ -213,8 +214,8 @@ Public Class Czz_uif_UpdateGrid
 
   Protected Overrides Sub SortSettingGrid(ByVal info As DataGridSortInfo)
     Dim sortColumn As Object
-    ' Nothing has been queried yet, so there is nothing to sort.
-    If ds Is Nothing Then Exit Sub
+    ' Nothing has been queried yet, or the query failed, so there is nothing to sort.
+    If ds Is Nothing OrElse ds.Tables.Count = 0 Then Exit Sub
     If ds.Tables(0).Rows.Count = 0 Then
       If (Me.Name.ToUpper.StartsWith("DR") Or Me.Name.ToUpper.StartsWith("DX")) Then
       End If
@@ -263,7 +264,7 @@ Public Class Czz_uif_UpdateGrid
           Next
           ' cC index에 데이타 입력
           For ii As Integer = 0 To ds.Tables(0).Columns.Count - 1
-            _KeyGrid.Item(row, ii + ColCount) = RTrim(dr.Item(ii))
+            _KeyGrid.Item(row, ii + ColCount) = If(IsDBNull(dr.Item(ii)), "", RTrim(dr.Item(ii)))
           Next
           row += 1
         Next
@@ -278,6 +279,8 @@ Public Class Czz_uif_UpdateGrid
         Else
           Throw New Exception("Data를 화면에 Display 중 오류가 발생하였습니다.[DataBindToGrid@Milaria.Forms.Czz_uif_Base]", ex)
         End If
+      Finally
+        _KeyGrid.Redraw = True
       End Try
     End If
     Me.Cursor = Cursors.Arrow
