@@ -22,6 +22,9 @@ Public Class WindowsLib
     <DllImport("gdi32.dll")> _
     Private Shared Function CreateDC(ByVal lpszDriver As String, ByVal lpszDevice As String, ByVal lpszOutput As String, ByVal lpInitData As IntPtr) As IntPtr
     End Function
+    <DllImport("gdi32.dll")> _
+    Private Shared Function DeleteDC(ByVal hdc As IntPtr) As Boolean
+    End Function
 
     ''' <summary>
     ''' Written by PrintImage just before Print and read in PrintPageEvent. It keeps a reference to
@@ -50,6 +53,7 @@ Public Class WindowsLib
         ' In this mode the whole primary screen is captured, and frmCapture does not set the size.
         Dim bmp As Bitmap = ScreenCapture(frmCapture, False)
         bmp.Save(path, format)
+        bmp.Dispose()
     End Sub
 
     ''' <summary>
@@ -70,6 +74,7 @@ Public Class WindowsLib
         ' top-level form; for an MDI child it is relative to the parent's client area.
         Dim bmp As Bitmap = ScreenCapture(frmCapture, True)
         bmp.Save(path, format)
+        bmp.Dispose()
     End Sub
 
     ''' <summary>
@@ -147,7 +152,9 @@ Public Class WindowsLib
     Public Shared Sub PrintImage(ByVal path As String)
         ' Image.FromFile keeps the file locked while the image lives. The cast throws
         ' InvalidCastException when the file loads as a metafile.
-        PrintImage(CType(Image.FromFile(path), Bitmap))
+        Using img As Image = Image.FromFile(path)
+            PrintImage(CType(img, Bitmap))
+        End Using
     End Sub
 
     ''' <summary>
@@ -162,7 +169,9 @@ Public Class WindowsLib
     ''' </code>
     ''' </example></remarks>
     Public Shared Sub PrintImage(ByVal path As String, ByVal bLandscape As Boolean)
-        PrintImage(CType(Image.FromFile(path), Bitmap), bLandscape)
+        Using img As Image = Image.FromFile(path)
+            PrintImage(CType(img, Bitmap), bLandscape)
+        End Using
     End Sub
 
     ''' <summary>
@@ -222,7 +231,8 @@ Public Class WindowsLib
     Private Shared Function ScreenCapture(ByVal frmCapture As Form, ByVal onlyWindow As Boolean) As Bitmap
         Dim bmp As Bitmap
         ' A DC on "DISPLAY" covers the whole display and is used here as the capture source.
-        Dim hSrc As IntPtr = CreateDC("DISPLAY", Nothing, Nothing, IntPtr.Zero)
+        Dim hDisplay As IntPtr = CreateDC("DISPLAY", Nothing, Nothing, IntPtr.Zero)
+        Dim hSrc As IntPtr = hDisplay
         Dim g As Graphics = Graphics.FromHdc(hSrc)   ':hSrc에 연결된 Graphics개체
         If onlyWindow Then
             ' This Bitmap constructor takes its resolution from g.
@@ -245,6 +255,9 @@ Public Class WindowsLib
         ' Both handles must be released before bmp is used or its Graphics are disposed.
         g.ReleaseHdc(hSrc)    ':사용 끝나면 반환
         g0.ReleaseHdc(hDest)  ':사용 끝나면 반환
+        g0.Dispose()
+        g.Dispose()
+        DeleteDC(hDisplay)
         Return bmp
     End Function
 
@@ -267,6 +280,7 @@ Public Class WindowsLib
         ' (491,429) and the copy is 789×595, ending exactly at the main form's bottom-right
         ' corner.
         tg.CopyFromScreen(OnScreen.WorkingArea.X + (frmMain.Location.X - OnScreen.WorkingArea.X) + frmMain.Size.Width - frmCapture.Width + 11, OnScreen.WorkingArea.Y + (frmMain.Location.Y - OnScreen.WorkingArea.Y) + frmMain.Size.Height - frmCapture.Height + 5, 0, 0, TargetSize)
+        tg.Dispose()
 
         Return t_Bitmap
     End Function
@@ -285,6 +299,7 @@ Public Class WindowsLib
         Dim tg As Graphics = Graphics.FromImage(t_Bitmap)
         ' Bounds.X and Bounds.Y are screen coordinates only for a top-level form.
         tg.CopyFromScreen(frmCapture.Bounds.X, frmCapture.Bounds.Y, 0, 0, TargetSize)
+        tg.Dispose()
 
         Return t_Bitmap
     End Function
