@@ -410,7 +410,7 @@ Public Class UILibrary
 			End If
 
 			If Screen.PrimaryScreen.WorkingArea.Height <= pPoint.Y + pControl.Height Then
-				pPoint.Y = Math.Abs(pPoint.Y - pControl.Height)
+				pPoint.Y = Math.Max(Screen.PrimaryScreen.WorkingArea.Top, pPoint.Y - pControl.Height)
 			Else
 				pPoint.Y = pPoint.Y
 			End If
