@@ -112,6 +112,7 @@ Public Class Czz_Ctl_TextAmount
         ' Clicking selects the whole text when nothing is selected or only "0" is, so the next
         ' digit replaces it.
         If Me.SelectionLength = 0 Or Me.SelectedText = "0" Then
+            Me.SelectionStart = 0
             Me.SelectionLength = Me.Text.Length
         End If
     End Sub
@@ -126,18 +127,19 @@ Public Class Czz_Ctl_TextAmount
         Try
             Select Case iKeyAscii
                 Case 48 To 57               '0~9.
-                    ' A digit is refused once the text reaches MaxLength minus the decimal places,
-                    ' unless the whole text is selected and is about to be replaced. Commas and
-                    ' the minus sign count toward the length: with 18 and 2 decimals, the limit is
-                    ' 16 characters.
-                    If Me.TextLength >= Me.MaxLength - _intDecimalPosition And (Me.SelectedText.Length <> Me.Text.Length) Then
+                    ' A digit is refused once the text reaches MaxLength minus the decimal places
+                    ' (MaxLength once a point is present), unless the whole text is selected and
+                    ' is about to be replaced. Commas and the minus sign count toward the length:
+                    ' with 18 and 2 decimals, the limit is 16 characters.
+                    If Me.TextLength >= Me.MaxLength - If(InStr(Me.Text, ".") <> 0, 0, _intDecimalPosition) And (Me.SelectedText.Length <> Me.Text.Length) Then
                         iKeyAscii = 0
                     End If
 
                 Case 8                      'Backspace.
                     ' Mid is 1-based, so this reads the character just left of the caret.
-                    If Me.SelectionStart > 0 AndAlso Mid(Me.Text, Me.SelectionStart, 1) = "." Then
+                    If _boolPointCounted AndAlso Me.SelectionStart > 0 AndAlso Mid(Me.Text, Me.SelectionStart, 1) = "." Then
                         MaxLength = MaxLength - 1
+                        _boolPointCounted = False
                     End If
                     ' Backspace leaves without setting Handled, so the key always passes through.
                     Exit Sub
@@ -157,7 +159,7 @@ Public Class Czz_Ctl_TextAmount
                     If _intDecimalPosition > 0 Then
                         If InStr(Me.Text, ".") <> 0 Then
                             iKeyAscii = 0
-                        Else : MaxLength = MaxLength + 1
+                        Else : MaxLength = MaxLength + 1 : _boolPointCounted = True
                         End If
                     Else
                         iKeyAscii = 0
@@ -267,8 +269,7 @@ Public Class Czz_Ctl_TextAmount
                         If DecimalPosition <> 0 And InStr(strTemp, ".") > 0 Then
                             FNum = Mid(strTemp, 1, InStr(strTemp, ".") - 1)
                             PNum = Mid(strTemp, InStr(strTemp, "."), strTemp.Length)
-                            Me.Text = Milaria.Library.GlobalLibrary.AmtCommaAdd(FNum)         '1,000단위.
-                            Me.Text = Me.Text & PNum
+                            Me.Text = Milaria.Library.GlobalLibrary.AmtCommaAdd(FNum) & PNum  '1,000단위.
                         Else
                             Me.Text = Milaria.Library.GlobalLibrary.AmtCommaAdd(IntNum)       '1,000단위.
                         End If
@@ -371,9 +372,9 @@ Public Class Czz_Ctl_TextAmount
     End Sub
 
     Private Sub Czz_Ctl_TextAmount_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.TextChanged
-        ' An empty text is replaced at once by "0". The nested TextChanged then sees "0" and
-        ' stops.
-        If sender.Text = "" Then
+        ' An empty text is replaced at once by "0" unless EnableEmptyValue is set. The nested
+        ' TextChanged then sees "0" and stops.
+        If sender.Text = "" AndAlso Not _EnableEmptyValue Then
             sender.Text = 0
             MyBase.OnTextChanged(e)
             Modified = True
@@ -381,6 +382,10 @@ Public Class Czz_Ctl_TextAmount
     End Sub
 
     Protected Sub sbTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If _boolPointCounted AndAlso InStr(Me.Text, ".") = 0 Then
+            _boolPointCounted = False
+            MaxLength = MaxLength - 1
+        End If
     End Sub
 #Region " GotFocus / LostFocus "
     '-----------------------------------------------
@@ -433,5 +438,6 @@ Public Class Czz_Ctl_TextAmount
     Dim _boolThousandCharacter As Boolean
     Dim _SelectionStart As Integer
     Dim _EnableEmptyValue As Boolean
+    Dim _boolPointCounted As Boolean
 
 End Class
