@@ -115,10 +115,10 @@ Public Class FTPSimpleTransfer
             Me.Ftp.Invoke(EnumFtpCommand.MKD, SFTPProperty.BeginPath)
         Catch mee As Exception
             Dim retStr As String = mee.Message
-            ' A failure whose message holds "550" after its first character is taken to mean
+            ' A failure whose message holds "550" anywhere is taken to mean
             ' the folder already exists and passes silently; any other failure shows a
             ' message, and neither case stops sbChangeDir from sending CWD next.
-            If retStr.IndexOf("550") > 0 Then  '해당 디렉토리가 존재
+            If retStr.IndexOf("550") >= 0 Then  '해당 디렉토리가 존재
                 Application.DoEvents()
             Else
                 MsgBox("디렉토리 생성중 에러가 발생했습니다, 관리자에게 문의 하세요.", MsgBoxStyle.Exclamation)
@@ -132,8 +132,8 @@ Public Class FTPSimpleTransfer
             ' REST 100 probes whether the server accepts a restart offset, and REST 0 puts the
             ' offset back so the next transfer starts at byte zero. A ProtocolException means
             ' no restart support; any other exception shows a warning but still returns True.
-            Me.Ftp.Invoke(EnumFtpCommand.Rest, "REST 100")
-            Me.Ftp.Invoke(EnumFtpCommand.Rest, "REST 0")
+            Me.Ftp.Invoke(EnumFtpCommand.Rest, "100")
+            Me.Ftp.Invoke(EnumFtpCommand.Rest, "0")
         Catch ex As Ftp.ProtocolException
             okay = False
         Catch ex1 As Exception
@@ -294,7 +294,7 @@ Public Class FTPSimpleTransfer
         Dim gFN(0) As String
         gFN(0) = LocalFileName
 
-        Call Me.Upload(gFN, RemoteDir, OverwritePrompt, MessagePrompt) : Return False
+        Return Me.Upload(gFN, RemoteDir, OverwritePrompt, MessagePrompt)
 
     End Function
 #End Region
@@ -362,14 +362,16 @@ Public Class FTPSimpleTransfer
         frmProg = Nothing
         Me.Ftp.Close()
 
-
+        Call sbTransferResult("D")
+        If MessagePrompt Then _
+            Call Czz_Ctl_Message.DisplayMsg(SFTPProperty.SuccCount.ToString & " of " & SFTPProperty.TotalCount.ToString & " Files Downloaded", MsgBoxType_enum.OKOnly, MessageType_enum.Information, "File Download")
         Return True
     End Function
     Public Function Download(ByVal ServerFileName As String, ByVal RemoteDir As String, ByVal OverwritePrompt As Boolean, Optional ByVal MessagePrompt As Boolean = True) As Boolean
         Dim gFN(0) As String
         gFN(0) = ServerFileName
 
-        Call Me.Download(gFN, RemoteDir, OverwritePrompt, MessagePrompt) : Return False
+        Return Me.Download(gFN, RemoteDir, OverwritePrompt, MessagePrompt)
     End Function
 #End Region
 
@@ -407,7 +409,7 @@ Public Class FTPSimpleTransfer
         Dim gFN(0) As String
         gFN(0) = ServerFileName
 
-        Call Me.Delete(gFN, RemoteDir, DeletePrompt, MessagePrompt) : Return False
+        Return Me.Delete(gFN, RemoteDir, DeletePrompt, MessagePrompt)
     End Function
 #End Region
 
@@ -436,6 +438,7 @@ Public Class FTPSimpleTransfer
         frmProg = Nothing
         Me.Ftp.Close()
 
+        Call sbTransferResult("D")
         Return True
     End Function
 
@@ -443,7 +446,7 @@ Public Class FTPSimpleTransfer
         Dim gFN(0) As String
         gFN(0) = ServerFileName
 
-        Call Me.DownloadPath(LocalPath, gFN, RemoteDir) : Return False
+        Return Me.DownloadPath(LocalPath, gFN, RemoteDir)
     End Function
 #End Region
 
