@@ -68,7 +68,7 @@ Public Class SFTPTransfer : Inherits System.Windows.Forms.Form
             Dim sErr As String = exp.Message
             ' A 550 reply, which servers also give when the folder already exists, is passed over.
             ' Any other error is shown and the upload still goes on.
-            If sErr.IndexOf("550") > 0 Then : System.Windows.Forms.Application.DoEvents()
+            If sErr.IndexOf("550") >= 0 Then : System.Windows.Forms.Application.DoEvents()
             Else
                 MsgBox(sErr)
             End If
@@ -114,6 +114,7 @@ Public Class SFTPTransfer : Inherits System.Windows.Forms.Form
             End If
 
             If bIsTrans = True Then
+                m_Start = System.DateTime.Now.Ticks
                 Try
 
                     If sFTP_Comm.ProcessType = "STORE" Then
@@ -441,7 +442,11 @@ Public Class SFTPTransfer : Inherits System.Windows.Forms.Form
 
                 If iResult = MsgBoxResult.No Then
                     sResult = InputBox("Insert another name of file", "Save As", sTmpFilNm)
-                    pFn = sFTP_Comm.LocalDir & "\" & Trim(sResult)
+                    If Trim(sResult) = "" Then
+                        pFn = ""
+                    Else
+                        pFn = sFTP_Comm.LocalDir & "\" & Trim(sResult)
+                    End If
                 ElseIf iResult = MsgBoxResult.Cancel Then
                     pFn = ""
                 End If
@@ -486,7 +491,11 @@ Public Class SFTPTransfer : Inherits System.Windows.Forms.Form
 
         If lresult = MsgBoxResult.No Then
             sResult = InputBox("Insert another name of file", "Save As", pFn)
-            pFn = Trim(sResult) & "|saveas"
+            If Trim(sResult) = "" Then
+                pFn = "|skip"
+            Else
+                pFn = Trim(sResult) & "|saveas"
+            End If
         ElseIf lresult = MsgBoxResult.Cancel Then
             pFn = "|skip"
         ElseIf lresult = MsgBoxResult.Yes Then
@@ -563,8 +572,7 @@ Public Class SFTPTransfer : Inherits System.Windows.Forms.Form
     Private Sub Timer1_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles Timer1.Elapsed
 
         Timer1.Enabled = False
-        ' Ticks are 100 ns units. This single start time feeds the rate and time left of every
-        ' file in the batch.
+        ' Ticks are 100 ns units. Each file resets this start time before its transfer begins.
         m_Start = System.DateTime.Now.Ticks
         sbDoTransfer()
         Me.Close()
