@@ -50,30 +50,33 @@ Public Class frmErrorMsg
             ' Same name as the one shown in txtAttach on load. Substring throws when the value has
             ' fewer than 10 characters.
             data1.Name = AuthClient.UserInfo(92).ToString.Substring(0, 10) & ".jpg"
-            ' Rewind before attaching, because the attachment is read from the stream's current
-            ' position and a caller that has just written the screenshot leaves it at the end.
+            ' Rewind so the stream is left at the start. The attachment reads from a copy, so
+            ' releasing it after sending leaves the stream usable for another send.
             bitmapStream.Position = 0
-            Dim attach As New Attachment(bitmapStream, data1)
+            Using attach As New Attachment(New MemoryStream(bitmapStream.ToArray()), data1)
 
-            Dim mail As New MailMessage()
+                Using mail As New MailMessage()
 
-            Dim address As New MailAddress(strFrom, AuthClient.UserInfo(1)) '보내는 사람 & 이름
+                    Dim address As New MailAddress(strFrom, AuthClient.UserInfo(1)) '보내는 사람 & 이름
 
 
-            With mail
-                .To.Add(strTo)
-                .From = address
-                .Subject = strSubject
-                .Body = strBody
-                .Attachments.Add(attach)
+                    With mail
+                        .To.Add(strTo)
+                        .From = address
+                        .Subject = strSubject
+                        .Body = strBody
+                        .Attachments.Add(attach)
 
-            End With
+                    End With
 
-            Dim SmtpMail As New SmtpClient()
-            SmtpMail.Host = System.Configuration.ConfigurationManager.AppSettings("SmtpHost")     '메일서버: 설정 SmtpHost
-            ' Sends with the logged-on Windows user's credentials.
-            SmtpMail.Credentials = System.Net.CredentialCache.DefaultNetworkCredentials
-            SmtpMail.Send(mail)
+                    Using SmtpMail As New SmtpClient()
+                        SmtpMail.Host = System.Configuration.ConfigurationManager.AppSettings("SmtpHost")     '메일서버: 설정 SmtpHost
+                        ' Sends with the logged-on Windows user's credentials.
+                        SmtpMail.Credentials = System.Net.CredentialCache.DefaultNetworkCredentials
+                        SmtpMail.Send(mail)
+                    End Using
+                End Using
+            End Using
 
             ' A plain MsgBox only offers OK, so the popup always closes after sending.
             If MsgBox("메일을 발송했습니다.") = vbOK Then
