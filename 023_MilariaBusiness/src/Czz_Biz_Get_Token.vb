@@ -20,11 +20,14 @@ Public Class Czz_Biz_Get_Token
         Dim vRequest As System.Net.HttpWebRequest = System.Net.WebRequest.Create(If(System.Configuration.ConfigurationManager.AppSettings("SsoTokenUrl"), "http://portal.example/ngw/approval/sso/token?id=") + Uri.EscapeDataString(_UserID))
         vRequest.Method = "GET"
         vRequest.ContentType = "application/x-www-form-urlencoded; charset=utf-8"
-        Dim vResponse As System.Net.WebResponse = vRequest.GetResponse()
-        Dim vStream As System.IO.Stream = vResponse.GetResponseStream()
-        Dim vReader As New System.IO.StreamReader(vStream)
-        Dim vReplace As String = vReader.ReadToEnd()
-        vResponse.Close()
+        Dim vReplace As String
+        Using vResponse As System.Net.WebResponse = vRequest.GetResponse()
+            Using vStream As System.IO.Stream = vResponse.GetResponseStream()
+                Using vReader As New System.IO.StreamReader(vStream)
+                    vReplace = vReader.ReadToEnd()
+                End Using
+            End Using
+        End Using
         vReplace = vReplace.Replace("{", "")
         vReplace = vReplace.Replace("}", "")
         vReplace = vReplace.Replace(vbCr, "")
