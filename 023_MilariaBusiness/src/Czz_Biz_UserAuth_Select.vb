@@ -33,7 +33,7 @@ Public Class Czz_Biz_UserAuth_Select : Inherits Czz_Biz_Select
 
             Try
 
-                CGlxDB.SelectData(dataSet, "Authority", "SCZZ_DOTNET_AUTHORITYFORM_SELECT", parameter)
+                lngOutputRow = CGlxDB.SelectData(dataSet, "Authority", "SCZZ_DOTNET_AUTHORITYFORM_SELECT", parameter)
 
             Finally
 
