@@ -442,7 +442,7 @@ Public Class Czz_Ctl_DBCombo
                         GetCodeList(0) = ""
                         GetCodeList2(0, 0) = ""
                         _Combolist = "| "
-                        ctlDBCbo.Items.Add("")
+                        ctlDBCbo.Items.Add(" ")
                     End If
 
                     For cntCtl = 0 To .Rows.Count - 1
@@ -484,6 +484,7 @@ Public Class Czz_Ctl_DBCombo
             ' cursor to Arrow.
             Throw New Exception("[sbComboSelect" & ucMe, ex)
         Finally
+            plBinding = False
             Me.Cursor = Cursors.Arrow
         End Try
     End Sub
