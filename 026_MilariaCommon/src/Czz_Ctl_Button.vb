@@ -11,13 +11,14 @@ Public Class Czz_Ctl_Button
     Private _ButtonSizeSelect As ButtonSizeSelect = ButtonSizeSelect.MaxSize     ' 버튼크기
     Private _ButtoTypeColor As ButtonTypeColor = ButtonTypeColor.BLUE       ' 버튼 색상
 
-    Private _defaultFont As New Font("돋움", 9, FontStyle.Regular, GraphicsUnit.Point, CType(178, Byte))        ' 기본 폰트 값 
+    Private _defaultFont As New Font("돋움", 9, FontStyle.Regular, GraphicsUnit.Point, CType(129, Byte))        ' 기본 폰트 값 
     Private _btnText As String  ' 버튼의 기본 값
     ''' <summary>
     ''' Stays Nothing until Font is set to a non-Nothing value; the large and middle sizes apply it
     ''' to btnButton as it is.
     ''' </summary>
     Private _FontClone As Font  ' 폰트 클론
+    Private _smallFont As Font  ' 작은 버튼 폰트
 
     Public Delegate Sub ButtonClickedEventHandler(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
@@ -311,11 +312,13 @@ Description("버튼 타입을 선택하세요.")> _
     '''</summary> 
     Private Sub btnfontSize(ByVal value As Font)
 
+        Dim oldClone As Font = _FontClone
         btnButton.Font = value      ' 폰트값
         ' Must be assigned before the handler below, which reads _FontClone for the large and
         ' middle sizes.
         _FontClone = CType(value.Clone, Font) ' 폰트, 폰트사이즈
         Czz_Ctl_Button_FontChanged(Nothing, Nothing)    ' 폰트 및 폰트 사이즈 변경
+        If oldClone IsNot Nothing AndAlso oldClone IsNot btnButton.Font Then oldClone.Dispose()
 
     End Sub
 
@@ -352,9 +355,16 @@ Description("버튼 타입을 선택하세요.")> _
                 ' The small size rebuilds the current btnButton font at 8 points and ignores
                 ' _FontClone.
                 btnButton.TextAlign = ContentAlignment.TopCenter    ' 정렬
-                btnButton.Font = New Font(btnButton.Font.Name, 8, _
+                Dim newFont As New Font(btnButton.Font.Name, 8, _
                     btnButton.Font.Style, btnButton.Font.Unit, _
                     btnButton.Font.GdiCharSet)          ' 폰트 크기
+                btnButton.Font = newFont
+                If btnButton.Font Is newFont Then
+                    If _smallFont IsNot Nothing Then _smallFont.Dispose()
+                    _smallFont = newFont
+                Else
+                    newFont.Dispose()
+                End If
         End Select
     End Sub
 
