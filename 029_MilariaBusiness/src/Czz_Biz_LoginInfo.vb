@@ -267,7 +267,7 @@ Public Overrides Function SelectData(ByVal CD_DBINFO As String, ByRef dataSet As
             ' The caller's tableName is ignored. Both procedures get the same parameter string
             ' and share one connection, and CONFIG is filled before LIST.
             objDP.SelectData(dataSet, "CONFIG", "SCZZ_COMCONFIG_SELECT", parameter)
-            objDP.SelectData(dataSet, "LIST", "SCZZ_COMLIST_SELECT", parameter)
+            Return objDP.SelectData(dataSet, "LIST", "SCZZ_COMLIST_SELECT", parameter)
         Finally
             objDP.ConnectionClose()
             objDP.Dispose()
