@@ -19,7 +19,7 @@ Public Overrides Function SelectData(ByVal CD_DBINFO As String, ByRef dataSet As
     Try
         objDP.ConnectionOpen()
         Try
-            objDP.SelectData(dataSet, tableName, "SCZZ_USERID_SELECT", parameter)
+            Return objDP.SelectData(dataSet, tableName, "SCZZ_USERID_SELECT", parameter)
         Finally
             objDP.ConnectionClose()
             objDP.Dispose()
@@ -38,10 +38,11 @@ Public Overloads Overrides Function SelectData(ByVal CD_DBINFO As String, ByRef 
     Try
         objDP.ConnectionOpen()
         Try
-            objDP.SelectData(dataSet, tableName, "SCZZ_USERID_SELECT", parameter(0))
+            Dim rows As Integer = objDP.SelectData(dataSet, tableName, "SCZZ_USERID_SELECT", parameter(0))
             ' The security rows go into a table named by the literal "tableName", not by the
             ' caller's tableName argument.
             objDP.SelectData(dataSet, "tableName", "SCZZ_SECURITY_CODE_SELECT", parameter(1))
+            Return rows
         Finally
             objDP.ConnectionClose()
             objDP.Dispose()
