@@ -46,7 +46,7 @@ Imports Milaria.Library
             Try
                 ' Rows are always loaded into the table named "CONTENT" of the caller's dataSet,
                 ' which is passed ByRef.
-                DB.SelectData(dataSet, "CONTENT", "SCZZ_WEBHARDINDEX_SELECT", parameter)
+                Return DB.SelectData(dataSet, "CONTENT", "SCZZ_WEBHARDINDEX_SELECT", parameter)
                 ' -------------------------------------------------------------------------------------------------
 
             Finally
