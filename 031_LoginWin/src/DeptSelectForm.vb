@@ -196,7 +196,6 @@ Public Class DeptSelectForm
                 .Cols(4).TextAlignFixed = TextAlignEnum.CenterCenter
                 .Cols(4).AllowEditing = False
                 .Cols(4).Visible = False
-                .Cols(4).Style = .Styles("myTrimming")
 
                 'Tree 안보이기
                 .Cols(5).Caption = "레벨"
@@ -209,6 +208,7 @@ Public Class DeptSelectForm
                 'trimming Style
                 Dim oTrim As CellStyle = .Styles.Add("myTrimming")
                 oTrim.Trimming = StringTrimming.EllipsisCharacter
+                .Cols(4).Style = .Styles("myTrimming")
 
                 'Tree Style
                 Dim csNode As CellStyle = .Styles.Add("Node")
