@@ -170,12 +170,12 @@ Partial Public Class Login
                 UrlSchemeRegistry()
                 If isCancel = True Then Exit Sub
 
-                If Len(LoginIP.Trim) <= 0 Then
+                If Len(Trim(LoginIP)) <= 0 Then
                     Czz_Ctl_Message.DisplayMsg("로그인 하실 IP를 입력 하셔야 합니다. 접속서버 화면으로 이동합니다.")
                     Dim GetAddrDlg As New Setting
                     GetAddrDlg.ShowDialog()
                 End If
-                If Len(LoginIP.Trim) = 0 Then Call sbLoadLoginIP()
+                If Len(Trim(LoginIP)) = 0 Then Call sbLoadLoginIP()
                 PATH_Common = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) + "\Milaria-ERP3\" + LoginIP + "\Common"
                 '초기화에서 id/pw 로드
                 If IO.File.Exists(PATH_Common + "\Encrypted.xml") Then
@@ -409,7 +409,7 @@ Partial Public Class Login
 
         Catch ex As SqlClient.SqlException
             Me.Cursor = Cursors.Arrow
-            Czz_Ctl_Message.DisplayMsg(ex.InnerException.Message, MsgBoxType_enum.Critical)
+            Czz_Ctl_Message.DisplayMsg(ex.Message, MsgBoxType_enum.Critical)
         Catch ex As Exception
             Czz_Ctl_Message.DisplayMsg(ex, "[sbGetServerVersion@Milaria.Forms.Login]")
         End Try
@@ -861,14 +861,17 @@ Partial Public Class Login
         Dim desProvider As New DESCryptoServiceProvider
         desProvider.Key = System.Text.Encoding.ASCII.GetBytes(sKey)
         desProvider.IV = System.Text.Encoding.ASCII.GetBytes(sKey)
-        Dim fsIn As New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
-        Dim decryptor As ICryptoTransform = desProvider.CreateDecryptor()
-        Dim cryptoIn As New CryptoStream(fsIn, decryptor, CryptoStreamMode.Read)
-        Dim swOut As New StreamWriter(sOutputFilename)
-        swOut.Write(New StreamReader(cryptoIn).ReadToEnd())
-        swOut.Flush()
-        swOut.Close()
-        fsIn.Close()
+        Using fsIn As New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
+            Dim decryptor As ICryptoTransform = desProvider.CreateDecryptor()
+            Using cryptoIn As New CryptoStream(fsIn, decryptor, CryptoStreamMode.Read)
+                Using swOut As New StreamWriter(sOutputFilename)
+                    Using srIn As New StreamReader(cryptoIn)
+                        swOut.Write(srIn.ReadToEnd())
+                    End Using
+                    swOut.Flush()
+                End Using
+            End Using
+        End Using
     End Sub
 
 #End Region
