@@ -118,7 +118,8 @@ Public Class WebAgentControl
 
         Me.Cursor = Cursors.WaitCursor
 
-        If USERID = Nothing AndAlso PASSWORD = Nothing Then
+        If USERID = Nothing OrElse PASSWORD = Nothing Then
+            Me.Cursor = Cursors.Default
             Return False
         End If
 
