@@ -471,8 +471,8 @@ Public Class Czz_Ctl_NewCalendar
     Private Sub txtCalendar_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCalendar.TextChanged
         ' TextBox.Modified is only set by user typing and is reset when Text is assigned in code.
         ' The flag lets a date picked from the popup count as an edit too. If the picked value
-        ' equals the current text, TextChanged does not fire, so the flag stays set until the next
-        ' change.
+        ' equals the current text, TextChanged does not fire, and the flag is cleared after the
+        ' picked text is assigned.
         If txtCalendar.Modified Or mCalendarTextChange Then
             mModified = True
 
@@ -676,6 +676,7 @@ Public Class Czz_Ctl_NewCalendar
                 _UpData.FormatProcess(cal, mDateValue, mDataFormat_Deliminate, mDateFormat)
 
                 txtCalendar.Text = mDateValue
+                mCalendarTextChange = False
             End If
             txtCalendar.Focus()
             cal.Dispose()
@@ -693,8 +694,7 @@ Public Class Czz_Ctl_NewCalendar
 
     ''' <summary>
     ''' Resets the stored date parts but not Modified or the text colour. Because
-    ''' txtCalendar.Clear() is a code change, TextChanged raises CalendarTextChanged only if the
-    ''' popup flag is still set.
+    ''' txtCalendar.Clear() is a code change, TextChanged does not raise CalendarTextChanged.
     ''' </summary>
     Public Sub Clear()
         txtCalendar.Clear()

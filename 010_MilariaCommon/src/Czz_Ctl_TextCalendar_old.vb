@@ -677,7 +677,7 @@ Public Class Czz_Ctl_TextCalendar_old
         ' This fires for user typing, where TextBox.Modified is true, or once after a calendar
         ' pick through mCalendarTextChange. Programmatic Text sets leave Modified false, so
         ' they do not raise CalendarTextChanged. If the picked text equals the current text,
-        ' TextChanged does not fire, and the flag stays set until the next change of any kind.
+        ' TextChanged does not fire, and the flag is cleared after the picked text is assigned.
         If txtCalendar.Modified = True Or mCalendarTextChange = True Then
             mModified = True
             RaiseEvent CalendarTextChanged(Me, e)
@@ -908,6 +908,7 @@ Public Class Czz_Ctl_TextCalendar_old
                 ' receives.
                 mFormat.FormatProcess(frmCalendar, mDateValue, CType(mDataFormat_Deliminate, String), CType(mDateFormat, String))
                 txtCalendar.Text = mDateValue
+                mCalendarTextChange = False
             End If
             txtCalendar.Focus()
             frmCalendar.Dispose()
