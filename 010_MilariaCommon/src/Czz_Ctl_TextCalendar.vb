@@ -727,13 +727,13 @@ Category("_Milaria.Dialog")> _
             dlgCalendar.setCalSetting(mDateFormat)
 
             ' ManualPoint reads _ControlforDialogPosition. Selecting ManualPoint through
-            ' DialogPosition does not set that control.
+            ' DialogPosition does not set that control, so without one the mouse position is used.
             If mDialoPosition = DialogPosition_enum.FixedPoint Then
                 pt = UILibrary.ControlPositionatScreen(btnOpenCalen)
                 x = pt.X
                 y = pt.Y
 
-            ElseIf mDialoPosition = DialogPosition_enum.MousePoint Then
+            ElseIf mDialoPosition = DialogPosition_enum.MousePoint OrElse _ControlforDialogPosition Is Nothing Then
                 x = System.Windows.Forms.Cursor.Position.X
                 y = System.Windows.Forms.Cursor.Position.Y
             Else

@@ -828,7 +828,7 @@ Public Class Czz_Ctl_TextCalendar_old
                 Dim pt As Point = UILibrary.ControlPositionatScreen(btnOpenCalen)
                 Left = pt.X
                 Top = pt.Y
-            ElseIf mDialoPosition = DialogPosition_enum.MousePoint Then
+            ElseIf mDialoPosition = DialogPosition_enum.MousePoint OrElse _ControlforDialogPosition Is Nothing Then
                 Left = Cursor.Position.X
                 Top = Cursor.Position.Y
             Else
