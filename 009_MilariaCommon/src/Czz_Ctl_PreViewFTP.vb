@@ -167,7 +167,7 @@ Public Class Czz_Ctl_PreViewFTP
     End Sub
 
     ''' <summary>
-    ''' Call this when the screen saves. It deletes the old server file, then uploads the new one.
+    ''' Call this when the screen saves. It uploads the new file, then deletes the old server file.
     ''' If either step throws, the reset below is skipped, so the pending change is kept for another
     ''' call, and the error goes to the caller. _strServerFilePathOrg is not updated, so the caller
     ''' must set strServerFilePath to the new location.
@@ -180,6 +180,7 @@ Public Class Czz_Ctl_PreViewFTP
         Dim strServerPath As String = ""
         Dim strServerName As String = ""
         Dim strServerFile As String = ""
+        Dim boolUploaded As Boolean = False
 
         Try
             FTPTransfer.sbFTPIPSet()
@@ -189,8 +190,6 @@ Public Class Czz_Ctl_PreViewFTP
                     strServerName = Mid(_strServerFilePathOrg, InStrRev(_strServerFilePathOrg, "\") + 1)
                     strServerPath = Strings.Left(_strServerFilePathOrg, InStrRev(_strServerFilePathOrg, "\"))
                     strServerFile = strServerPath & "\" & strServerName
-
-                    FTPTransfer.Delete(strServerFile, _strModuleFilePath, False, False)
                 End If
                 ' An empty client path after a delete means the old file is removed and nothing is
                 ' uploaded.
@@ -204,12 +203,17 @@ Public Class Czz_Ctl_PreViewFTP
                         ' new name "EMP01" gives "\TempFile\EMP01.jpg". With no dot, the whole
                         ' name becomes the extension.
                         strClientFile = Application.StartupPath & "\TempFile\" & _strAsNewFileName & "." & Mid(strClientName, InStrRev(strClientName, ".") + 1)
-                        FTPTransfer.Upload(strClientFile, _strModuleFilePath, False, False)
+                        boolUploaded = FTPTransfer.Upload(strClientFile, _strModuleFilePath, False, False) AndAlso SFTPProperty.SuccCount > 0
 
                         _txtNM_FileName.Text = _strAsNewFileName & "." & Mid(strClientName, InStrRev(strClientName, ".") + 1)
                     Else
-                        FTPTransfer.Upload(strClientFile, _strModuleFilePath, False, False)
+                        boolUploaded = FTPTransfer.Upload(strClientFile, _strModuleFilePath, False, False) AndAlso SFTPProperty.SuccCount > 0
                     End If
+                End If
+                ' The old server file is removed when no new file was chosen, or once the upload
+                ' has succeeded, unless it used the same name and so already replaced it.
+                If strServerFile <> "" AndAlso (_strClientFilePath = "" OrElse (boolUploaded AndAlso Not String.Equals(strServerName, Mid(strClientFile, InStrRev(strClientFile, "\") + 1), StringComparison.OrdinalIgnoreCase))) Then
+                    FTPTransfer.Delete(strServerFile, _strModuleFilePath, False, False)
                 End If
             End If
             ' The rename applies to one save only.
