@@ -229,8 +229,8 @@ Partial Public Class Czz_Ctl_PreViewFTP_Grid
                 SettingFileDlg.boolChangeFile = False
             Catch ex As Exception
                 ' After an error the reset above is skipped, so boolChangeFile stays True and the
-                ' next FinalWork tries again.
-                DisplayMsg(ex, "[FinalWork" & ucME)
+                ' next FinalWork tries again. The error goes to the caller.
+                Throw New Exception("[FinalWork" & ucME, ex)
             Finally
             End Try
 
