@@ -502,12 +502,11 @@ Partial Public Class Czz_Ctl_DBCodeFind_Ctl
 
         End Get
         Set(ByVal Value As Integer)
-            ' This reads the list length, so CboFindList has to be assigned before CboSelect. An
-            ' empty list counts as 2. With a list of 3 entries, values up to 3 are accepted and 4
-            ' throws.
-            Dim nCnt As Integer = Me._cboFindList.Length
-            If Me._cboFindList.Length < 1 Then
-                nCnt = 2
+            ' A missing or empty list counts as 2. With a list of 3 entries, values up to 3 are
+            ' accepted and 4 throws.
+            Dim nCnt As Integer = 2
+            If Me._cboFindList IsNot Nothing AndAlso Me._cboFindList.Length > 0 Then
+                nCnt = Me._cboFindList.Length
             End If
             If nCnt < Value Then
                 Throw New System.Exception("설정된 콤보박스의 수보다 클수없습니다.")
