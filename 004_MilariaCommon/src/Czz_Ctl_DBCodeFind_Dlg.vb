@@ -651,8 +651,8 @@ Public Class Czz_Ctl_DBCodeFind_Dlg
             txtFind.Focus()
 
         Catch ex As Exception
-            ' Errors are wrapped and rethrown, not shown here.
-            Throw New Exception("[SelectData" + ucME, ex)
+            ' Errors are shown here and are not passed on to the caller.
+            Czz_Ctl_Message.DisplayMsg(ex, "[SelectData" + ucME)
         Finally
             Me.Cursor = Cursors.Default
         End Try
