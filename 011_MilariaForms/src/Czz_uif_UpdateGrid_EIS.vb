@@ -51,9 +51,11 @@ Public Class Czz_uif_UpdateGrid_EIS
             _Str = Czz_Parameters.CreateParameters(True, False, False, False, False, False)
             If Czz_Parameters.ShowParameterbeforeSubmit() Then ParameterXMLDialog.OpenDialog(_Str)
             Me._Czz_Biz_Select.SelectData(CD_DBINFO, _DataSet, "RESULT", _Str)
-            ' An empty result switches to new-entry mode (QUERYX) without rebinding the grid.
+            ' An empty result clears the data rows, keeping the fixed header rows, and switches to
+            ' new-entry mode (QUERYX).
             If _DataSet.Tables(0).Rows.Count = 0 Then
                 ' 新規モード
+                Me._KeyGrid.Rows.Count = Me._KeyGrid.Rows.Fixed
                 Me.RowStatus = RowStatusEnum.QUERYX
             Else
                 DataBindtoGrid(_DataSet.Tables(0), Me._KeyGrid)
