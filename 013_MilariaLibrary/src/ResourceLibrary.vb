@@ -351,9 +351,8 @@ Public Class UILibrary
 					End If
 
 					If Screen.AllScreens(screen_count).WorkingArea.Height <= pPoint.Y + pControl.Height Then
-						' Math.Abs mirrors a negative result instead of clamping it. With Y=100
-						' and Height=300, the new Y is 200.
-						pPoint.Y = Math.Abs(pPoint.Y - pControl.Height)
+						' A negative result is clamped to the top of the working area.
+						pPoint.Y = Math.Max(Screen.AllScreens(screen_count).WorkingArea.Top, pPoint.Y - pControl.Height)
 					Else
 						pPoint.Y = pPoint.Y
 					End If
@@ -366,7 +365,7 @@ Public Class UILibrary
 						pPoint.X = pPoint.X
 					End If
 					If Screen.PrimaryScreen.WorkingArea.Height <= pPoint.Y + pControl.Height Then
-						pPoint.Y = Math.Abs(pPoint.Y - pControl.Height)
+						pPoint.Y = Math.Max(Screen.PrimaryScreen.WorkingArea.Top, pPoint.Y - pControl.Height)
 					Else
 						pPoint.Y = pPoint.Y
 					End If
@@ -383,7 +382,7 @@ Public Class UILibrary
 							pPoint.X = pPoint.X
 						End If
 						If Screen.AllScreens(screen_count).WorkingArea.Height <= pPoint.Y + pControl.Height Then
-							pPoint.Y = Math.Abs(pPoint.Y - pControl.Height)
+							pPoint.Y = Math.Max(Screen.AllScreens(screen_count).WorkingArea.Top, pPoint.Y - pControl.Height)
 						Else
 							pPoint.Y = pPoint.Y
 						End If
@@ -394,7 +393,7 @@ Public Class UILibrary
 							pPoint.X = pPoint.X
 						End If
 						If Screen.PrimaryScreen.WorkingArea.Height <= pPoint.Y + pControl.Height Then
-							pPoint.Y = Math.Abs(pPoint.Y - pControl.Height)
+							pPoint.Y = Math.Max(Screen.PrimaryScreen.WorkingArea.Top, pPoint.Y - pControl.Height)
 						Else
 							pPoint.Y = pPoint.Y
 						End If
