@@ -117,6 +117,21 @@ Public Class ControlTests
             Assert.Equal(1234567.0, amt.NumericValue)
             Assert.Equal("1234567", amt.NumericText)
         End Using
+
+        ' Two decimals after a full integer part; a point typed over gives its place back.
+        Dim dec As New Czz_Ctl_TextAmount With {.DecimalPosition = 2}
+        Using f As Form = Host(dec)
+            dec.SelectAll()
+            TypeText(dec, "123456789012.34")
+            Assert.Equal("123,456,789,012.34", dec.Text)
+            For i As Integer = 1 To 3
+                dec.SelectAll()
+                TypeText(dec, "1.5")
+            Next
+            dec.SelectAll()
+            TypeText(dec, "12345678901234")
+            Assert.Equal("1,234,567,890,123", dec.Text)
+        End Using
     End Sub
 #End Region
 
@@ -218,6 +233,14 @@ Public Class ControlTests
             Assert.Equal("B", cbo.GetSelectedValue())
             Assert.Equal(1, changed)
             Assert.False(cbo.SetSelectedValue("C"))
+        End Using
+
+        ' The empty entry is the empty code.
+        Dim blank As New Czz_Ctl_DBCombo With {.SPname = "SCZZ_COMBO_SELECT", .SpParmNm = "@CD_GROUP", .UseEmptyItem = True}
+        blank.arrParm(0) = "CB"
+        Using f As Form = Host(blank)
+            blank.sbComboSelect()
+            Assert.Equal("", blank.GetSelectedValue())
         End Using
     End Sub
 #End Region

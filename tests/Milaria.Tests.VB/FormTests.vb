@@ -157,6 +157,12 @@ Public Class FormTests
             Dim g As C1FlexGrid = Grid(f)
             Assert.Equal({False, False, False, True}, Buttons(f))
             Assert.Equal("자료건수 : 0 - 0 건 / INIT", f.stbMsg)
+            ' An edit before any query marks no row and leaves Save off.
+            g.Rows.Count = 2
+            TypeInto(g, 1, 2, "x")
+            Assert.Equal({""}, Codes(g))
+            Assert.Equal(RowStatusEnum.INIT, f.RowStatus)
+            Assert.Equal({False, False, False, True}, Buttons(f))
 
             Key(f, Keys.F5)
             Assert.Equal({"A001", "A002", "A003", "B001"}, Codes(g))
@@ -200,6 +206,12 @@ Public Class FormTests
             Assert.Equal({"A001", "A002", "B001", "T001"}, Codes(g))
             Assert.Equal({"볼트 M8", "시험 품목"}, {g(2, 2), g(4, 2)})
             Assert.Equal(RowStatusEnum.QUERY, f.RowStatus)
+
+            ' A query that finds nothing leaves no earlier row behind.
+            CType(f.Controls.Find("amtMin", True)(0), Czz_Ctl_TextAmount).NumericValue = 99999999
+            Key(f, Keys.F5)
+            Assert.Empty(Codes(g))
+            Assert.Equal(RowStatusEnum.QUERYX, f.RowStatus)
         End Using
         ResetItems()
     End Sub
@@ -409,6 +421,10 @@ Public Class FormTests
             Assert.Equal("YO", AuthClient.TY_FromQuick)
             Dim leaf As Integer = Enumerable.Range(1, quick.trMenu.Rows.Count - 1).Single(Function(r) CStr(quick.trMenu(r, 3)) = "CEX_FRM_ITEM")
             Assert.Equal("품목 관리", quick.trMenu(leaf, 2))
+            ' A folder row opens no screen and leaves the quick menu open.
+            quick.trMenu.Select(Enumerable.Range(1, quick.trMenu.Rows.Count - 1).First(Function(r) CStr(quick.trMenu(r, 2)) = "예제"), 2)
+            Raise(quick.trMenu, "OnDoubleClick", EventArgs.Empty)
+            Assert.False(quick.IsDisposed)
             quick.trMenu.Select(leaf, 2)
             Raise(quick.trMenu, "OnDoubleClick", EventArgs.Empty)
             Assert.True(quick.IsDisposed)

@@ -144,7 +144,9 @@ Public Class PostCodeFtpTests
         WithPostCode(Sub(ctl)
                          Dim okEnabled As New List(Of Boolean)
                          Dim cancel As Action(Of Form, C1FlexGrid) = Sub(f, grid)
-                                                                         okEnabled.Add(Find(f, "btnOK").Enabled)
+                                                                         ' neither OK nor Enter in the grid takes the old zip code
+                                                                         ControlTests.Raise(grid, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                                                                         okEnabled.Add(Find(f, "btnOK").Enabled OrElse f.DialogResult = DialogResult.OK)
                                                                          Click(f, "btnCancel")
                                                                      End Sub
                          OpenOldPost(ctl, "가나동", Sub(f, grid) Click(f, "btnOK"))
@@ -280,7 +282,7 @@ Public Class PostCodeFtpTests
     Public Sub PreViewFtpFinalWorkReplacesTheServerFileAndPreviewDownloadsIt()
         FtpLogin()
         Dim folder As String = NewName("PV")
-        Dim dir As String = LocalFiles("old.txt", "old", "photo.jpg", "new photo")
+        Dim dir As String = LocalFiles("old.txt", "old", "photo.jpg", "new photo", "gone.txt", "gone")
         Dim asName As String = NewName("EMP") ' StartupPath\TempFile\ is shared by every run of the test host
         Try
             Using host As New Form, ctl As New Czz_Ctl_PreViewFTP
@@ -292,8 +294,14 @@ Public Class PostCodeFtpTests
                 Driven(AddressOf ctl.FinalWork)
                 Assert.Equal({"old.txt=old"}, ServerFiles(folder))
 
-                ' the screen keeps the stored path; a new file, saved under the screen's own name, replaces it
+                ' the screen keeps the stored path; a new file that can't be uploaded leaves the stored one
                 ctl.strServerFilePath = "\" & folder & "\old.txt"
+                Attach(ctl, Path.Combine(dir, "gone.txt"))
+                File.Delete(Path.Combine(dir, "gone.txt"))
+                Driven(AddressOf ctl.FinalWork)
+                Assert.Equal({"old.txt=old"}, ServerFiles(folder))
+
+                ' a new file, saved under the screen's own name, replaces it
                 Attach(ctl, Path.Combine(dir, "photo.jpg"))
                 ctl.strAsNewFileName = asName
                 Driven(AddressOf ctl.FinalWork)
