@@ -290,6 +290,7 @@ Public Class FormTests
 
     <Fact>
     Public Sub Authority_NoRowRefusesTheScreen_ReadOnlyDisablesNewDeleteSave()
+        ResetItems()
         Using answer As New ControlTests.ModalAnswer
             Assert.Null(Open(Of FormsExample.CEX_FRM_ITEM)(name:="CEX_FRM_NONE"))
             Assert.Equal({"해당 화면에 대한 사용 권한이 없습니다."}, answer.Messages)
