@@ -6,7 +6,7 @@ Imports T = Milaria.Tests.ControlTests
 ' The rest of the controls, driven as ControlTests drives them (its helpers): 010's calendar picker, the 004 paged
 ' code find and its dialog, 005's image-button menu and the 026 buttons and popup.
 <Collection("Controls")>
-Public Class ControlTests2
+Public Class PopupControlTests
 
     ' A key pressed while ctl has the focus: its key-down message as the window system hands it on (the form sees it
     ' first when it has KeyPreview).
