@@ -2,7 +2,7 @@ Imports System.Security.Cryptography
 Imports System.Text
 
 ''' <summary>
-''' 코드찾기의 암호화 컬럼과 검색어(004), 로그인 비밀번호(031)에 쓰는 AES 암호화/복호화와 SHA-512 해시.
+''' 코드찾기의 암호화 컬럼과 검색어(Milaria.Common.DBCodeFind), 로그인 비밀번호(LoginWin)에 쓰는 AES 암호화/복호화와 SHA-512 해시.
 ''' 문자열은 UTF-8로 바꾼다. AES 암호문은 Base64, SHA-512는 16진수 대문자 128자(DB의 VARCHAR(128) 비밀번호와
 ''' 비교하는 값, SQL Server HASHBYTES 값을 16진 문자열로 바꾼 형식)로 돌려준다.
 ''' AES는 128비트 CBC로, 같은 값이 늘 같은 암호문이 되도록(DB에 저장된 값과 비교) 키와 IV를 설정

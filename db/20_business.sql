@@ -1,4 +1,4 @@
--- Business-object procedures and their tables (MariaDB), for the remote business classes of 018/019/023/029/030,
+-- Business-object procedures and their tables (MariaDB), for the remote business classes of Milaria.Business.RmtObjListCom, .TraceCom, .CommonCom, .LoginCom and .MainCom,
 -- CZZ_OBJ and Milaria.Business.DownLoadCom. Loaded after db/00_schema.sql and db/10_login.sql (whose tables
 -- CZZ_USER, CZZ_DEPT, CZZ_CORP, CZZ_MODULE, CZZ_FORM, CZZ_USERGROUP, CZZ_AUTHORITY are used here).
 -- Parameters are named as the callers pass them, without '@'; a parameter the caller leaves out arrives as NULL,

@@ -1,5 +1,5 @@
--- Procedures of the common controls (MariaDB): the code find (004 Czz_Ctl_DBCodeFind_Ctl), the paged code find
--- (004 Czz_Ctl_DBPGCodeFind_Ctl) and the DB combo (025 Czz_Ctl_DBCombo). Parameters are named as the controls pass
+-- Procedures of the common controls (MariaDB): the code find (Milaria.Common.DBCodeFind Czz_Ctl_DBCodeFind_Ctl), the paged code find
+-- (Milaria.Common.DBCodeFind Czz_Ctl_DBPGCodeFind_Ctl) and the DB combo (Milaria.Common.DBCombo Czz_Ctl_DBCombo). Parameters are named as the controls pass
 -- them, without '@'. Rows are written by the callers (tests insert their own). Safe to load again.
 
 -- 공통 코드 (CD_GROUP 별 코드/명칭, DS_ENC = 암호화된 명칭, YN_USE 사용여부, DT_REG 등록일 yyyyMMdd)

@@ -1,5 +1,5 @@
 // FTP client stand-in (stubs/DartFtp): replaces the commercial Dart.PowerTCP.Ftp component, which is not to be had.
-// It holds only the types and members that 021 (FTPSimpleTransfer, SFTPTransfer, SFTPProperty) uses, written from
+// It holds only the types and members that Milaria.Common.FTPTransfer (FTPSimpleTransfer, SFTPTransfer, SFTPProperty) uses, written from
 // those callers, and does the FTP work through FluentFTP: one control connection opened on the first command with the
 // settings made before it, MKD/CWD/REST sent as given, listings, uploads and downloads with progress events.
 using System;

@@ -1,5 +1,5 @@
 # FTP server for runs and tests (stubs/Ftp): Debian's pyftpdlib on 127.0.0.1, standing in for the
-# company FTP server that FTPSimpleTransfer (021) reaches through AuthClient.UserInfo NO_FTPIP/NO_FTPPORT/
+# company FTP server that FTPSimpleTransfer (Milaria.Common.FTPTransfer) reaches through AuthClient.UserInfo NO_FTPIP/NO_FTPPORT/
 # NO_FTPID/NO_FTPPWD. Like that server it takes "\" as a folder separator and speaks the client's charset
 # (ks_c_5601-1987, i.e. cp949) on the control connection and in listings.
 #   server.py HOST PORT USER PASSWORD ROOT PASV_FIRST-PASV_LAST

@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
 # Road-address search stand-in (stubs/RoadAddress): starts server.py on 127.0.0.1:8081 in the background when
-# nothing answers there yet, and waits until it answers. UINewPostvb (008) reaches it through the appSettings key
+# nothing answers there yet, and waits until it answers. UINewPostvb (Milaria.Common.PostCode) reaches it through the appSettings key
 # PostApiBaseUrl = http://127.0.0.1:8081 in the program's (or test assembly's) .config file.
 set -euo pipefail
 cd "$(dirname "$0")"

@@ -1,5 +1,5 @@
 # Road-address search stand-in (stubs/RoadAddress): answers the getNewAddressListAreaCdSearchAll request that
-# UINewPostvb (008) sends to the postal open API, from the address list in addresses.tsv. Rows whose road or lot
+# UINewPostvb (Milaria.Common.PostCode) sends to the postal open API, from the address list in addresses.tsv. Rows whose road or lot
 # address holds srchwrd are paged by countPerPage/CurrentPage and sent back as the XML the dialog reads:
 # NewAddressListResponse/cmmMsgHeader/totalPage and newAddressListAreaCdSearchAll rows (zip, road, lot address).
 #   server.py HOST PORT

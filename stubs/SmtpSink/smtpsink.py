@@ -1,5 +1,5 @@
 #!/usr/bin/env python3
-"""SMTP stand-in (stubs/SmtpSink): replaces the mail server the error-report mail (022 frmErrorMsg) is sent to.
+"""SMTP stand-in (stubs/SmtpSink): replaces the mail server the error-report mail (Milaria.Common.Message frmErrorMsg) is sent to.
 Listens on 127.0.0.1:25 (SMTP_SINK_PORT) and writes each received mail, as sent, to a file <n>.eml in the
 folder SMTP_SINK_DIR (default: mail/ beside this script). Plain SMTP only: no AUTH, no STARTTLS."""
 import os

@@ -1,6 +1,6 @@
 #!/usr/bin/env python3
 # SSO-token stand-in (stubs/SsoToken): replaces the portal's approval SSO token service that
-# Czz_Biz_Get_Token (023) asks with GET /ngw/approval/sso/token?id=<user id> (its address is the
+# Czz_Biz_Get_Token (Milaria.Business.CommonCom) asks with GET /ngw/approval/sso/token?id=<user id> (its address is the
 # RemoteHost setting SsoTokenUrl). Each call issues a fresh random token for the user id:
 #   {"result":true,"data":{"token":"<token>"}}                      (id given)
 #   {"result":false,"code":"400","message":"id is required"}        (no id)

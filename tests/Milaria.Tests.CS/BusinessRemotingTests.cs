@@ -10,7 +10,7 @@ using Xunit;
 
 namespace Milaria.Tests
 {
-    /// <summary>The C# business objects (018, 019) through the IIS stand-in (stubs/RemoteHost, 127.0.0.1:80), registered
+    /// <summary>The C# business objects (Milaria.Business.RmtObjListCom, Milaria.Business.TraceCom) through the IIS stand-in (stubs/RemoteHost, 127.0.0.1:80), registered
     /// and called as the client does, on rows each test writes first. Needs stubs/start.</summary>
     public class BusinessRemotingTests
     {

@@ -4,9 +4,9 @@ Imports Milaria.Common
 Imports Milaria.Common.Cryptography
 Imports Xunit
 
-' The input controls (002 calendars, 010 text calendar, 017 amount, 025 DB combo, 004 code find) on a shown form,
+' The input controls (Milaria.Common.Calendar calendars, Milaria.Common.TextCalendar text calendar, Milaria.Common.TextAmount amount, Milaria.Common.DBCombo DB combo, Milaria.Common.DBCodeFind code find) on a shown form,
 ' driven as a user drives them: keys typed into the box, focus leaving it, buttons pressed, a row picked in the
-' dialog. Modal windows the code opens (022 message boxes, calendar and code-find dialogs) are answered by a
+' dialog. Modal windows the code opens (Milaria.Common.Message message boxes, calendar and code-find dialogs) are answered by a
 ' WinForms timer on the test thread, which ticks inside their modal loop. Rows come from db/40_controls.sql
 ' procedures against the stand-ins (stubs/start).
 <Collection("Controls")>
@@ -106,7 +106,7 @@ Public Class ControlTests
     End Sub
 #End Region
 
-#Region "017 Czz_Ctl_TextAmount"
+#Region "Milaria.Common.TextAmount Czz_Ctl_TextAmount"
     <Fact>
     Public Sub TextAmount_TypedDigitsShowThousandsCommas_AndRefusesLetters()
         Dim amt As New Czz_Ctl_TextAmount
@@ -135,7 +135,7 @@ Public Class ControlTests
     End Sub
 #End Region
 
-#Region "010 Czz_Ctl_TextCalendar, 002 Czz_Ctl_NewCalendar and Czz_Ctl_Calendar"
+#Region "Milaria.Common.TextCalendar Czz_Ctl_TextCalendar, Milaria.Common.Calendar Czz_Ctl_NewCalendar and Czz_Ctl_Calendar"
     <Theory>
     <InlineData(0, 1, "20240315", "2024-03-15", "20240315")>
     <InlineData(1, 3, "2024.03", "2024.03", "202403")>
@@ -212,7 +212,7 @@ Public Class ControlTests
     End Sub
 #End Region
 
-#Region "025 Czz_Ctl_DBCombo"
+#Region "Milaria.Common.DBCombo Czz_Ctl_DBCombo"
     <Fact>
     Public Sub DBCombo_FilledFromProcedure_WithTotalItem_SelectsByCode()
         LogIn()
@@ -245,7 +245,7 @@ Public Class ControlTests
     End Sub
 #End Region
 
-#Region "004 Czz_Ctl_DBCodeFind_Ctl"
+#Region "Milaria.Common.DBCodeFind Czz_Ctl_DBCodeFind_Ctl"
     Private Shared Function CodeFindCtl() As Czz_Ctl_DBCodeFind_Ctl
         LogIn()
         Dim ctl As New Czz_Ctl_DBCodeFind_Ctl With {.ValidateBefoeClick = True, .DialogTitle = "코드", .DialogNumberOfDataOnGrid = 2,

@@ -7,10 +7,10 @@ Imports Milaria.Common.Czz_Ctl_DBCodeFind_Ctl
 Imports Milaria.Forms
 Imports Xunit
 
-' The screen base classes (011) on screens derived from them: the example's CEX_FRM_ITEM (Czz_uif_UpdateGrid) and
+' The screen base classes (Milaria.Forms) on screens derived from them: the example's CEX_FRM_ITEM (Czz_uif_UpdateGrid) and
 ' small screens here over the same table (db/50_example.sql), driven as a user drives them (picture buttons, keys,
 ' grid typing) on a shown form, with the session the host sets up, against the stand-ins (stubs/start). Modal
-' windows (022 message boxes, parameter XML, version, loading) are answered by a WinForms timer on the test thread.
+' windows (Milaria.Common.Message message boxes, parameter XML, version, loading) are answered by a WinForms timer on the test thread.
 <Collection("Controls")>
 Public Class FormTests
     Private Const Site As String = "TELTAVAN"
@@ -256,7 +256,7 @@ Public Class FormTests
         Assert.Equal(6, lines.Length)
     End Sub
 
-    ' A duplicate code is refused by the database (SQL Server's number 2627 through the stand-in): 022's duplicate-data message.
+    ' A duplicate code is refused by the database (SQL Server's number 2627 through the stand-in): Milaria.Common.Message's duplicate-data message.
     <Fact>
     Public Sub Save_OfADuplicateCode_ShowsTheDuplicateDataMessage()
         ResetItems()

@@ -3,7 +3,7 @@ Imports System.Linq
 Imports LoginWin
 Imports Xunit
 
-' 031 LoginWin driven as a user drives it, against the stand-ins (stubs/start; stubs/LoginWin/run.sh put the settings
+' LoginWin driven as a user drives it, against the stand-ins (stubs/start; stubs/LoginWin/run.sh put the settings
 ' in /Milaria-ERP3/Login and InstallFile.zip in the IIS stand-in's /Download/). Under Mono %ProgramFiles% is empty, so
 ' the program's "\Milaria-ERP3\..." paths are /Milaria-ERP3/...; a program it starts by such a path resolves its own
 ' place from the current folder, so the tests run from "/". Modal windows are answered by a timer on this thread.

@@ -3,8 +3,8 @@ Imports Milaria.Common
 Imports Xunit
 Imports T = Milaria.Tests.ControlTests
 
-' The rest of the controls, driven as ControlTests drives them (its helpers): 010's calendar picker, the 004 paged
-' code find and its dialog, 005's image-button menu and the 026 buttons and popup.
+' The rest of the controls, driven as ControlTests drives them (its helpers): Milaria.Common.TextCalendar's calendar picker, the Milaria.Common.DBCodeFind paged
+' code find and its dialog, Milaria.Common.BtnCtl's image-button menu and the Milaria.Common.Button buttons and popup.
 <Collection("Controls")>
 Public Class PopupControlTests
 
@@ -15,8 +15,8 @@ Public Class PopupControlTests
         Application.DoEvents()
     End Sub
 
-#Region "010 Czz_Ctl_TextCalendar picker"
-    ' The picker is 010's own CalendarForm (002 has a class of the same name): its cells are buttons tagged with
+#Region "Milaria.Common.TextCalendar Czz_Ctl_TextCalendar picker"
+    ' The picker is Milaria.Common.TextCalendar's own CalendarForm (Milaria.Common.Calendar has a class of the same name): its cells are buttons tagged with
     ' the date they stand for, in the view the format opens (days, or the months of the year).
     <Theory>
     <InlineData(0, "20240310", "2024-3-10", "2024-3-15", "2024-03-15", "20240315")>
@@ -101,7 +101,7 @@ Public Class PopupControlTests
         End Using
     End Sub
 
-    ' 002's popup builds the month's day cells when it loads; Esc pressed on a cell closes it and the text stays.
+    ' Milaria.Common.Calendar's popup builds the month's day cells when it loads; Esc pressed on a cell closes it and the text stays.
     <Fact>
     Public Sub NewCalendar_PopupShowsTheDayCells_EscClosesIt()
         Dim cal As New Czz_Ctl_NewCalendar With {.DateFormat = Czz_Ctl_NewCalendar.DateFormat_enum.Normal}
@@ -143,7 +143,7 @@ Public Class PopupControlTests
     End Sub
 #End Region
 
-#Region "004 Czz_Ctl_DBPGCodeFind_Ctl"
+#Region "Milaria.Common.DBCodeFind Czz_Ctl_DBPGCodeFind_Ctl"
     ' SCZZ_PGCODEFIND_SELECT answers 'C' with the count and 'L' with one page. The control's own search takes the
     ' server's month and the check box default; the dialog then takes its date boxes and its check box.
     <Fact>
@@ -187,7 +187,7 @@ Public Class PopupControlTests
         End Using
     End Sub
 
-    ' The issue's form: 12 codes QX-001 (부속 001) to QX-012 of group PG, pages of 10.
+    ' Paging data: 12 codes QX-001 (부속 001) to QX-012 of group PG, pages of 10.
     Private Shared Function PGCodes(ByVal multi As Boolean) As Czz_Ctl_DBPGCodeFind_Ctl
         T.LogIn()
         T.Rows("PG", Enumerable.Range(1, 12).Select(Function(n) {"QX-" & n.ToString("000"), "부속 " & n.ToString("000"), "", "Y", Date.Today.ToString("yyyyMMdd")}).ToArray())
@@ -229,7 +229,7 @@ Public Class PopupControlTests
     End Sub
 #End Region
 
-#Region "005 BtnCtl, 026 Czz_Ctl_Button / Czz_PopupBase"
+#Region "Milaria.Common.BtnCtl BtnCtl, Milaria.Common.Button Czz_Ctl_Button / Czz_PopupBase"
     ' Btn_Create puts one row of images per caption on the form; a click on a row's text closes the menu and raises
     ' Btn_Click with the control it was opened for and the row; a click elsewhere on the form only closes it.
     <Fact>

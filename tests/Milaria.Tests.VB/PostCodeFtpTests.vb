@@ -4,7 +4,7 @@ Imports C1.Win.C1FlexGrid
 Imports Milaria.Common
 Imports Xunit
 
-' 008 post code controls, 021 FTP transfer and 009 attached-file control, on a shown form, against the stand-ins
+' Milaria.Common.PostCode post code controls, Milaria.Common.FTPTransfer FTP transfer and Milaria.Common.PreViewFTP attached-file control, on a shown form, against the stand-ins
 ' (stubs/start): the SQL Server stand-in for the old post codes, stubs/RoadAddress for the road-address search
 ' (App.config PostApiBaseUrl), stubs/Ftp for the transfers, whose address and login reach FTPSimpleTransfer through
 ' AuthClient.UserInfo as after a login. The modal windows the code opens are answered as a user would.
@@ -15,7 +15,7 @@ Public Class PostCodeFtpTests
 
 #Region "helpers"
     ' Runs work; a WinForms timer on this thread hands each modal window it opens, once, to answer (posted, so that
-    ' the windows answer opens in turn are seen too). Message boxes (022 frmNewMsg, MsgBox) are closed with OK and
+    ' the windows answer opens in turn are seen too). Message boxes (Milaria.Common.Message frmNewMsg, MsgBox) are closed with OK and
     ' their text kept; a window still open after 20 s is closed. Returns the message texts.
     Private Shared Function Driven(ByVal work As Action, Optional ByVal answer As Action(Of Form) = Nothing) As List(Of String)
         Dim messages As New List(Of String)
@@ -101,7 +101,7 @@ Public Class PostCodeFtpTests
     End Function
 #End Region
 
-#Region "008 old post code (Czz_Ctl_PostCode, UIPostvb, Czz_Biz_PostCode_Select)"
+#Region "Milaria.Common.PostCode old post code (Czz_Ctl_PostCode, UIPostvb, Czz_Biz_PostCode_Select)"
     ' The control's text goes to the dialog, which searches on load; answer gets the dialog and its grid.
     Private Shared Function OpenOldPost(ByVal ctl As Czz_Ctl_PostCode, ByVal text As String, ByVal answer As Action(Of Form, C1FlexGrid)) As List(Of String)
         ctl.TextInPost = text
@@ -159,7 +159,7 @@ Public Class PostCodeFtpTests
     End Sub
 #End Region
 
-#Region "008 road-address search (Czz_Ctl_NewPostCode, UINewPostvb)"
+#Region "Milaria.Common.PostCode road-address search (Czz_Ctl_NewPostCode, UINewPostvb)"
     <Fact>
     Public Sub NewPostCodeSearchesPagesPicksAndTakesAManualEntry()
         Using host As New Form, ctl As New Czz_Ctl_NewPostCode
@@ -201,7 +201,7 @@ Public Class PostCodeFtpTests
     End Sub
 #End Region
 
-#Region "021 FTPSimpleTransfer"
+#Region "Milaria.Common.FTPTransfer FTPSimpleTransfer"
     <Fact>
     Public Sub FtpSimpleTransferUploadsDownloadsAndDeletesFilesInAFolderItCreates()
         FtpLogin()
@@ -250,7 +250,7 @@ Public Class PostCodeFtpTests
     End Sub
 #End Region
 
-#Region "009 Czz_Ctl_PreViewFTP"
+#Region "Milaria.Common.PreViewFTP Czz_Ctl_PreViewFTP"
     <Fact>
     Public Sub PreViewFtpRefusesAFileOverMxFileSize()
         Dim dir As String = LocalFiles()

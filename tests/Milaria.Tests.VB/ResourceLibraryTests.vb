@@ -1,7 +1,7 @@
 Imports Milaria.Library
 Imports Xunit
 
-' 013: theme resources read from the Milaria.Common.BaseResource assembly, theme colours, and the common grid style.
+' Milaria.Library.ResourceLibrary: theme resources read from the Milaria.Common.BaseResource assembly, theme colours, and the common grid style.
 Public Class ResourceLibraryTests
 
     <Fact>
