@@ -294,7 +294,8 @@ Public Class FTPSimpleTransfer
         Dim gFN(0) As String
         gFN(0) = LocalFileName
 
-        Return Me.Upload(gFN, RemoteDir, OverwritePrompt, MessagePrompt)
+        ' True only when the file reached the server; the batch form answers True once the transfer ran.
+        Return Me.Upload(gFN, RemoteDir, OverwritePrompt, MessagePrompt) AndAlso SFTPProperty.SuccCount > 0
 
     End Function
 #End Region

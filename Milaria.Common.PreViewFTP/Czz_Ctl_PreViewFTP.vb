@@ -203,11 +203,11 @@ Public Class Czz_Ctl_PreViewFTP
                         ' new name "EMP01" gives "\TempFile\EMP01.jpg". With no dot, the whole
                         ' name becomes the extension.
                         strClientFile = Application.StartupPath & "\TempFile\" & _strAsNewFileName & "." & Mid(strClientName, InStrRev(strClientName, ".") + 1)
-                        boolUploaded = FTPTransfer.Upload(strClientFile, _strModuleFilePath, False, False) AndAlso SFTPProperty.SuccCount > 0
+                        boolUploaded = FTPTransfer.Upload(strClientFile, _strModuleFilePath, False, False)
 
                         _txtNM_FileName.Text = _strAsNewFileName & "." & Mid(strClientName, InStrRev(strClientName, ".") + 1)
                     Else
-                        boolUploaded = FTPTransfer.Upload(strClientFile, _strModuleFilePath, False, False) AndAlso SFTPProperty.SuccCount > 0
+                        boolUploaded = FTPTransfer.Upload(strClientFile, _strModuleFilePath, False, False)
                     End If
                 End If
                 ' The old server file is removed when no new file was chosen, or once the upload

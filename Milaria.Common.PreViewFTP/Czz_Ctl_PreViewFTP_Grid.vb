@@ -201,12 +201,12 @@ Partial Public Class Czz_Ctl_PreViewFTP_Grid
                             '****************************************
                             strClientFilePath = System.Windows.Forms.Application.StartupPath & "\TempFile\" & SettingFileDlg.strAsNewFileName & "." & Mid(strClientFile, InStrRev(strClientFile, ".") + 1)
                             '****************************************
-                            boolUploaded = FPT.Upload(strClientFilePath, SettingFileDlg.strModuleFilePath, False, False) AndAlso SFTPProperty.SuccCount > 0
+                            boolUploaded = FPT.Upload(strClientFilePath, SettingFileDlg.strModuleFilePath, False, False)
                             ' The shown name matches the uploaded copy, with the new name and the
                             ' original extension.
                             txtNM_FileName.Text = SettingFileDlg.strAsNewFileName & "." & Mid(strClientFile, InStrRev(strClientFile, ".") + 1)
                         Else
-                            boolUploaded = FPT.Upload(strClientFilePath, SettingFileDlg.strModuleFilePath, False, False) AndAlso SFTPProperty.SuccCount > 0
+                            boolUploaded = FPT.Upload(strClientFilePath, SettingFileDlg.strModuleFilePath, False, False)
                         End If
                         strServerFilename = Mid(strClientFilePath, InStrRev(strClientFilePath, "\") + 1)
 
