@@ -136,11 +136,7 @@ Public Class Czz_Ctl_TextAmount
                     End If
 
                 Case 8                      'Backspace.
-                    ' Mid is 1-based, so this reads the character just left of the caret.
-                    If _boolPointCounted AndAlso Me.SelectionStart > 0 AndAlso Mid(Me.Text, Me.SelectionStart, 1) = "." Then
-                        MaxLength = MaxLength - 1
-                        _boolPointCounted = False
-                    End If
+                    ' A counted point removed here gives its place back in sbTextChanged.
                     ' Backspace leaves without setting Handled, so the key always passes through.
                     Exit Sub
 
