@@ -9,7 +9,7 @@ Imports Milaria.Common.Cryptography
 Imports Milaria.Library
 Imports Xunit
 
-' The common core (Milaria.Common.AuthClient AuthClient, Milaria.Common.Message Message, Milaria.Common.RemotingConfig RemotingConfig, GlobalLibrary, Cryptography) as the program
+' The common core (Milaria.Common's AuthClient, Message and RemotingConfig, GlobalLibrary, Cryptography) as the program
 ' joins it, against the stand-ins (stubs/start). The session calls run in a client AppDomain of their own, where the
 ' program's start has been done: ServerIPAddress and RegisterModuleObj("CZZ"), which registers every object
 ' SCZZ_COMLIST_SELECT lists (remoting takes one registration per type and domain, and other test classes register

@@ -4,7 +4,7 @@ Imports Milaria.Common
 Imports Milaria.Common.Cryptography
 Imports Xunit
 
-' The input controls (Milaria.Common.Calendar calendars, Milaria.Common.TextCalendar text calendar, Milaria.Common.TextAmount amount, Milaria.Common.DBCombo DB combo, Milaria.Common.DBCodeFind code find) on a shown form,
+' The input controls (calendars, text calendar, amount box, DB combo, code find) on a shown form,
 ' driven as a user drives them: keys typed into the box, focus leaving it, buttons pressed, a row picked in the
 ' dialog. Modal windows the code opens (Milaria.Common.Message message boxes, calendar and code-find dialogs) are answered by a
 ' WinForms timer on the test thread, which ticks inside their modal loop. Rows come from db/40_controls.sql
