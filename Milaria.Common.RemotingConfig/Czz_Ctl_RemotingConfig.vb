@@ -180,8 +180,8 @@ Public Class Czz_Ctl_RemotingConfig
                 DownloadAssemblyByHTTP(pAsmName.Substring(0, 2) & "X_FRM.ZIP")
                 DownloadAssemblyByHTTP(pAsmName.Substring(0, 2) & "X_OBJ.ZIP")
 
-                CreateFormWithRegObj(pAsmName, pFormName, CD_DBINFO, Nothing)
                 oAsm = System.Reflection.Assembly.Load(pAsmName)
+                CreateFormWithRegObj(pAsmName, pFormName, CD_DBINFO, Nothing)
 
             End Try
 
@@ -277,7 +277,7 @@ Public Class Czz_Ctl_RemotingConfig
 
 #Region "/** RegisterModuleObj @Milaria.Common.Czz_Ctl_RemotingConfig **/"
     Public Shared Sub RegisterModuleObj(ByVal mod_name As String, ByVal CD_DBINFO As String)
-        If Not alRegRemoting.Contains(mod_name) Then
+        If Not alRegRemoting.Contains(mod_name.ToUpper) Then
             Dim oDs As New DataSet
             If mod_name = "CZZ" Then
                 '//계정 로그인 등 필수 기능을 수행할 원격객체가 속하는 Business Enterprise Application 

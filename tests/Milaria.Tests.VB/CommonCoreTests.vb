@@ -202,11 +202,46 @@ Public Class CommonCoreTests
         End Try
     End Sub
 
+    ' Archives in /DllStore/ that hold no ZZQ_FRM.dll: the screen fails with the load's error.
+    <Fact>
+    Public Sub CreateFormWithRegObjFailsWhenTheArchivesLackTheAssembly()
+        Dim store As String = RepoPath("stubs/RemoteHost/www/DllStore")
+        Dim names() As String = {"ZZQ_FRM", "ZZQ_OBJ", "ZZX_FRM", "ZZX_OBJ"}
+        Directory.CreateDirectory(store)
+        For Each name As String In names
+            Using zs As New ZipOutputStream(File.Create(Path.Combine(store, name & ".ZIP")))
+                zs.PutNextEntry(New ZipEntry(name & ".txt"))
+                zs.Write(New Byte() {65}, 0, 1)
+            End Using
+        Next
+        Try
+            Dim r() As Object = InClient(AddressOf CreateMissingFormWork, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "HostDir"))
+            Assert.Equal(New Object() {"[CreateFormWithRegObj@Milaria.Common.Czz_Ctl_RemotingConfig] ", "FileNotFoundException"}, r)
+        Finally
+            For Each name As String In names
+                File.Delete(Path.Combine(store, name & ".ZIP"))
+            Next
+        End Try
+    End Sub
+
+    Private Shared Sub CreateMissingFormWork()
+        Czz_Ctl_RemotingConfig.HostDirectory = AppDomain.CurrentDomain.GetData("arg")
+        Directory.CreateDirectory(Czz_Ctl_RemotingConfig.HostDirectory)
+        Try
+            Czz_Ctl_RemotingConfig.CreateFormWithRegObj("ZZQ_FRM", "Frm", Site, Nothing)
+            Result(Nothing)
+        Catch ex As Exception
+            Result(New Object() {ex.Message, ex.InnerException.GetType().Name})
+        End Try
+    End Sub
+
     Private Shared Sub DownloadWork()
         Dim dirs() As String = AppDomain.CurrentDomain.GetData("arg")
         Czz_Ctl_RemotingConfig.HostDirectory = dirs(0)
         Czz_Ctl_RemotingConfig.VerDirectory = dirs(1)
         Czz_Ctl_RemotingConfig.RegisterModuleObj("ZZT", Site)
+        ' The module named in lower case is the one already registered: no second registration.
+        Czz_Ctl_RemotingConfig.RegisterModuleObj("zzt", Site)
         Dim entry = RemotingConfiguration.GetRegisteredWellKnownClientTypes().First(Function(e) e.TypeName = "Milaria.Business.Czz_Biz_Zzt_Select")
         Result(New Object() {entry.ObjectUrl, Czz_Ctl_RemotingConfig.UsingFileList.Contains("ZZT_OBJ")})
     End Sub
