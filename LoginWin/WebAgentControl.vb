@@ -6,6 +6,7 @@ Imports System.Xml
 Imports System.Diagnostics
 Imports System.Globalization
 Imports System.Threading
+Imports System.Text.RegularExpressions
 
 Public Class WebAgentControl
     Private Const ucME As String = "@Milaria.Forms.WebAgentControlG]"
@@ -168,14 +169,14 @@ Public Class WebAgentControl
                 Dim pGyumjikCD As String = ds.Tables(0).Rows(0).Item(2).ToString()
                 Save_LoginInfo(USERID, CStr(ds.Tables(0).Rows(0).Item("DS_CORP")), pGyumjikCD, CStr(ds.Tables(0).Rows(0).Item("DS_DEPT")))
                 
-                Process.Start(pPathUpdateProcessor, USERID + " " + PASSWORD + " " + pGyumjikCD + " " + _strServerIP + " " + strUserID + " ACCESS " + _strCD_Site)
+                Process.Start(pPathUpdateProcessor, QuoteArgs(USERID, PASSWORD, pGyumjikCD, _strServerIP, strUserID, "ACCESS", _strCD_Site))
             Else
                 Dim gyumjik As New DeptSelectForm(USERID, ds.Tables(0).Rows)
                 If (gyumjik.ShowDialog() = Windows.Forms.DialogResult.OK) Then
                
                     Save_LoginInfo(USERID, gyumjik.CorpName, gyumjik.DeptCode, gyumjik.DeptName)
 
-                    Process.Start(pPathUpdateProcessor, USERID + " " + PASSWORD + " " + gyumjik.DeptCode + " " + _strServerIP + " " + strUserID + " ACCESS " + _strCD_Site)
+                    Process.Start(pPathUpdateProcessor, QuoteArgs(USERID, PASSWORD, gyumjik.DeptCode, _strServerIP, strUserID, "ACCESS", _strCD_Site))
                 Else
 
                     Return False
@@ -235,7 +236,7 @@ Public Class WebAgentControl
             If (gyumjik.ShowDialog() = Windows.Forms.DialogResult.OK) Then
                 strUserID = "A"
                 PASSWORD = "FromLegacy"
-                Process.Start(pPathUpdateProcessor, USERID + " " + PASSWORD + " " + gyumjik.DeptCode + " " + _strServerIP + " " + strUserID + " ACCESS " + _strCD_Site)
+                Process.Start(pPathUpdateProcessor, QuoteArgs(USERID, PASSWORD, gyumjik.DeptCode, _strServerIP, strUserID, "ACCESS", _strCD_Site))
             Else
                 Return False
             End If
@@ -279,6 +280,12 @@ Public Class WebAgentControl
         End Try
     End Sub
 
+
+    ' The command line of UpdateProcessor.exe: each value in double quotes, escaped by the Windows argument rules
+    ' (backslashes before a quote doubled, the quote as \"), so a value with spaces or quotes stays one argument.
+    Private Shared Function QuoteArgs(ByVal ParamArray args() As String) As String
+        Return String.Join(" ", Array.ConvertAll(args, Function(a) """" & Regex.Replace(Regex.Replace(a & "", "(\\*)""", "$1$1\"""), "(\\+)$", "$1$1") & """"))
+    End Function
 
     Function fnCheckLoad() As String
         Dim Asm As String = System.Reflection.Assembly.GetAssembly(Me.GetType).CodeBase

@@ -151,6 +151,12 @@ Public Class LoginTests
         Dim info As New Xml.XmlDocument
         info.Load(CommonDir & "/Info.xml")
         Assert.Equal("ADMIN|텔타반|D100|경영지원팀", String.Join("|", info.DocumentElement.ChildNodes.Cast(Of Xml.XmlNode).Select(Function(n) n.InnerText)))
+        ' A password with a space and a quote reaches UpdateProcessor.exe as it was typed.
+        Exec("REPLACE INTO CZZ_USER (ID_USER, DS_HNAME, NO_PASSWORD, YN_LOGINDENY, CD_SECURITY) VALUES ('LGQUOTE', '따옴표', SHA2('mi la""ria', 512), 'N', 'S1')")
+        Exec("REPLACE INTO CZZ_USERDEPT (ID_USER, CD_DEPT, NO_ORDER) VALUES ('LGQUOTE', 'D100', 1)")
+        before = Lines(logFile)
+        Assert.Empty(Driven(Sub(frm) SignIn(frm, "LGQUOTE", "mi la""ria")))
+        Assert.Equal("LGQUOTE mi la""ria D100 127.0.0.1 A ACCESS TELTAVAN", NextLine(logFile, before))
     End Sub
 
     ' LOGIN-6: HONG has three departments; the third row of the dialog is picked.
