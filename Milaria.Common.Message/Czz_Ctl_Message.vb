@@ -293,8 +293,9 @@ Public Class Czz_Ctl_Message
             oForm.TopMost = bltopMost
 
             ' exc is now the last exception the walk reached, not the one passed in; a ◇ message
-            ' here gets the compact OK-only layout and is shown without the marker.
-            If exc.Message.StartsWith("◇") Then
+            ' here gets the compact OK-only layout and is shown without the marker. With no
+            ' exception the taller layout shows strMessage alone.
+            If exc IsNot Nothing AndAlso exc.Message.StartsWith("◇") Then
                 oForm.tbMessage.Text = exc.Message.Replace("◇", "")
                 oForm.POk.Visible = True
                 oForm.pnlBottom.Controls.Add(oForm.POk)
@@ -339,11 +340,11 @@ Public Class Czz_Ctl_Message
 
 
             oForm.tbDetail.AppendText("해당 화면을 캡쳐 하신 후 [그룹웨어],  [게시판]의 [IT-SM] 게시판에 글을 올려 주세요. 신속히 처리하겠습니다." & vbCrLf & vbCrLf)
-            oForm.tbDetail.AppendText(sbMessage.ToString)
+            If sbMessage IsNot Nothing Then oForm.tbDetail.AppendText(sbMessage.ToString)
             oForm.StartPosition = FormStartPosition.CenterScreen
             ' HelpLink of the innermost exception is read as a number; 50000 or more picks the
             ' WORK_OK image over the requested one.
-            If CDbl(exc.GetBaseException.HelpLink) >= 50000 Then
+            If exc IsNot Nothing AndAlso CDbl(exc.GetBaseException.HelpLink) >= 50000 Then
                 oForm.SetImage(MessageType_enum.WORK_OK)
             Else
                 oForm.SetImage(enumMessageType)
@@ -358,6 +359,8 @@ Public Class Czz_Ctl_Message
             ' Clearing the shared builder keeps details from one call out of the next.
             If sbMessage IsNot Nothing Then sbMessage = Nothing
             If oForm IsNot Nothing Then oForm.Dispose()
+            ' The backdrop goes also when the dialog could not be shown.
+            If oTemp IsNot Nothing Then oTemp.Dispose()
         End Try
 
     End Sub

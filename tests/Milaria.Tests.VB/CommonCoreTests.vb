@@ -252,14 +252,18 @@ Public Class CommonCoreTests
 
     ' Shows a dialog through show; once a frmNewMsg of this thread is up, reads it (the button panel SetButton put in pnlBottom,
     ' the message, the detail text) and clicks the panel's button whose name starts with button. A dialog still open
-    ' after 5 s is closed with Abort.
+    ' after 5 s is closed with Abort. Any other modal box is closed at once, and seen holds its class name alone.
     Private Shared Function WithDialog(ByVal show As Func(Of Object), ByVal button As String, ByRef seen() As String) As Object
         Dim found() As String = Nothing
         Dim ticks As Integer = 0
         Dim tm As New Timer With {.Interval = 200}
         AddHandler tm.Tick, Sub()
                                 Dim dlg As Form = Application.OpenForms.OfType(Of frmNewMsg)().FirstOrDefault(Function(f) Not f.InvokeRequired)
-                                If dlg Is Nothing OrElse Not dlg.Visible Then Return
+                                If dlg Is Nothing OrElse Not dlg.Visible Then
+                                    Dim other As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not f.InvokeRequired)
+                                    If other IsNot Nothing AndAlso found Is Nothing Then found = New String() {other.GetType().Name} : other.DialogResult = DialogResult.Abort
+                                    Return
+                                End If
                                 ticks += 1
                                 If found Is Nothing Then
                                     Dim panel As Control = dlg.Controls.Find("pnlBottom", True)(0).Controls(0)
@@ -314,6 +318,20 @@ Public Class CommonCoreTests
                            Return Nothing
                        End Function, "btn_OK", seen)
             Assert.Equal(New String() {"POk", "저장할 자료가 없습니다."}, seen.Take(2).ToArray())
+
+            ' No exception at all: the error dialog shows the message.
+            WithDialog(Function()
+                           Czz_Ctl_Message.DisplayMsg(CType(Nothing, Exception), "저장 중 오류", , , owner)
+                           Return Nothing
+                       End Function, "btn_OK", seen)
+            Assert.Equal(New String() {"POkEx", "저장 중 오류"}, seen.Take(2).ToArray())
+
+            ' A HelpLink that is no number fails the dialog, and the backdrop still goes.
+            WithDialog(Function()
+                           Czz_Ctl_Message.DisplayMsg(New Exception("[SaveData@CCFORM01]") With {.HelpLink = "http://help"}, , , , owner)
+                           Return Nothing
+                       End Function, "btn_OK", seen)
+            Assert.Empty(Application.OpenForms.OfType(Of Czz_Ctl_BottomLayerOut)())
         End Using
     End Sub
 
