@@ -246,9 +246,10 @@ namespace Milaria.Common.DataGrid
                 //Form이 종료될때 개인화를 설정.
                 parent.FormClosing += (s, e) =>
                 {
-                    // Null when the grid has no rows; nothing is saved in that case.
+                    // Null when the grid has no rows; nothing is saved in that case. An empty
+                    // OriginalInfo (no rows at the first Personalize) has nothing to compare with.
                     DataGridInfo currentInfo = this.GetCurrentDataGridInfo();
-                    if (currentInfo == null) return;
+                    if (currentInfo == null || this.OriginalInfo.ColumnList.Count == 0) return;
 
                     //원본과 비교하여 상이한부분이 있으면 개인화저장
                     if (this.CompareDataGridInfo(this.OriginalInfo, currentInfo, CompareType.DATA))
@@ -271,7 +272,7 @@ namespace Milaria.Common.DataGrid
             this.AssemblyName = this.GetAssemblyName(parent);
 
             //기본설정 정보
-            if (firstCall) this.OriginalInfo = this.GetCurrentDataGridInfo();
+            if (firstCall) this.OriginalInfo = this.GetCurrentDataGridInfo() ?? this.OriginalInfo;
             //개인설정 정보
             if (IsPersonalization)
             {
@@ -385,7 +386,7 @@ namespace Milaria.Common.DataGrid
                 // A saved entry whose column structure no longer matches the grid is removed, then
                 // the file is read again; the second read finds no entry, so the recursion stops
                 // there.
-                if (info != null && this.OriginalInfo != null && (this.CompareDataGridInfo(this.OriginalInfo, info, CompareType.STRUCT) == false))
+                if (info != null && this.OriginalInfo.ColumnList.Count > 0 && (this.CompareDataGridInfo(this.OriginalInfo, info, CompareType.STRUCT) == false))
                 {
                     this.InitPersonalization();
                     return this.GetPersonalInfo();
@@ -891,14 +892,14 @@ namespace Milaria.Common.DataGrid
 
                 // A right-click personalizes again before showing the menu, so a grid whose owning
                 // form is only known now is still set up; in the main menu the active MDI child is
-                // used as the form.
+                // used as the form, or the grid's own form when no child is open.
                 if (isCallContext && e.Button == MouseButtons.Right)
                 {
                     //그리드 팝업이 작동하지않을떄 텝닫기전 그리드 평도화
                     if (this.TopLevelControl != null)
                     {
                         if (this.TopLevelControl.Name == "Czz_MainMenu")
-                            Personalize(AuthClient.ID_USER, ((Form)this.TopLevelControl).ActiveMdiChild);
+                            Personalize(AuthClient.ID_USER, ((Form)this.TopLevelControl).ActiveMdiChild ?? this.FindForm());
                         else
                             Personalize(AuthClient.ID_USER, (Form)this.TopLevelControl);
                     }

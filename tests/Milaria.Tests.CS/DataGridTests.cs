@@ -126,7 +126,33 @@ namespace Milaria.Tests
                 Assert.Equal(width, grid.Cols[3].Width);
                 Assert.DoesNotContain("grdList", File.ReadAllText(PersonalFile));
             }
+
+            // Personalized while the grid had no rows: no layout was taken, so closing after rows came saves nothing.
+            var late = new Form { Name = "frmGridLate" };
+            grid = NewGrid(late);
+            grid.Rows.Count = 0;
+            grid.Personalize(User, late);
+            grid.Rows.Count = 4;
+            late.Show();
+            late.Close();
+            Assert.DoesNotContain("frmGridLate", File.ReadAllText(PersonalFile));
             File.Delete(PersonalFile);
+        }
+
+        // A grid of the main menu itself, with no screen open in it: a right-click still shows the menu.
+        [Fact]
+        public void RightClickInTheMainMenuWithNoScreenOpenShowsTheMenu()
+        {
+            using (var menu = new Form { Name = "Czz_MainMenu", IsMdiContainer = true })
+            {
+                var grid = NewGrid(menu);
+                grid.IsPersonalization = false;
+                menu.Show();
+                RightClick(grid);
+                var cms = (ContextMenuStrip)typeof(Czz_Ctl_DataGrid).GetField("_cmsDisplay", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(grid);
+                Assert.True(cms.Visible);
+                cms.Close();
+            }
         }
 
         [Fact]
