@@ -440,9 +440,8 @@ Public Class AuthClient
             If Refresh = False Then
                 For Each dr In _AuthTable.Rows
                     If Len(dr("TY_AUTH")) > 0 Then
-                        ' Only the row's ID_FORM is upper-cased, so a match needs strID_FORM to
-                        ' already be in upper case.
-                        If UCase(dr("ID_FORM")) = strID_FORM Then
+                        ' Both names are upper-cased, so a form name matches in any case.
+                        If UCase(dr("ID_FORM")) = UCase(strID_FORM) Then
                             For i = 0 To (dr.ItemArray.Length - 1)
                                 ' Entries follow the column order of the result row.
                                 _UserAuth.Add(dr(i))
@@ -480,7 +479,7 @@ Public Class AuthClient
             If Refresh = False Then
                 For Each dr In _AuthTable.Rows
                     If Len(dr("TY_AUTH")) > 0 Then
-                        If UCase(dr("ID_FORM")) = strID_FORM Then
+                        If UCase(dr("ID_FORM")) = UCase(strID_FORM) Then
                             For i = 0 To (dr.ItemArray.Length - 1)
                                 _UserAuth.Add(dr(i))
                             Next

@@ -115,7 +115,7 @@ Public Class CommonCoreTests
         SeedUsers()
         Dim r() As Object = InClient(AddressOf SetUserAuthWork)
         Assert.Equal(New Object() {True, "W", "CCFORM01", "공통/화면",
-                                   True, "W",
+                                   True, "W", True, True,
                                    True, "R",
                                    False, 5, ""}, r)
     End Sub
@@ -127,6 +127,9 @@ Public Class CommonCoreTests
         r.AddRange(New Object() {AuthClient.UserAuth(UserAuthEnum.TY_AUTH), AuthClient.UserAuth(UserAuthEnum.ID_FORM), AuthClient.UserAuth(UserAuthEnum.NM_FORM)})
         r.Add(AuthClient.SetUserAuth("MILARIA.FORMS.CCFORM01"))
         r.Add(AuthClient.UserAuth(UserAuthEnum.TY_AUTH))
+        ' A form name in mixed case, as a type is named.
+        r.Add(AuthClient.SetUserAuth("Milaria.Forms.CcForm01"))
+        r.Add(AuthClient.SetEisUserAuth("CcForm01"))
         AuthClient.SetUserInfo("CCREAD", "CCD1", "", Site)
         r.Add(AuthClient.SetUserAuth("CCFORM01"))
         r.Add(AuthClient.UserAuth(UserAuthEnum.TY_AUTH))
