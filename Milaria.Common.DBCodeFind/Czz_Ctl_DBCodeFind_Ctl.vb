@@ -649,7 +649,7 @@ Partial Public Class Czz_Ctl_DBCodeFind_Ctl
             Me._ValidateBefoeClick = Value
         End Set
     End Property
-    Private _ValidateBefoeClick As Boolean
+    Private _ValidateBefoeClick As Boolean = True
 #End Region
 
 
@@ -757,8 +757,8 @@ Partial Public Class Czz_Ctl_DBCodeFind_Ctl
         Try
 
             ' BeforeClick runs before the gate below, so a handler can set ValidateBefoeClick to
-            ' decide whether the search goes ahead. The field starts False, so the search runs
-            ' only once something sets it True.
+            ' decide whether the search goes ahead. The field starts True, so the search runs
+            ' until something sets it False.
             RaiseEvent BeforeClick(sender, e)
             If Me._ValidateBefoeClick = False Then
                 Return

@@ -498,7 +498,7 @@ Public Class Czz_Ctl_DBPGCodeFind_Ctl
             _ValidateBefoeClick = Value
         End Set
     End Property
-    Private _ValidateBefoeClick As Boolean
+    Private _ValidateBefoeClick As Boolean = True
 
 
 

@@ -248,7 +248,8 @@ Public Class ControlTests
 #Region "Milaria.Common.DBCodeFind Czz_Ctl_DBCodeFind_Ctl"
     Private Shared Function CodeFindCtl() As Czz_Ctl_DBCodeFind_Ctl
         LogIn()
-        Dim ctl As New Czz_Ctl_DBCodeFind_Ctl With {.ValidateBefoeClick = True, .DialogTitle = "코드", .DialogNumberOfDataOnGrid = 2,
+        ' ValidateBefoeClick is left as it comes: the control searches without a host setting it.
+        Dim ctl As New Czz_Ctl_DBCodeFind_Ctl With {.DialogTitle = "코드", .DialogNumberOfDataOnGrid = 2,
                                                     .DialogWidth = 400, .DialogHeight = 300, .UserData = {"T1"}}
         ctl.SpName = "SCZZ_CODEFIND_SELECT"
         Return ctl

@@ -187,11 +187,11 @@ Public Class PopupControlTests
         End Using
     End Sub
 
-    ' Paging data: 12 codes QX-001 (부속 001) to QX-012 of group PG, pages of 10.
+    ' Paging data: 12 codes QX-001 (부속 001) to QX-012 of group PG, pages of 10. ValidateBefoeClick is left as it comes.
     Private Shared Function PGCodes(ByVal multi As Boolean) As Czz_Ctl_DBPGCodeFind_Ctl
         T.LogIn()
         T.Rows("PG", Enumerable.Range(1, 12).Select(Function(n) {"QX-" & n.ToString("000"), "부속 " & n.ToString("000"), "", "Y", Date.Today.ToString("yyyyMMdd")}).ToArray())
-        Return New Czz_Ctl_DBPGCodeFind_Ctl With {.SelectDB = "TELTAVAN", .ValidateBefoeClick = True, .DialogNumberOfDataOnGrid = 10, .AllowMultiRowSel = multi}
+        Return New Czz_Ctl_DBPGCodeFind_Ctl With {.SelectDB = "TELTAVAN", .DialogNumberOfDataOnGrid = 10, .AllowMultiRowSel = multi}
     End Function
 
     ' The search button on an untouched box searches as an empty box does, and an empty search opens the dialog
