@@ -225,7 +225,7 @@ Public Class Czz_uif_Dialog
 
     ''' <summary>
     ''' This runs on every disposal path, including Escape, Dispose and Close of a modeless
-    ''' form. ESC_YN = True suppresses the notification on all of them.
+    ''' form. ESC_YN = True suppresses this notification on all of them; Escape then raises it itself.
     ''' </summary>
     Private Sub Czz_uif_Dialog_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
 
@@ -369,10 +369,10 @@ Public Class Czz_uif_Dialog
 
                 raiseEvent_Opened.ReturnValue = _ReturnValue
 
-                RaiseEvent ClosingAction(Me, raiseEvent_Opened)
+                ' Dispose runs the Disposed handler, which raises ClosingAction unless ESC_YN is
+                ' True, so it is raised here only in that case and listeners hear it once.
+                If _ESC_YN Then RaiseEvent ClosingAction(Me, raiseEvent_Opened)
 
-                ' Dispose also runs the Disposed handler, which raises ClosingAction unless
-                ' ESC_YN is True.
                 MyBase.Dispose()
             End If
 

@@ -340,7 +340,7 @@ Public Class FormTests
             AddHandler d.ClosingAction, Sub(s, e) closing += 1
             Key(d, Keys.Escape)
             Assert.True(d.IsDisposed)
-            Assert.True(closing >= 1)
+            Assert.Equal(1, closing)
         End Using
     End Sub
 
